@@ -31,35 +31,35 @@ Partial Public Class SURFMainWindow
             If i = PresetAN1_AN2(SurfVersion) And SurfVersion = 1 Then
                 ' The low bits of the shared AN1/AN2 byte, masked with DGV_PresetUUFD, index AN1's
                 ' combo items. Only SurfVersion 1 stores the two inputs packed this way.
-                If DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Items(Preset_Values(PresetAN1_AN2(SurfVersion)) And DGV_PresetUUFD) <> DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value Then
+                If CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN1_AN2(SurfVersion)) And DGV_PresetUUFD) <> DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value Then
 
-                    DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value = DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Items(Preset_Values(PresetAN1_AN2(SurfVersion)) And DGV_PresetUUFD)
+                    DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN1_AN2(SurfVersion)) And DGV_PresetUUFD)
 
                 End If
 
                 ' The high nibble picks the AN2 entry. &H25 And &HF0 is &H20, and dividing by &H10
                 ' gives 2, which selects item 1. Any other high nibble selects item 0.
                 If (Preset_Values(PresetAN1_AN2(SurfVersion)) And &HF0) / &H10 = 2 Then
-                    DataGridView1.Rows(DGV_Preset_AN2).Cells(2).Value = DataGridView1.Rows(DGV_Preset_AN2).Cells(2).Items(1)
+                    DataGridView1.Rows(DGV_Preset_AN2).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN2).Cells(2), DataGridViewComboBoxCell).Items(1)
 
                 Else
-                    DataGridView1.Rows(DGV_Preset_AN2).Cells(2).Value = DataGridView1.Rows(DGV_Preset_AN2).Cells(2).Items(0)
+                    DataGridView1.Rows(DGV_Preset_AN2).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN2).Cells(2), DataGridViewComboBoxCell).Items(0)
                 End If
             ElseIf i = PresetAN3_AN4(SurfVersion) And SurfVersion = 1 Then
 
-                If DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Items(Preset_Values(PresetAN3_AN4(SurfVersion)) And DGV_PresetUUFD) <> DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value Then
+                If CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN3_AN4(SurfVersion)) And DGV_PresetUUFD) <> DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value Then
 
-                    DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value = DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Items(Preset_Values(PresetAN3_AN4(SurfVersion)) And DGV_PresetUUFD)
+                    DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN3_AN4(SurfVersion)) And DGV_PresetUUFD)
 
                 End If
 
                 If (Preset_Values(PresetAN3_AN4(SurfVersion)) And &HF0) / &H10 = 2 Then
 
-                    DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Value = DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Items(1)
+                    DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN4).Cells(2), DataGridViewComboBoxCell).Items(1)
 
                 Else
 
-                    DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Value = DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Items(0)
+                    DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN4).Cells(2), DataGridViewComboBoxCell).Items(0)
                 End If
 
             ElseIf (i = PresetOPS(SurfVersion)) Or _
@@ -76,9 +76,9 @@ Partial Public Class SURFMainWindow
 
                 ' The stored value is used directly as the combo item index, so it must lie within
                 ' the cell's Items range.
-                If DataGridView1.Rows(i).Cells(2).Items(Preset_Values(i)) <> DataGridView1.Rows(i).Cells(2).Value Then
+                If CType(DataGridView1.Rows(i).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(i)) <> DataGridView1.Rows(i).Cells(2).Value Then
 
-                    DataGridView1.Rows(i).Cells(2).Value = DataGridView1.Rows(i).Cells(2).Items(Preset_Values(i))
+                    DataGridView1.Rows(i).Cells(2).Value = CType(DataGridView1.Rows(i).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(i))
                 End If
                 If i = PresetDHCP(SurfVersion) Then
 
@@ -258,11 +258,11 @@ Partial Public Class SURFMainWindow
                 If Preset_Values(i) > DGV_PresetUOF Then
                     DataGridView1.Rows(DGV_PresetReadyMinutes).Visible = False
                     DataGridView1.Rows(DGV_PresetStandByHour).Visible = False
-                    DataGridView1.Rows(DGV_PresetReadyHour).Cells(2).Value = DataGridView1.Rows(DGV_PresetReadyHour).Cells(2).Items(1)
+                    DataGridView1.Rows(DGV_PresetReadyHour).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetReadyHour).Cells(2), DataGridViewComboBoxCell).Items(1)
                 Else
                     DataGridView1.Rows(DGV_PresetReadyMinutes).Visible = True
                     DataGridView1.Rows(DGV_PresetStandByHour).Visible = True
-                    DataGridView1.Rows(DGV_PresetReadyHour).Cells(2).Value = DataGridView1.Rows(DGV_PresetReadyHour).Cells(2).Items(0)
+                    DataGridView1.Rows(DGV_PresetReadyHour).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetReadyHour).Cells(2), DataGridViewComboBoxCell).Items(0)
                 End If
                 AlternateRowColor()
                 'End Ready hour
@@ -296,10 +296,10 @@ Partial Public Class SURFMainWindow
                 ' Bit 7 chooses the combo item for the days row. Bits 0 to 6 feed the seven day
                 ' rows, from DGV_PresetReadySunday onward. For example, &H85 sets bit 7 and the
                 ' bits for j = 0 and j = 2.
-                DataGridView1.Rows(DGV_PresetReadyDays).Cells(2).Value = DataGridView1.Rows(DGV_PresetReadyDays).Cells(2).Items((Preset_Values(PresetReadyDays(SurfVersion)) And &H80) >> 7)
+                DataGridView1.Rows(DGV_PresetReadyDays).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetReadyDays).Cells(2), DataGridViewComboBoxCell).Items((Preset_Values(PresetReadyDays(SurfVersion)) And &H80) >> 7)
 
                 For j = 0 To 6
-                    DataGridView1.Rows(DGV_PresetReadySunday + j).Cells(2).Value = DataGridView1.Rows(DGV_PresetReadyDays + j).Cells(2).Items((Preset_Values(PresetReadyDays(SurfVersion)) And (1 << j)) >> j)
+                    DataGridView1.Rows(DGV_PresetReadySunday + j).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetReadyDays + j).Cells(2), DataGridViewComboBoxCell).Items((Preset_Values(PresetReadyDays(SurfVersion)) And (1 << j)) >> j)
                 Next
                 ' When bit 7 is set, the single days entry applies and the seven day rows are
                 ' hidden.
@@ -326,9 +326,9 @@ Partial Public Class SURFMainWindow
                 'End Ready Days
             ElseIf i = PresetWeeklyExercise(SurfVersion) Then
                 'Start Exercise
-                If DataGridView1.Rows(DGV_PresetWeeklyExercise).Cells(2).Items(Preset_Values(i)) <> DataGridView1.Rows(DGV_PresetWeeklyExercise).Cells(2).Value Then
+                If CType(DataGridView1.Rows(DGV_PresetWeeklyExercise).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(i)) <> DataGridView1.Rows(DGV_PresetWeeklyExercise).Cells(2).Value Then
 
-                    DataGridView1.Rows(DGV_PresetWeeklyExercise).Cells(2).Value = DataGridView1.Rows(DGV_PresetWeeklyExercise).Cells(2).Items(Preset_Values(i))
+                    DataGridView1.Rows(DGV_PresetWeeklyExercise).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetWeeklyExercise).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(i))
                 End If
 
                 ' Together with Next, this skips the 13 bytes after the weekly exercise index.

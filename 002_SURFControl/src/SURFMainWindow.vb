@@ -108,6 +108,14 @@ Partial Public Class SURFMainWindow
     ''' of these, not even NoConnection.
     ''' </summary>
     Public Const NoConnection As Integer = 6
+    Public Enum ConnNumber
+        Serial_RS232 = RS232
+        LineModem = SURFMainWindow.LineModem
+        GSMModem = SURFMainWindow.GSMModem
+        USB_Direct = USB
+        Ethernet_COMM = Ethernet
+        Bootloader = 7
+    End Enum
 #End Region
 
 
@@ -188,6 +196,10 @@ Partial Public Class SURFMainWindow
     ''' </summary>
     Private Const Surf120 As Integer = 0
     Private Const Surf110 As Integer = 1
+    Public Enum SurfVersionCode
+        SurfAMF = Surf120
+        SurfVI = Surf110
+    End Enum
 #End Region
 
 
@@ -450,6 +462,8 @@ Partial Public Class SURFMainWindow
     Private WaitingForSerialDetection As Boolean
 
     Private UpdatingFailed As Boolean
+    Private UpdatingFailedAtFrameStart As Boolean
+    Private MessageWasLost As Boolean
     Private ConAttemptAllowed As Boolean
     Public LoginSuccess As Boolean
 
@@ -481,6 +495,9 @@ Partial Public Class SURFMainWindow
     Public mi As Integer
     Public mou As Boolean
     Public mLength As Integer
+    Public ByteCount As Integer
+    Private Delegate Sub DetectMessageDelegate(ByVal Message() As Byte)
+    Private Delegate Sub HiddenUdpDelegate(ByVal Message() As Byte)
 
     Private CRCHiReceived As Byte
     Private CRCLoReceived As Byte
