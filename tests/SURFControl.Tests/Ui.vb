@@ -1,0 +1,78 @@
+' Test helper: the program's forms are default instances bound to the thread that made them, so every
+' test body runs on one long-lived UI thread, and waits pump that thread's messages.
+Imports System.Collections.Concurrent
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module Ui
+    Private ReadOnly work As New BlockingCollection(Of Action)
+    Private uiThread As Thread
+
+    Public Sub Run(ByVal body As Action)
+        SyncLock work
+            If uiThread Is Nothing Then
+                uiThread = New Thread(Sub()
+                                          For Each item As Action In work.GetConsumingEnumerable()
+                                              item()
+                                          Next
+                                      End Sub)
+                uiThread.IsBackground = True
+                uiThread.SetApartmentState(ApartmentState.STA)
+                uiThread.Start()
+            End If
+        End SyncLock
+        Dim failure As ExceptionDispatchInfo = Nothing
+        Using done As New ManualResetEventSlim()
+            work.Add(Sub()
+                         Try
+                             body()
+                         Catch ex As Exception
+                             failure = ExceptionDispatchInfo.Capture(ex)
+                         Finally
+                             done.Set()
+                         End Try
+                     End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then failure.Throw()
+    End Sub
+
+    ''' <summary>Pumps messages until the condition holds or the time is up; returns the condition.</summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Double = 10) As Boolean
+        Dim deadline As Date = Date.Now.AddSeconds(seconds)
+        Do
+            Application.DoEvents()
+            If condition() Then Return True
+            Thread.Sleep(10)
+        Loop While Date.Now < deadline
+        Return condition()
+    End Function
+
+    ''' <summary>A fresh working folder holding the given EthernetRecords.xls lines, made current.</summary>
+    Public Function NewWorkFolder(ByVal ParamArray records() As String) As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "surftest-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        If records IsNot Nothing Then File.WriteAllText(Path.Combine(folder, "EthernetRecords.xls"), String.Join("", Array.ConvertAll(records, Function(r) r & vbLf)))
+        Environment.CurrentDirectory = folder
+        Return folder
+    End Function
+
+    ''' <summary>The program's main window, as My.Forms gives it, shown and loaded.</summary>
+    Public Function MainWindow() As SURFControl.SURFMainWindow
+        Dim window As SURFControl.SURFMainWindow = SURFControl.My.MyProject.Forms.SURFMainWindow
+        If Not window.Visible Then window.Show()
+        Application.DoEvents()
+        Return window
+    End Function
+
+    ''' <summary>Closes every open form of the program so that the next test gets new default instances.</summary>
+    Public Sub CloseAll()
+        For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
+            f.Close()
+            f.Dispose()
+        Next
+        Application.DoEvents()
+    End Sub
+End Module
