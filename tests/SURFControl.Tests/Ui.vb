@@ -9,6 +9,11 @@ Imports System.Threading
 Public Module Ui
     Private ReadOnly work As New BlockingCollection(Of Action)
     Private uiThread As Thread
+    Private answerer As System.Windows.Forms.Timer
+
+    ''' <summary>The texts of the message boxes the program showed, in order; each is answered with Answer.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    Public Answer As DialogResult = DialogResult.OK
 
     Public Sub Run(ByVal body As Action)
         SyncLock work
@@ -27,6 +32,11 @@ Public Module Ui
         Using done As New ManualResetEventSlim()
             work.Add(Sub()
                          Try
+                             If answerer Is Nothing Then
+                                 answerer = New System.Windows.Forms.Timer With {.Interval = 50}
+                                 AddHandler answerer.Tick, AddressOf AnswerMessageBoxes
+                                 answerer.Start()
+                             End If
                              body()
                          Catch ex As Exception
                              failure = ExceptionDispatchInfo.Capture(ex)
@@ -37,6 +47,15 @@ Public Module Ui
             done.Wait()
         End Using
         If failure IsNot Nothing Then failure.Throw()
+    End Sub
+
+    Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
+            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)).Trim())
+                f.DialogResult = Answer
+            End If
+        Next
     End Sub
 
     ''' <summary>Pumps messages until the condition holds or the time is up; returns the condition.</summary>
