@@ -409,7 +409,7 @@ Partial Public Class SURFMainWindow
                     temp2 = temp2 & (Preset_Values(k + i) Mod 16)
                 Next k
 
-                If DataGridView1.Rows(i).Cells(2).Value <> temp2 Then
+                If CStr(DataGridView1.Rows(i).Cells(2).Value) <> temp2 Then
                     DataGridView1.Rows(i).Cells(2).Value = temp2
                 End If
                 ' The phone number takes 9 bytes, so 8 more are skipped.

@@ -530,7 +530,11 @@ Partial Public Class SURFMainWindow
             UDP_Port.Close()
         Else
 
-            receiveBytes = UDP_Port.EndReceive(ar, ep)
+            Try
+                receiveBytes = UDP_Port.EndReceive(ar, ep)
+            Catch ex As ObjectDisposedException
+                Exit Sub ' Disconnect closed the port under this pending receive.
+            End Try
 
             For ConnIndex = 0 To NbreOfConnectedSurf - 1
                 Dim Surf_Ip As System.Net.IPAddress

@@ -29,7 +29,7 @@ Partial Public Class SURFMainWindow
 
         ' With any SurfVersion other than 0 or 1, len stays False and the reply is rejected.
         If SurfVersion = 0 Then
-            If Not ((Message(0) >= 30 And Message(0) < 39 And (Message(1) + (Message(2) << 0)) = ExpectedMessageLength) _
+            If Not ((Message(0) >= 30 And Message(0) < 39 And (Message(1) + (CInt(Message(2)) << 8)) = ExpectedMessageLength) _
             Or ((Message(0) = 39 Or Message(0) = 40) And Message(1) = ExpectedMessageLength)) Then
                 len = False
             Else

@@ -55,6 +55,15 @@ Namespace Microsoft.VisualBasic.PowerPacks
             End Get
         End Property
 
+        ' The form's automatic scaling moves and sizes the child controls (Mono scales the location and
+        ' the size in two calls); the shapes follow them.
+        Protected Overrides Sub ScaleControl(ByVal factor As SizeF, ByVal specified As BoundsSpecified)
+            MyBase.ScaleControl(factor, specified)
+            For Each s As Shape In shapeList.All
+                s.Scale(factor, specified)
+            Next
+        End Sub
+
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
             e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
@@ -127,6 +136,8 @@ Namespace Microsoft.VisualBasic.PowerPacks
         End Function
 
         Friend MustOverride Sub Draw(ByVal g As Graphics)
+
+        Friend MustOverride Sub Scale(ByVal factor As SizeF, ByVal specified As BoundsSpecified)
     End Class
 
     Public Class LineShape
@@ -141,6 +152,14 @@ Namespace Microsoft.VisualBasic.PowerPacks
             Using p As Pen = BorderPen()
                 g.DrawLine(p, X1, Y1, X2, Y2)
             End Using
+        End Sub
+
+        Friend Overrides Sub Scale(ByVal factor As SizeF, ByVal specified As BoundsSpecified)
+            If (specified And BoundsSpecified.Location) = 0 Then Return
+            X1 = CInt(X1 * factor.Width)
+            X2 = CInt(X2 * factor.Width)
+            Y1 = CInt(Y1 * factor.Height)
+            Y2 = CInt(Y2 * factor.Height)
         End Sub
     End Class
 
@@ -173,6 +192,11 @@ Namespace Microsoft.VisualBasic.PowerPacks
                 Repaint()
             End Set
         End Property
+
+        Friend Overrides Sub Scale(ByVal factor As SizeF, ByVal specified As BoundsSpecified)
+            If (specified And BoundsSpecified.Location) <> 0 Then Location = New Point(CInt(Location.X * factor.Width), CInt(Location.Y * factor.Height))
+            If (specified And BoundsSpecified.Size) <> 0 Then Size = New Size(CInt(Size.Width * factor.Width), CInt(Size.Height * factor.Height))
+        End Sub
 
         Friend Overrides Sub Draw(ByVal g As Graphics)
             Dim r As New Rectangle(Location, Size)
