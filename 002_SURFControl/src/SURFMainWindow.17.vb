@@ -534,6 +534,8 @@ Partial Public Class SURFMainWindow
                 receiveBytes = UDP_Port.EndReceive(ar, ep)
             Catch ex As ObjectDisposedException
                 Exit Sub ' Disconnect closed the port under this pending receive.
+            Catch ex As System.Net.Sockets.SocketException When ex.SocketErrorCode = System.Net.Sockets.SocketError.Interrupted
+                Exit Sub ' The same, as Mono reports it.
             End Try
 
             For ConnIndex = 0 To NbreOfConnectedSurf - 1

@@ -28,6 +28,13 @@ Public Class Device
         End SyncLock
     End Function
 
+    ''' <summary>All it printed, for failure messages.</summary>
+    Public Overrides Function ToString() As String
+        SyncLock output
+            Return String.Join(vbLf, output)
+        End SyncLock
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not proc.HasExited Then proc.Kill()
         proc.WaitForExit()

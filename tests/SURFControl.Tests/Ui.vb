@@ -69,6 +69,19 @@ Public Module Ui
         Return condition()
     End Function
 
+    ''' <summary>Acts on the next shown form of type T, e.g. a modal dialog the next click opens.</summary>
+    Public Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
+        Dim poll As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler poll.Tick, Sub()
+                                  Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                  If f IsNot Nothing Then
+                                      poll.Dispose()
+                                      act(f)
+                                  End If
+                              End Sub
+        poll.Start()
+    End Sub
+
     ''' <summary>A fresh working folder holding the given EthernetRecords.xls lines, made current.</summary>
     Public Function NewWorkFolder(ByVal ParamArray records() As String) As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "surftest-" & Guid.NewGuid().ToString("N"))
@@ -88,9 +101,21 @@ Public Module Ui
 
     ''' <summary>Closes every open form of the program so that the next test gets new default instances.</summary>
     Public Sub CloseAll()
+        ' A connection is dropped first, as a user would, so that no reply reaches a closed window.
+        For Each w As SURFControl.SURFMainWindow In Application.OpenForms.OfType(Of SURFControl.SURFMainWindow)().ToList()
+            If w.btnDisconnect.Enabled Then
+                w.MainTabs.SelectedTab = w.CommTab
+                w.btnDisconnect.PerformClick()
+            End If
+        Next
         For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
             f.Close()
             f.Dispose()
+        Next
+        ' Dialogs shown with ShowDialog are only hidden when they close: drop every default instance.
+        Dim instances As Object = SURFControl.My.MyProject.Forms
+        For Each p As Reflection.PropertyInfo In instances.GetType().GetProperties()
+            If GetType(Form).IsAssignableFrom(p.PropertyType) AndAlso p.CanWrite Then p.SetValue(instances, Nothing)
         Next
         Application.DoEvents()
     End Sub
