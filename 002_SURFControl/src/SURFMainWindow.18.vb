@@ -67,6 +67,8 @@ Partial Public Class SURFMainWindow
             And Message(ErrorcodeIndex(SurfVersion)) >= 2 _
             And Message(ErrorcodeIndex(SurfVersion)) < ErrorCodeDescription.Length _
             And Rec_Bytex(Message(ExpectedMessageLength), ErrorcodeIndex(SurfVersion)) <> Message(ErrorcodeIndex(SurfVersion)) Then
+                ' Stored before asking: replies that arrive while the question is open see it as reported.
+                Rec_Bytex(Message(ExpectedMessageLength), ErrorcodeIndex(SurfVersion)) = Message(ErrorcodeIndex(SurfVersion))
                 CRCAnswer = MsgBox("The following fault occured on " + SURFNames(ConnectedSurfIndices(Message(ExpectedMessageLength))) + ": " + vbLf + ErrorCodeDescription(Message(ErrorcodeIndex(SurfVersion))) + ". " + vbLf + "Would you like to switch to this SURF?", MsgBoxStyle.YesNo)
                 If CRCAnswer = MsgBoxResult.Yes Then
                     Me.ActiveUDPPort = Message(ExpectedMessageLength)
