@@ -1958,7 +1958,7 @@ Partial Class SURFMainWindow
         Me.ParameterValue.MaxInputLength = 18
         Me.ParameterValue.MinimumWidth = 195
         Me.ParameterValue.Name = "ParameterValue"
-        Me.ParameterValue.ReadOnly = True
+        Me.ParameterValue.ReadOnly = False
         Me.ParameterValue.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.ParameterValue.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.ParameterValue.Width = 195
