@@ -62,6 +62,8 @@ Partial Public Class SURFMainWindow
                     DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN4).Cells(2), DataGridViewComboBoxCell).Items(0)
                 End If
 
+            ElseIf i = PresetG_PHC(SurfVersion) And SurfVersion = 1 Then
+                DataGridView1.Rows(DGV_PresetG_PHC).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetG_PHC).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(i))
             ElseIf (i = PresetOPS(SurfVersion)) Or _
                 (i = PresetETS(SurfVersion)) Or _
                 (i = PresetCHT(SurfVersion)) Or _
