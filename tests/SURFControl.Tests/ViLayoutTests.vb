@@ -29,25 +29,13 @@ Public Class ViLayoutTests
         g.CurrentCell = g.Rows(0).Cells(2)
     End Sub
 
-    ''' <summary>Disconnects on the Connection tab (a button on a hidden tab does not click), so no receive is left pending on a closed window.</summary>
-    Private Shared Sub Disconnect(ByVal w As SURFControl.SURFMainWindow)
-        w.MainTabs.SelectedTab = w.CommTab
-        w.btnDisconnect.PerformClick()
-    End Sub
-
-    Private Shared Sub Finish(ByVal w As SURFControl.SURFMainWindow)
-        If w IsNot Nothing AndAlso w.btnDisconnect.Enabled Then Disconnect(w)
-        Ui.CloseAll()
-    End Sub
-
     <Fact>
     Public Sub ConnectDetectsTheLayoutHidesDateAndScheduleRowsAndShowsAN1ToAN4()
         Ui.Run(Sub()
                    Ui.NewWorkFolder("Surf1" & vbTab & "127.0.0.21")
                    Using dev As New Device("--udp", "127.0.0.21", "--layout", "vi")
-                       Dim w As SURFControl.SURFMainWindow = Nothing
                        Try
-                           w = Connect()
+                           Dim w = Connect()
                            Assert.Equal(1, CInt(w.SurfVersion))
                            Assert.False(w.Label4.Visible)
                            Assert.False(w.DateTimePicker2.Visible)
@@ -62,7 +50,7 @@ Public Class ViLayoutTests
                            Next
                            Assert.Equal("VDO", CStr(g.Rows(36).Cells(2).Value))    ' the VI oil pressure sensors
                        Finally
-                           Finish(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -73,9 +61,8 @@ Public Class ViLayoutTests
         Ui.Run(Sub()
                    Ui.NewWorkFolder("Surf1" & vbTab & "127.0.0.21")
                    Using dev As New Device("--udp", "127.0.0.21", "--layout", "vi", "--faults", "17")
-                       Dim w As SURFControl.SURFMainWindow = Nothing
                        Try
-                           w = Connect()
+                           Dim w = Connect()
                            Assert.True(Ui.WaitFor(Function() w.lblGStatus.Text = "Engine Fault: Emergency Stop"), w.lblGStatus.Text)
                            Assert.Equal("Utility Feeding Load", w.lblUStatus.Text)
                            Assert.Equal(Color.Red, w.O5Led.FillColor)          ' ALA
@@ -93,7 +80,7 @@ Public Class ViLayoutTests
                            Assert.Equal(50.1, w.spdG_Freq.Speed)
                            Assert.Equal("1503", w.lblRPM.Text)
                        Finally
-                           Finish(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -105,9 +92,8 @@ Public Class ViLayoutTests
                    Ui.NewWorkFolder("Surf1" & vbTab & "127.0.0.21")
                    Ui.Messages.Clear()
                    Using dev As New Device("--udp", "127.0.0.21", "--layout", "vi", "--faults", "3,17")
-                       Dim w As SURFControl.SURFMainWindow = Nothing
                        Try
-                           w = Connect()
+                           Dim w = Connect()
                            w.btnViewFault.PerformClick()
                            Dim log = SURFControl.My.MyProject.Forms.FaultLog
                            Assert.True(Ui.WaitFor(Function() log.Visible, 20))
@@ -122,7 +108,7 @@ Public Class ViLayoutTests
                            Assert.True(Ui.WaitFor(Function() Ui.Messages.Contains("Faults Erased!"), 20))
                            Assert.True(dev.Printed("fault log erased (2 record(s))"))
                        Finally
-                           Finish(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -133,9 +119,8 @@ Public Class ViLayoutTests
         Ui.Run(Sub()
                    Ui.NewWorkFolder("Surf1" & vbTab & "127.0.0.21")
                    Using dev As New Device("--udp", "127.0.0.21", "--layout", "vi")
-                       Dim w As SURFControl.SURFMainWindow = Nothing
                        Try
-                           w = Connect()
+                           Dim w = Connect()
                            LogIn(w)
                            Edit(w.DataGridView1, 2, "7")       ' STA
                            Edit(w.DataGridView1, 102, 1)       ' G_PHC: 1 Phase
@@ -146,7 +131,7 @@ Public Class ViLayoutTests
                            Assert.True(Ui.WaitFor(Function() dev.Printed("parameters stored, 4 change(s): 2:5->7 101:0->1 102:0->33 hour meter 1300"), 20))
 
                            ' A new program reads them back from the device.
-                           Finish(w)
+                           Ui.CloseAll()
                            w = Connect()
                            LogIn(w)
                            Dim g = w.DataGridView1
@@ -157,7 +142,7 @@ Public Class ViLayoutTests
                            GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellMouseEventArgs(2, 181, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
                            Assert.True(Ui.WaitFor(Function() dev.Printed("oil hours reset to 0") AndAlso CInt(g.Rows(181).Cells(1).Value) = 0, 20))
                        Finally
-                           Finish(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -167,10 +152,9 @@ Public Class ViLayoutTests
     Public Sub LayoutIsDetectedByTheLengthOfTheFirstReply()
         Ui.Run(Sub()
                    Ui.NewWorkFolder("Surf2" & vbTab & "127.0.0.22")
-                   Dim w As SURFControl.SURFMainWindow = Nothing
                    Using surf As New UdpClient(New IPEndPoint(IPAddress.Parse("127.0.0.22"), 30303))
                        Try
-                           w = Ui.MainWindow()
+                           Dim w = Ui.MainWindow()
                            For Each kind In {SurfDevice.Layout.Vi, SurfDevice.Layout.Amf}
                                w.btnConnect.PerformClick()
                                Dim program As IPEndPoint = Nothing
@@ -183,13 +167,14 @@ Public Class ViLayoutTests
                                Assert.Equal(kind.IsVi, w.DataGridView1.Rows(171).Visible)     ' AN1
                                Assert.Equal(Not kind.IsVi, w.DataGridView1.Rows(103).Visible) ' date
                                Assert.Equal(Not kind.IsVi, w.Label4.Visible)
-                               Disconnect(w)
+                               w.MainTabs.SelectedTab = w.CommTab     ' Disconnect is on this tab
+                               w.btnDisconnect.PerformClick()
                                While surf.Available > 0
                                    surf.Receive(program)
                                End While
                            Next
                        Finally
-                           Finish(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -200,9 +185,8 @@ Public Class ViLayoutTests
         Ui.Run(Sub()
                    Ui.NewWorkFolder("Surf1" & vbTab & "127.0.0.21")
                    Using dev As New Device("--udp", "127.0.0.21", "--layout", "vi")
-                       Dim w As SURFControl.SURFMainWindow = Nothing
                        Try
-                           w = Connect()
+                           Dim w = Connect()
                            LogIn(w)
                            Dim g = w.DataGridView1
                            Dim packed = Function() {w.ModifiedParameters(102), w.ModifiedParameters(103)}
@@ -217,7 +201,7 @@ Public Class ViLayoutTests
                            Assert.Equal("N/A", CStr(g.Rows(172).Cells(2).Value))
                            Assert.True(w.ParametersToUpdate(102) AndAlso w.ParametersToUpdate(103))
                        Finally
-                           Finish(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -228,9 +212,8 @@ Public Class ViLayoutTests
         Ui.Run(Sub()
                    Ui.NewWorkFolder("Surf1" & vbTab & "127.0.0.21")
                    Using dev As New Device("--udp", "127.0.0.21", "--layout", "vi")
-                       Dim w As SURFControl.SURFMainWindow = Nothing
                        Try
-                           w = Connect()
+                           Dim w = Connect()
                            ' Ten records of 44 bytes: the 5th spans frames 39 and 40, the 9th frames 40 and 41.
                            Dim request As Byte() = {39, 4, 0, 0}
                            SurfDevice.Crc.Seal(request)
@@ -245,7 +228,7 @@ Public Class ViLayoutTests
                            Assert.True(Ui.WaitFor(Function() log.Visible, 20))
                            Assert.Equal({"Under Frequency", "41.5", "12345"}, {2, 3, 17}.Select(Function(c) CStr(log.DataGridView1.Rows(8).Cells(c).Value)))
                        Finally
-                           Finish(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
