@@ -65,6 +65,8 @@ Namespace Global.System.IO.Ports
         Private readerThread As Thread
         Private isOpenValue As Boolean
         Private stopping As Boolean
+        ' Open and Close run one at a time (the program closes on a worker thread).
+        Private ReadOnly openGate As New Object()
 
         ' Received bytes not yet read, guarded by SyncLock received.
         Private received As New List(Of Byte)
@@ -136,46 +138,51 @@ Namespace Global.System.IO.Ports
         End Function
 
         Public Sub Open()
-            If isOpenValue Then Throw New InvalidOperationException("The port is already open.")
-            ' One stream to read and one to write, without buffering, so that the reader thread and
-            ' the writers never share a stream. A missing port gives FileNotFoundException, an
-            ' IOException as with the real class.
-            readStream = New FileStream(portNameValue, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
-            Try
-                writeStream = New FileStream(portNameValue, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
-            Catch
-                readStream.Close()
-                readStream = Nothing
-                Throw
-            End Try
-            SyncLock received
-                received.Clear()
+            SyncLock openGate
+                If isOpenValue Then Throw New InvalidOperationException("The port is already open.")
+                ' One stream to read and one to write, without buffering, so that the reader thread and
+                ' the writers never share a stream. A missing port gives FileNotFoundException, an
+                ' IOException as with the real class.
+                readStream = New FileStream(portNameValue, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
+                Try
+                    writeStream = New FileStream(portNameValue, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+                Catch
+                    readStream.Close()
+                    readStream = Nothing
+                    Throw
+                End Try
+                SyncLock received
+                    received.Clear()
+                End SyncLock
+                stopping = False
+                isOpenValue = True
+                readerThread = New Thread(AddressOf ReadLoop)
+                readerThread.IsBackground = True
+                readerThread.Name = "SerialPort " & portNameValue
+                readerThread.Start()
             End SyncLock
-            stopping = False
-            isOpenValue = True
-            readerThread = New Thread(AddressOf ReadLoop)
-            readerThread.IsBackground = True
-            readerThread.Name = "SerialPort " & portNameValue
-            readerThread.Start()
         End Sub
 
         Public Sub Close()
-            If Not isOpenValue Then Return
-            isOpenValue = False
-            stopping = True
-            ' The reader thread sees stopping within PollMilliseconds, unless a handler is still
-            ' running; Close may be called from a handler itself, on the reader thread.
-            If readerThread IsNot Nothing AndAlso readerThread IsNot Thread.CurrentThread Then
-                readerThread.Join(2000)
-            End If
-            readerThread = Nothing
-            readStream.Close()
-            writeStream.Close()
-            readStream = Nothing
-            writeStream = Nothing
-            SyncLock received
-                received.Clear()
-                Monitor.PulseAll(received)
+            SyncLock openGate
+                If Not isOpenValue Then Return
+                stopping = True
+                ' The reader thread sees stopping within PollMilliseconds, unless a handler is still
+                ' running; Close may be called from a handler itself, on the reader thread.
+                If readerThread IsNot Nothing AndAlso readerThread IsNot Thread.CurrentThread Then
+                    readerThread.Join(2000)
+                End If
+                readerThread = Nothing
+                readStream.Close()
+                writeStream.Close()
+                readStream = Nothing
+                writeStream = Nothing
+                ' Only now, as with the framework's class: IsOpen stays True until the port is closed.
+                isOpenValue = False
+                SyncLock received
+                    received.Clear()
+                    Monitor.PulseAll(received)
+                End SyncLock
             End SyncLock
         End Sub
 
