@@ -587,7 +587,7 @@ Partial Public Class SURFMainWindow
             While (True)
                 Try
                     Dim ClientEndPoint As New IPEndPoint(IPAddress.Any, LocalPortNumber)
-                    UDP_Port = New UdpClient(ClientEndPoint)
+                    UDP_Port = New UdpClient() With {.ExclusiveAddressUse = True} : UDP_Port.Client.Bind(ClientEndPoint)
                 Catch ex As Exception
 
                     If LocalPortNumber < 31303 Then
@@ -660,7 +660,7 @@ Partial Public Class SURFMainWindow
                 While (True)
                     Try
                         Dim ClientEndPoint As New IPEndPoint(IPAddress.Any, LocalPortNumber)
-                        UDP_Port = New UdpClient(ClientEndPoint)
+                        UDP_Port = New UdpClient() With {.ExclusiveAddressUse = True} : UDP_Port.Client.Bind(ClientEndPoint)
                     Catch ex As Exception
 
                         If LocalPortNumber < 31303 Then
