@@ -9,7 +9,7 @@ Partial Public Class SURFMainWindow
     ''' it into ModifiedParameters, and sets ParametersToUpdate only for bytes that differ from
     ''' Preset_Values. A value that matches the stored one clears the flag instead.
     ''' </summary>
-    Private Sub DataGridView1_CellLeave(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellLeave
+    Private Sub DataGridView1_CellLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.CellLeave, DataGridView1.CellValidating
 
         ' Only the value column (index 2) is handled, and only while an editor is open, because
         ' the new value is read from EditingControl.Text.

@@ -1953,12 +1953,13 @@ Partial Class SURFMainWindow
         '
         'ParameterValue
         '
+        Me.ParameterValue.CellTemplate = New SURFControl.ParameterValueCell
         Me.ParameterValue.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
         Me.ParameterValue.HeaderText = "Parameter Value"
         Me.ParameterValue.MaxInputLength = 18
         Me.ParameterValue.MinimumWidth = 195
         Me.ParameterValue.Name = "ParameterValue"
-        Me.ParameterValue.ReadOnly = True
+        Me.ParameterValue.ReadOnly = False
         Me.ParameterValue.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.ParameterValue.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.ParameterValue.Width = 195
