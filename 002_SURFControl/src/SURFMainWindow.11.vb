@@ -210,6 +210,7 @@ Partial Public Class SURFMainWindow
                         ModifiedParameters(DataGridView1.CurrentCell.RowIndex + i) = 170
                     ElseIf temporary = 1 Then
                         ModifiedParameters(DataGridView1.CurrentCell.RowIndex + i) = (Microsoft.VisualBasic.Left(temp1, 1) Mod 10) * 16 + 10
+                        temporary -= 1
                     Else
                         ModifiedParameters(DataGridView1.CurrentCell.RowIndex + i) = ((Microsoft.VisualBasic.Left(temp1, 2) \ 10) * 16) + (Microsoft.VisualBasic.Left(temp1, 2) Mod 10)
                         temporary -= 2
