@@ -3,7 +3,7 @@
 ' address), a serial line (one end of a pseudo-terminal pair), and the Hayes modem in front of the
 ' serial line. The device itself is SurfState (SurfState.vb); the byte layouts are in Frames.vb.
 '
-'   mono SurfDevice.exe [--udp ADDRESS] [--serial PATH [--modem]] [--faults CODE,...] [--layout amf|vi]
+'   mono SurfDevice.exe [--udp ADDRESS] [--serial PATH [--modem]] [--faults CODE,...] [--layout amf|vi] [--codes USER,CLIENT]
 '
 ' Prints one line per request: time, the device's address (or line), the function code, what it did.
 
@@ -30,7 +30,8 @@ Namespace SurfDevice
             "  --dial-result N     modem result code for a dial: 1 CONNECT (default), 3 NO CARRIER, 6 NO DIALTONE, 7 BUSY" & vbLf &
             "  --faults CODE,...   fault log at start (codes 2..20); the last one stays active until Off" & vbLf &
             "  --layout amf|vi     controller layout: amf (265-byte frames, default) or vi (194-byte frames)" & vbLf &
-            "  --test-seconds N    how long Test Module runs the engine (default 30)"
+            "  --test-seconds N    how long Test Module runs the engine (default 30)" & vbLf &
+            "  --codes USER,CLIENT the user and client codes of the Parameters login, 0..65535 (default 0,0)"
 
         Public Sub Log(ByVal source As String, ByVal text As String)
             SyncLock consoleGate
@@ -47,6 +48,7 @@ Namespace SurfDevice
             Dim faults As New List(Of Integer)
             Dim layout As Layout = Layout.Amf
             Dim testSeconds As Integer = 30
+            Dim codes As Integer() = Nothing
             Try
                 Dim i As Integer = 0
                 While i < args.Length
@@ -72,6 +74,10 @@ Namespace SurfDevice
                                 Case Else : Throw New ArgumentException("layout is amf or vi: " & args(i))
                             End Select
                         Case "--test-seconds" : i += 1 : testSeconds = Integer.Parse(args(i))
+                        Case "--codes"
+                            i += 1
+                            codes = Array.ConvertAll(args(i).Split(","c), Function(part) Integer.Parse(part.Trim()))
+                            If codes.Length <> 2 OrElse Array.Exists(codes, Function(c) c < 0 OrElse c > 65535) Then Throw New ArgumentException("codes are USER,CLIENT, each 0 to 65535: " & args(i))
                         Case "-h", "--help", "/?"
                             Console.WriteLine(Usage)
                             Return 0
@@ -89,6 +95,7 @@ Namespace SurfDevice
             If udpAddress Is Nothing AndAlso serialPath Is Nothing Then udpAddress = "127.0.0.1"
 
             Dim state As New SurfState(layout, If(udpAddress, Nothing), faults) With {.TestSeconds = testSeconds}
+            If codes IsNot Nothing Then state.SetCodes(codes(0), codes(1))
             Dim threads As New List(Of Thread)
 
             If udpAddress IsNot Nothing Then

@@ -144,6 +144,12 @@ Namespace SurfDevice
             Return p
         End Function
 
+        ''' <summary>The user and client codes of the Parameters login: two bytes each, high byte first.</summary>
+        Public Sub SetCodes(ByVal user As Integer, ByVal client As Integer)
+            Bytes.Be16(Params, Layout.PUserPass, user)
+            Bytes.Be16(Params, Layout.PClientPass, client)
+        End Sub
+
         Public Shared Function ParseAddress(ByVal address As String) As Byte()
             Dim result As Byte() = {192, 168, 0, 21}
             If address Is Nothing Then Return result
