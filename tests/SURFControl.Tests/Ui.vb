@@ -94,4 +94,39 @@ Public Module Ui
         Next
         Application.DoEvents()
     End Sub
+
+    ''' <summary>
+    ''' Runs the action once on the first visible open form of the given type name, from a timer started
+    ''' now: for a window the next click shows modally (a file dialog's form is a "DialogForm").
+    ''' </summary>
+    Public Sub WhenShown(ByVal typeName As String, ByVal action As Action(Of Form))
+        Dim watch As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler watch.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = typeName AndAlso x.Visible)
+                                   If f IsNot Nothing Then
+                                       watch.Dispose()
+                                       action(f)
+                                   End If
+                               End Sub
+        watch.Start()
+    End Sub
+
+    ''' <summary>Clicks the first button with the given text on the control or inside it; True if one was found.</summary>
+    Public Function ClickButton(ByVal parent As Control, ByVal text As String) As Boolean
+        For Each c As Control In parent.Controls
+            If TypeOf c Is Button AndAlso c.Text = text Then
+                CType(c, Button).PerformClick()
+                Return True
+            End If
+            If ClickButton(c, text) Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>Makes the grid cell current and raises CellMouseClick for it, as a left click on it does.</summary>
+    Public Sub ClickCell(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer)
+        grid.CurrentCell = grid(column, row)
+        Dim raise As Reflection.MethodInfo = GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        raise.Invoke(grid, {New DataGridViewCellMouseEventArgs(column, row, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+    End Sub
 End Module
