@@ -1953,6 +1953,7 @@ Partial Class SURFMainWindow
         '
         'ParameterValue
         '
+        Me.ParameterValue.CellTemplate = New SURFControl.ParameterValueCell
         Me.ParameterValue.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
         Me.ParameterValue.HeaderText = "Parameter Value"
         Me.ParameterValue.MaxInputLength = 18
