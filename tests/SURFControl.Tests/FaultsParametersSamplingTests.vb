@@ -244,10 +244,10 @@ Public Class FaultsParametersSamplingTests
                    Using dev As New Device("--udp", "127.0.0.11"), dev2 As New Device("--udp", "127.0.0.12")
                        Dim w = Ui.MainWindow()
                        Try
-                           Ui.WhenShown("ConnectToMany", Sub(f)
-                                                             CType(f, SURFControl.ConnectToMany).AllSurfs.Checked = True
-                                                             CType(f, SURFControl.ConnectToMany).btnConnect.PerformClick()
-                                                         End Sub)
+                           Ui.WhenShown(Of SURFControl.ConnectToMany)(Sub(d)
+                                                                          d.AllSurfs.Checked = True
+                                                                          d.btnConnect.PerformClick()
+                                                                      End Sub)
                            w.btnConnectToMany.PerformClick()
                            Assert.True(Ui.WaitFor(Function() w.btnSamplingOptions.Enabled AndAlso w.CommunicationEstablished(1), 15))
                            w.btnSamplingOptions.PerformClick()

@@ -71,15 +71,7 @@ Public Module Ui
 
     ''' <summary>Acts on the next shown form of type T, e.g. a modal dialog the next click opens.</summary>
     Public Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
-        Dim poll As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler poll.Tick, Sub()
-                                  Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                  If f IsNot Nothing Then
-                                      poll.Dispose()
-                                      act(f)
-                                  End If
-                              End Sub
-        poll.Start()
+        WhenShown(GetType(T).Name, Sub(f) act(CType(f, T)))
     End Sub
 
     ''' <summary>A fresh working folder holding the given EthernetRecords.xls lines, made current.</summary>
