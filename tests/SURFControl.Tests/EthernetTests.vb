@@ -103,11 +103,7 @@ Public Class ManySurfTests
                            Dim w = Ui.MainWindow()
                            Ui.Messages.Clear()
                            Ui.Answer = DialogResult.No
-                           Ui.WhenShown(Of ConnectToMany)(Sub(d)
-                                                              d.AllSurfs.Checked = True
-                                                              d.btnConnect.PerformClick()
-                                                          End Sub)
-                           w.btnConnectToMany.PerformClick()
+                           Ui.ConnectToAll(w)
                            Assert.True(Ui.WaitFor(Function() w.StatusLabel.Text = "Ethernet Connection Established with Surf1", 20), w.StatusLabel.Text)
                            Assert.Equal(2, w.lstConnectedSurfs.Items.Count)
                            Assert.True(Ui.WaitFor(Function() Ui.Messages.Exists(Function(m) m.StartsWith("The following fault occured on Surf2:") AndAlso m.Contains("Emergency Stop")), 20), String.Join("|", Ui.Messages))
@@ -156,11 +152,7 @@ Public Class ReplyRuleTests
         Ui.NewWorkFolder("Surf1" & vbTab & "127.0.0.1")
         Dim w As SURFMainWindow = Ui.MainWindow()
         ' Through Connect To Many, so that the SURF is listed among the connected ones.
-        Ui.WhenShown(Of ConnectToMany)(Sub(d)
-                                           d.AllSurfs.Checked = True
-                                           d.btnConnect.PerformClick()
-                                       End Sub)
-        w.btnConnectToMany.PerformClick()
+        Ui.ConnectToAll(w)
         Assert.True(Ui.WaitFor(Function() w.StatusLabel.Text = "Ethernet Connection Established with Surf1", 20), w.StatusLabel.Text)
         w.Timer1.Enabled = False
         Assert.True(Ui.WaitFor(Function() Not w.WaitingForReply(0), 5))

@@ -9,21 +9,6 @@ Public Class FaultsParametersSamplingTests
         Assert.True(Ui.WaitFor(Function() w.btnViewFault.Enabled, 15), w.StatusLabel.Text)
     End Sub
 
-    ''' <summary>Ends the link before the windows close, so no reply comes to a closed window.</summary>
-    Private Shared Sub CloseAll(ByVal w As SURFControl.SURFMainWindow)
-        w.MainTabs.SelectedTab = w.CommTab
-        w.btnDisconnect.PerformClick()
-        Ui.CloseAll()
-    End Sub
-
-    ''' <summary>Asks for the Parameters tab and answers ParameterLogin with the code.</summary>
-    Private Shared Sub Login(ByVal w As SURFControl.SURFMainWindow, ByVal code As String)
-        w.MainTabs.SelectedTab = w.ParamTab
-        Dim f = SURFControl.My.MyProject.Forms.ParameterLogin
-        f.PasswordTextBox.Text = code
-        f.OK.PerformClick()
-    End Sub
-
     ''' <summary>Edits the value cell of the row (typed text, a pick or a date), then leaves it.</summary>
     Private Shared Sub Edit(ByVal w As SURFControl.SURFMainWindow, ByVal row As Integer, ByVal change As Action(Of Control))
         Dim g = w.DataGridView1
@@ -67,7 +52,7 @@ Public Class FaultsParametersSamplingTests
                            w.btnViewFault.PerformClick()
                            Assert.True(Ui.WaitFor(Function() Ui.Messages.Contains("No faults to display!")))
                        Finally
-                           CloseAll(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -85,7 +70,7 @@ Public Class FaultsParametersSamplingTests
                            Connect(w)
                            ' 494 is the fixed code, 777 the client code and 321 the user code.
                            For Each c In {("494", 1), ("777", 2), ("321", 3)}
-                               Login(w, c.Item1)
+                               Ui.Login(w, c.Item1)
                                Assert.Same(w.ParamTab, w.MainTabs.SelectedTab)
                                Assert.Equal(c.Item2, CInt(w.PasswordType))
                                ' Factory settings and the client password row (69) for level 1, the hour
@@ -97,7 +82,7 @@ Public Class FaultsParametersSamplingTests
                            Next
 
                            Ui.Answer = DialogResult.Retry
-                           Login(w, "123")
+                           Ui.Login(w, "123")
                            Dim f = SURFControl.My.MyProject.Forms.ParameterLogin
                            Assert.Equal({"Wrong Password!"}, Ui.Messages)
                            Assert.True(f.Visible)
@@ -111,7 +96,7 @@ Public Class FaultsParametersSamplingTests
                            Assert.Same(w.ControlTab, w.MainTabs.SelectedTab)
                        Finally
                            Ui.Answer = DialogResult.OK
-                           CloseAll(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -126,7 +111,7 @@ Public Class FaultsParametersSamplingTests
                        Dim g = w.DataGridView1
                        Try
                            Connect(w)
-                           Login(w, "494")
+                           Ui.Login(w, "494")
                            Assert.Equal({"5", "240", "100"}, {2, 16, 28}.Select(Function(r) CStr(g(2, r).Value)))
                            Edit(w, 16, Sub(c) c.Text = "300")
                            Assert.Equal("255", CStr(g(2, 16).Value))
@@ -144,7 +129,7 @@ Public Class FaultsParametersSamplingTests
                            Assert.True(Ui.WaitFor(Function() CStr(g(1, 181).Value) = "0"))
                            Assert.True(dev.Printed("oil hours reset to 0"))
                        Finally
-                           CloseAll(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -159,7 +144,7 @@ Public Class FaultsParametersSamplingTests
                        Dim g = w.DataGridView1
                        Try
                            Connect(w)
-                           Login(w, "494")
+                           Ui.Login(w, "494")
                            ' The phone number and site ID rows are shown for ES controllers only.
                            g.Rows(73).Visible = True
                            g.Rows(82).Visible = True
@@ -195,7 +180,7 @@ Public Class FaultsParametersSamplingTests
                            Assert.Equal(2000, stored(164) + stored(165) * 256)
                            Assert.Equal(70000, stored(166) + stored(167) * 256 + (stored(168) + stored(169) * 256) * 65536)
                        Finally
-                           CloseAll(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -210,7 +195,7 @@ Public Class FaultsParametersSamplingTests
                        Dim file = Path.Combine(folder, "params.txt")
                        Try
                            Connect(w)
-                           Login(w, "494")
+                           Ui.Login(w, "494")
                            w.SaveFileDialog1.FileName = file
                            Ui.WhenShown("DialogForm", Sub(f) Ui.ClickButton(f, "Save"))
                            w.SaveToolStrip.PerformClick()
@@ -231,7 +216,7 @@ Public Class FaultsParametersSamplingTests
                            Assert.True(Ui.WaitFor(Function() dev.Printed("parameters stored")))
                            Assert.True(dev.Printed("parameters stored, 1 change(s): 16:240->230;"))
                        Finally
-                           CloseAll(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -244,11 +229,7 @@ Public Class FaultsParametersSamplingTests
                    Using dev As New Device("--udp", "127.0.0.11"), dev2 As New Device("--udp", "127.0.0.12")
                        Dim w = Ui.MainWindow()
                        Try
-                           Ui.WhenShown(Of SURFControl.ConnectToMany)(Sub(d)
-                                                                          d.AllSurfs.Checked = True
-                                                                          d.btnConnect.PerformClick()
-                                                                      End Sub)
-                           w.btnConnectToMany.PerformClick()
+                           Ui.ConnectToAll(w)
                            Assert.True(Ui.WaitFor(Function() w.btnSamplingOptions.Enabled AndAlso w.CommunicationEstablished(1), 15))
                            w.btnSamplingOptions.PerformClick()
                            Dim options = SURFControl.My.MyProject.Forms.SamplingOptions
@@ -272,7 +253,7 @@ Public Class FaultsParametersSamplingTests
                            Dim rows = Lines(file1).Length
                            Assert.False(Ui.WaitFor(Function() Lines(file1).Length > rows, 2.5))
                        Finally
-                           CloseAll(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)
@@ -304,7 +285,7 @@ Public Class FaultsParametersSamplingTests
                            Assert.Equal("228|229|230|397|398|12345|50.1|41.5|40.2|42.8|26|13.8|---|58|1234|---|82|123|230|231|232|398|399|400|50|".Replace("|", vbTab),
                                         Lines(file)(1).Substring(Lines(file)(1).IndexOf(vbTab) + 1))
                        Finally
-                           CloseAll(w)
+                           Ui.CloseAll()
                        End Try
                    End Using
                End Sub)

@@ -74,6 +74,24 @@ Public Module Ui
         WhenShown(GetType(T).Name, Sub(f) act(CType(f, T)))
     End Sub
 
+    ''' <summary>Connect To Many with every record ticked in its dialog.</summary>
+    Public Sub ConnectToAll(ByVal w As SURFControl.SURFMainWindow)
+        WhenShown(Of SURFControl.ConnectToMany)(Sub(d)
+                                                    d.AllSurfs.Checked = True
+                                                    d.btnConnect.PerformClick()
+                                                End Sub)
+        w.btnConnectToMany.PerformClick()
+    End Sub
+
+    ''' <summary>Asks for the Parameters tab and answers ParameterLogin with the code.</summary>
+    Public Sub Login(ByVal w As SURFControl.SURFMainWindow, ByVal code As String)
+        w.MainTabs.SelectedTab = w.ParamTab
+        Dim f = SURFControl.My.MyProject.Forms.ParameterLogin
+        Assert.True(WaitFor(Function() f.Visible))
+        f.PasswordTextBox.Text = code
+        f.OK.PerformClick()
+    End Sub
+
     ''' <summary>A fresh working folder holding the given EthernetRecords.xls lines, made current.</summary>
     Public Function NewWorkFolder(ByVal ParamArray records() As String) As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "surftest-" & Guid.NewGuid().ToString("N"))

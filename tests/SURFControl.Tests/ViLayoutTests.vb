@@ -13,11 +13,7 @@ Public Class ViLayoutTests
     End Function
 
     Private Shared Sub LogIn(ByVal w As SURFControl.SURFMainWindow)
-        w.MainTabs.SelectedTab = w.ParamTab
-        Dim login = SURFControl.My.MyProject.Forms.ParameterLogin
-        Assert.True(Ui.WaitFor(Function() login.Visible))
-        login.PasswordTextBox.Text = "494"
-        login.OK.PerformClick()
+        Ui.Login(w, "494")
         Assert.True(Ui.WaitFor(Function() w.MainTabs.SelectedTab Is w.ParamTab))
     End Sub
 
