@@ -679,6 +679,9 @@ Partial Public Class SURFMainWindow
                 UDP_Port.BeginReceive(New AsyncCallback(AddressOf ReceiveCallback), Nothing)
                 StatusLabel.Text = "Connecting to selected SURFs..."
                 Timer1.Enabled = True
+                Timer2.Enabled = False
+                Timer2.Interval = 500
+                Timer2.Enabled = True
                 WaitingForSerialDetection = False
                 btnAddRecord.Enabled = False
                 btnDeleteRecord.Enabled = False

@@ -123,7 +123,7 @@ Public Class ManySurfTests
     End Sub
 
     <Fact>
-    Public Sub DisconnectThenConnectAgain()
+    Public Sub DisconnectThenConnectOrConnectToManyAgain()
         Ui.Run(Sub()
                    Using dev As New Device("--udp", "127.0.0.1")
                        Try
@@ -137,6 +137,14 @@ Public Class ManySurfTests
                                Assert.Equal("SURF Disconnected", w.StatusLabel.Text)
                                Assert.True(w.btnConnect.Enabled AndAlso w.btnAddRecord.Enabled AndAlso Not w.btnDisconnect.Enabled AndAlso Not w.btnManual.Enabled)
                            Next
+                           ' Connect To Many after a Disconnect restarts Timer2, which steps the scrolling gauge every fourth 500 ms tick.
+                           Ui.ConnectToAll(w)
+                           Assert.True(Ui.WaitFor(Function() w.StatusLabel.Text = "Ethernet Connection Established with Surf1", 20), w.StatusLabel.Text)
+                           w.MainTabs.SelectedTab = w.ReadingsTab
+                           Assert.True(Ui.WaitFor(Function() w.btnGScroll.Enabled))
+                           w.btnGScroll.PerformClick()
+                           Assert.Equal("G - SN", w.spdG_Voltage.ParameterName)
+                           Assert.True(Ui.WaitFor(Function() w.spdG_Voltage.ParameterName = "G - TN"), w.spdG_Voltage.ParameterName)
                        Finally
                            Ui.CloseAll()
                        End Try
