@@ -91,7 +91,6 @@ Partial Class AddRecordsForm
         '
         'StatusStrip1
         '
-        Me.StatusStrip1.BackColor = System.Drawing.Color.Transparent
         Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.strpStatus})
         Me.StatusStrip1.Location = New System.Drawing.Point(0, 194)
         Me.StatusStrip1.Name = "StatusStrip1"
