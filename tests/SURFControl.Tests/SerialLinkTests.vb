@@ -135,6 +135,7 @@ Public Class SerialLinkTests
                            ConnectAndWait(w, link.Item3)
                            w.MainTabs.SelectedTab = w.CommTab
                            w.btnDisconnect.PerformClick()
+                           Assert.True(Ui.WaitFor(Function() Not w.Serial_Port.IsOpen), "port still open")
                        Next
                    Finally
                        Finish(socat, device)
