@@ -194,5 +194,6 @@ Public Class Speedometer
         g.DrawString(labeltext, Font, Brushes.Green, -10, CSng(Me.Height / 3.75))
         g.DrawString(speedvalue.ToString + " " + unittext, Font, Brushes.Green, -10, CSng(Me.Height / 3))
         pen.Dispose()
+        Font.Dispose()
     End Sub
 End Class

@@ -94,6 +94,8 @@ Public Class ConnectToMany
                 ' Removed last to first to match CheckArray.Remove, which drops the last box;
                 ' designer positions are then restored.
                 Controls.Remove(CheckArray(SURFMainWindow.NbreOfRecords - 1 - i))
+                CheckArray(SURFMainWindow.NbreOfRecords - 1 - i).Font.Dispose()
+                CheckArray(SURFMainWindow.NbreOfRecords - 1 - i).Dispose()
                 CheckArray.Remove()
             Next
             btnCancel.Top = 256

@@ -14,7 +14,7 @@ Public Class ParameterLogin
 
         ' The fixed code is tested first, then the client code, then the user code, so a code that
         ' matches more than one gets the lowest PasswordType.
-        If PasswordTextBox.Text = "494" Then
+        If PasswordTextBox.Text = My.Settings.FixedParameterCode Then
         
             SURFMainWindow.LoginSuccess = True
 

@@ -100,10 +100,10 @@ Partial Public Class SURFMainWindow
                         DirectCast(DataGridView1.CurrentCell, DataGridViewTextBoxCell).MaxInputLength = 3
                     End If
                 End If
+            End If
 
-                If e.KeyChar = ControlChars.Back Then
-                    e.Handled = False
-                End If
+            If e.KeyChar = ControlChars.Back Then
+                e.Handled = False
             End If
         End If
     End Sub

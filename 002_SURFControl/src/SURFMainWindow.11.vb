@@ -131,7 +131,7 @@ Partial Public Class SURFMainWindow
             ElseIf DataGridView1.CurrentCell.RowIndex = DGV_PresetKWHr Then
                 ' The four bytes are compared with the grid text as one number. A match clears all
                 ' four flags together, so no part of the value is sent on its own.
-                longtemp = ((Preset_Values(PresetKWHr(SurfVersion) + 3) + (Preset_Values(PresetKWHr(SurfVersion) + 2) * 256)) * 1000) + Preset_Values(PresetKWHr(SurfVersion) + 1) + (Preset_Values(PresetKWHr(SurfVersion)) * 256)
+                longtemp = ((Preset_Values(PresetKWHr(SurfVersion) + 2) + (Preset_Values(PresetKWHr(SurfVersion) + 3) * 256)) * 65536) + Preset_Values(PresetKWHr(SurfVersion)) + (Preset_Values(PresetKWHr(SurfVersion) + 1) * 256)
                 If longtemp <> DataGridView1.EditingControl.Text Then
                     ' The entered value is split at 65536. Bytes +0 and +1 take the upper 16 bits
                     ' and bytes +2 and +3 the lower 16 bits, high byte first in each pair.

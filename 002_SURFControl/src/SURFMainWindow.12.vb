@@ -241,11 +241,11 @@ Partial Public Class SURFMainWindow
                 Dim Datepicker As New DateTimePicker
                 ModifiedParameters(PresetDate(SurfVersion)) = Preset_Values(PresetDate(SurfVersion))
                 Try
-                    ' The text is built day/month/year and parsed with the current culture. The
+                    ' The text is built day/month/year and parsed as such in any culture. The
                     ' year is stored as an offset from 2000, so 24 becomes 2024. The hour is AmPm
                     ' * DGV_PresetUOF plus hour Mod DGV_PresetUOF. Any text that does not parse
                     ' falls back to the current time.
-                    Datepicker.Value = Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetAmPm(SurfVersion)) * DGV_PresetUOF) + (Preset_Values(PresetHour(SurfVersion)) Mod DGV_PresetUOF)).ToString() & ":" & Preset_Values(PresetMinutes(SurfVersion)).ToString() & ":00"
+                    Datepicker.Value = Date.ParseExact(Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetAmPm(SurfVersion)) * DGV_PresetUOF) + (Preset_Values(PresetHour(SurfVersion)) Mod DGV_PresetUOF)).ToString() & ":" & Preset_Values(PresetMinutes(SurfVersion)).ToString() & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     Datepicker.Value = System.DateTime.Now
                 End Try
@@ -274,7 +274,7 @@ Partial Public Class SURFMainWindow
                 Try
                     ' The ready time uses the same stored date as the start date, and falls back
                     ' to the current time if the text does not parse.
-                    ReadyDisplayTimePicker.Value = Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetReadyAmPm(SurfVersion)) * DGV_PresetUOF) + (Preset_Values(PresetReadyHour(SurfVersion)) Mod DGV_PresetUOF)).ToString() & ":" & Preset_Values(PresetReadyMinutes(SurfVersion)).ToString() & ":00"
+                    ReadyDisplayTimePicker.Value = Date.ParseExact(Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetReadyAmPm(SurfVersion)) * DGV_PresetUOF) + (Preset_Values(PresetReadyHour(SurfVersion)) Mod DGV_PresetUOF)).ToString() & ":" & Preset_Values(PresetReadyMinutes(SurfVersion)).ToString() & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     ReadyDisplayTimePicker.Value = System.DateTime.Now
                 End Try
@@ -285,7 +285,7 @@ Partial Public Class SURFMainWindow
                 'Start Standby hrs and StandbyMinutes
                 Dim StandByDisplayTimePicker As New DateTimePicker
                 Try
-                    StandByDisplayTimePicker.Value = Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetStandByAmPm(SurfVersion)) * DGV_PresetUOF) + (Preset_Values(PresetStandByHour(SurfVersion)) Mod DGV_PresetUOF)).ToString() & ":" & Preset_Values(PresetStandByMinutes(SurfVersion)).ToString() & ":00"
+                    StandByDisplayTimePicker.Value = Date.ParseExact(Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetStandByAmPm(SurfVersion)) * DGV_PresetUOF) + (Preset_Values(PresetStandByHour(SurfVersion)) Mod DGV_PresetUOF)).ToString() & ":" & Preset_Values(PresetStandByMinutes(SurfVersion)).ToString() & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     StandByDisplayTimePicker.Value = System.DateTime.Now
                 End Try

@@ -170,11 +170,11 @@ Partial Public Class SURFMainWindow
             ElseIf LV_Index = PresetDate(SurfVersion) And SurfVersion = 0 Then
                 Dim tempdtp As New DateTimePicker
                 Try
-                    ' The string is built day/month/year and parsed with the current culture. Any
+                    ' The string is built day/month/year and parsed as such in any culture. Any
                     ' text that does not parse leaves the picker at the current date and time. The
                     ' year byte counts years after 2000. Mod binds tighter than +, so the hour is
                     ' AmPm * DGV_PresetUOF + (Hour Mod DGV_PresetUOF).
-                    tempdtp.Value = ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetAmPm(SurfVersion)) * DGV_PresetUOF + ModifiedParameters(PresetHour(SurfVersion)) Mod DGV_PresetUOF).ToString & ":" & ModifiedParameters(PresetMinutes(SurfVersion)).ToString & ":00"
+                    tempdtp.Value = Date.ParseExact(ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetAmPm(SurfVersion)) * DGV_PresetUOF + ModifiedParameters(PresetHour(SurfVersion)) Mod DGV_PresetUOF).ToString & ":" & ModifiedParameters(PresetMinutes(SurfVersion)).ToString & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     tempdtp.Value = Date.Now
                 End Try
@@ -199,7 +199,7 @@ Partial Public Class SURFMainWindow
             ElseIf LV_Index = PresetReadyMinutes(SurfVersion) Then
                 Dim tempdtp As New DateTimePicker
                 Try
-                    tempdtp.Value = ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetReadyAmPm(SurfVersion)) * DGV_PresetUOF + ModifiedParameters(PresetReadyHour(SurfVersion)) Mod DGV_PresetUOF).ToString & ":" & ModifiedParameters(PresetReadyMinutes(SurfVersion)).ToString & ":00"
+                    tempdtp.Value = Date.ParseExact(ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetReadyAmPm(SurfVersion)) * DGV_PresetUOF + ModifiedParameters(PresetReadyHour(SurfVersion)) Mod DGV_PresetUOF).ToString & ":" & ModifiedParameters(PresetReadyMinutes(SurfVersion)).ToString & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     tempdtp.Value = Date.Now
                 End Try
@@ -208,7 +208,7 @@ Partial Public Class SURFMainWindow
             ElseIf LV_Index = PresetStandByHour(SurfVersion) Then
                 Dim tempdtp As New DateTimePicker
                 Try
-                    tempdtp.Value = ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetStandByAmPm(SurfVersion)) * DGV_PresetUOF + ModifiedParameters(PresetStandByHour(SurfVersion)) Mod DGV_PresetUOF).ToString & ":" & ModifiedParameters(PresetStandByMinutes(SurfVersion)).ToString & ":00"
+                    tempdtp.Value = Date.ParseExact(ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetStandByAmPm(SurfVersion)) * DGV_PresetUOF + ModifiedParameters(PresetStandByHour(SurfVersion)) Mod DGV_PresetUOF).ToString & ":" & ModifiedParameters(PresetStandByMinutes(SurfVersion)).ToString & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     tempdtp.Value = Date.Now
                 End Try
@@ -218,7 +218,7 @@ Partial Public Class SURFMainWindow
                 ' Bit 7 picks the item for the ReadyDays row, and bits 0 to 6 feed the seven day
                 ' rows. For example, 133 (binary 10000101) gives item 1 here, item 1 for rows
                 ' Sunday+0 and Sunday+2, and item 0 for the rest.
-                DataGridView1.Rows(DGV_PresetReadyDays).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetReadyDays).Cells(2), DataGridViewComboBoxCell).Items.Item((Preset_Values(CInt(PresetReadyDays(SurfVersion))) And &H80) >> 7)
+                DataGridView1.Rows(DGV_PresetReadyDays).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetReadyDays).Cells(2), DataGridViewComboBoxCell).Items.Item((ModifiedParameters(CInt(PresetReadyDays(SurfVersion))) And &H80) >> 7)
                 For Index = 0 To 6
                     DataGridView1.Rows(DGV_PresetReadySunday + Index).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetReadyDays + Index).Cells(2), DataGridViewComboBoxCell).Items.Item((ModifiedParameters(CInt(PresetReadyDays(SurfVersion))) And (1 << Index)) >> Index)
                 Next

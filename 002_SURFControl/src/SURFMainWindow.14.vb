@@ -19,9 +19,9 @@ Partial Public Class SURFMainWindow
                 Dim Cell As New DateTimePicker
                 Try
                     ' The hour is ReadyAmPm * 12, so it can only be 0 or 12. For example, date 5,
-                    ' month 3, year 24, AmPm 1 and minutes 30 give "5/3/2024 12:30:00". CDate
-                    ' reads the day/month order from the current culture.
-                    Cell.Value = CDate(Preset_Values(PresetDate(SurfVersion)).ToString & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString & " " & (Preset_Values(PresetReadyAmPm(SurfVersion)) * 12).ToString & ":" & Preset_Values(PresetReadyMinutes(SurfVersion)).ToString & ":00")
+                    ' month 3, year 24, AmPm 1 and minutes 30 give "5/3/2024 12:30:00", read as
+                    ' day/month whatever the culture.
+                    Cell.Value = Date.ParseExact(Preset_Values(PresetDate(SurfVersion)).ToString & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString & " " & (Preset_Values(PresetReadyAmPm(SurfVersion)) * 12).ToString & ":" & Preset_Values(PresetReadyMinutes(SurfVersion)).ToString & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
 
                 Catch ex As Exception
                     ' If any stored value is missing or out of range, the current time is used
@@ -183,7 +183,7 @@ Partial Public Class SURFMainWindow
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim j As Integer
-        Dim i As Byte
+        Dim i As Integer
         If CommunicationEstablished(ActiveUDPPort) = True Then
             If WarmingInProgress = True Then
                 warming_cnt = warming_cnt + 1
@@ -237,7 +237,7 @@ Partial Public Class SURFMainWindow
                     UpdatingFailed = False
                     WaitingForReply(ActiveUDPPort) = False
                 Else
-                    If ByteToSend_(ActiveUDPPort) <> &H21 Then 'no reply was expected from the ECU 
+                    If ByteToSend_(0) <> &H21 Then 'no reply was expected from the ECU 
                         RequestTimeOut(ActiveUDPPort) = RequestTimeOut(ActiveUDPPort) + 1
                         ' Modem links (types 2 and 3) allow DGV_PresetGOF (20) unanswered ticks,
                         ' the others 10. The counter is compared for an exact value, so it must be
@@ -322,12 +322,18 @@ Partial Public Class SURFMainWindow
                         ' used.
                         RemoteEndpoint = New IPEndPoint(IPAddress.Parse(SURFIPs(ConnectedSurfIndices(ActiveUDPPort))), 30303)
                     Catch ex As Exception
-                        Dim HostInf As IPHostEntry = Dns.GetHostEntry(SURFIPs(ConnectedSurfIndices(ActiveUDPPort)))
-                        RemoteEndpoint = New IPEndPoint(HostInf.AddressList(0), 30303)
+                        Try
+                            Dim HostInf As IPHostEntry = Dns.GetHostEntry(SURFIPs(ConnectedSurfIndices(ActiveUDPPort)))
+                            RemoteEndpoint = New IPEndPoint(HostInf.AddressList(0), 30303)
+                        Catch NotResolved As Exception
+                            ' A name that cannot be resolved: nothing is sent, so the unit counts as silent.
+                            StatusLabel.Text = NotResolved.Message
+                            RemoteEndpoint = Nothing
+                        End Try
                     End Try
                     Try
                         ' The send count comes from byte 1 of the frame.
-                        UDP_Port.Send(ByteToSend_, ByteToSend_(1), RemoteEndpoint)
+                        If RemoteEndpoint IsNot Nothing Then UDP_Port.Send(ByteToSend_, ByteToSend_(1), RemoteEndpoint)
                     Catch ex As Exception
                         StatusLabel.Text = ex.Message
                     End Try
@@ -386,13 +392,19 @@ Partial Public Class SURFMainWindow
                     Try
                         RemoteEndpoint = New IPEndPoint(IPAddress.Parse(SURFIPs(ConnectedSurfIndices(ActiveUDPPort))), 30303)
                     Catch ex As Exception
-                        Dim HostInf As IPHostEntry = Dns.GetHostEntry(SURFIPs(ConnectedSurfIndices(ActiveUDPPort)))
-                        RemoteEndpoint = New IPEndPoint(HostInf.AddressList(0), 30303)
+                        Try
+                            Dim HostInf As IPHostEntry = Dns.GetHostEntry(SURFIPs(ConnectedSurfIndices(ActiveUDPPort)))
+                            RemoteEndpoint = New IPEndPoint(HostInf.AddressList(0), 30303)
+                        Catch NotResolved As Exception
+                            ' A name that cannot be resolved: nothing is sent, so the unit counts as silent.
+                            StatusLabel.Text = NotResolved.Message
+                            RemoteEndpoint = Nothing
+                        End Try
                     End Try
                     Try
-                        UDP_Port.Send(OtherSurfByteToSend, 4, RemoteEndpoint)
-                        ' Set only after a successful send, so a failed send is retried on the
-                        ' next tick.
+                        If RemoteEndpoint IsNot Nothing Then UDP_Port.Send(OtherSurfByteToSend, 4, RemoteEndpoint)
+                        ' Set only after a successful send (or none, for a name that cannot be
+                        ' resolved), so a failed send is retried on the next tick.
                         WaitingForSerialDetection = True
                     Catch ex As Exception
                         StatusLabel.Text = ex.Message
@@ -410,8 +422,8 @@ Partial Public Class SURFMainWindow
         End If
         'Monitoring the other Surfs:
         If ConnectionType = 5 Then 'AMF100mobile
-            ' The loop variable is a Byte, but the bound is computed as Integer, so with
-            ' NbreOfConnectedSurf = 0 the loop does not run.
+            ' The loop variable is an Integer, so with NbreOfConnectedSurf = 0 the bound is -1
+            ' and the loop does not run.
             For i = 0 To NbreOfConnectedSurf - 1
                 If i <> ActiveUDPPort Then
                     If CommunicationEstablished(i) = True Then
@@ -419,11 +431,17 @@ Partial Public Class SURFMainWindow
                             Try
                                 RemoteEndpoint = New IPEndPoint(IPAddress.Parse(SURFIPs(ConnectedSurfIndices(i))), 30303)
                             Catch ex As Exception
-                                Dim HostInf As IPHostEntry = Dns.GetHostEntry(SURFIPs(ConnectedSurfIndices(i)))
-                                RemoteEndpoint = New IPEndPoint(HostInf.AddressList(0), 30303)
+                                Try
+                                    Dim HostInf As IPHostEntry = Dns.GetHostEntry(SURFIPs(ConnectedSurfIndices(i)))
+                                    RemoteEndpoint = New IPEndPoint(HostInf.AddressList(0), 30303)
+                                Catch NotResolved As Exception
+                                    ' A name that cannot be resolved: nothing is sent, so the unit counts as silent.
+                                    StatusLabel.Text = NotResolved.Message
+                                    RemoteEndpoint = Nothing
+                                End Try
                             End Try
                             Try
-                                UDP_Port.Send(OtherSurfByteToSend, 4, RemoteEndpoint)
+                                If RemoteEndpoint IsNot Nothing Then UDP_Port.Send(OtherSurfByteToSend, 4, RemoteEndpoint)
                                 WaitingForReply(i) = True
                             Catch ex As Exception
                                 StatusLabel.Text = ex.Message
@@ -445,11 +463,17 @@ Partial Public Class SURFMainWindow
                             Try
                                 RemoteEndpoint = New IPEndPoint(IPAddress.Parse(SURFIPs(ConnectedSurfIndices(i))), 30303)
                             Catch ex As Exception
-                                Dim HostInf As IPHostEntry = Dns.GetHostEntry(SURFIPs(ConnectedSurfIndices(i)))
-                                RemoteEndpoint = New IPEndPoint(HostInf.AddressList(0), 30303)
+                                Try
+                                    Dim HostInf As IPHostEntry = Dns.GetHostEntry(SURFIPs(ConnectedSurfIndices(i)))
+                                    RemoteEndpoint = New IPEndPoint(HostInf.AddressList(0), 30303)
+                                Catch NotResolved As Exception
+                                    ' A name that cannot be resolved: nothing is sent, so the unit counts as silent.
+                                    StatusLabel.Text = NotResolved.Message
+                                    RemoteEndpoint = Nothing
+                                End Try
                             End Try
                             Try
-                                UDP_Port.Send(OtherSurfByteToSend, 4, RemoteEndpoint)
+                                If RemoteEndpoint IsNot Nothing Then UDP_Port.Send(OtherSurfByteToSend, 4, RemoteEndpoint)
                             Catch ex As Exception
                                 StatusLabel.Text = ex.Message
                             End Try

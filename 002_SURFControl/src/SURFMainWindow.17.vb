@@ -536,6 +536,10 @@ Partial Public Class SURFMainWindow
                 Exit Sub ' Disconnect closed the port under this pending receive.
             Catch ex As System.Net.Sockets.SocketException When ex.SocketErrorCode = System.Net.Sockets.SocketError.Interrupted
                 Exit Sub ' The same, as Mono reports it.
+            Catch ex As System.Net.Sockets.SocketException When ex.SocketErrorCode = System.Net.Sockets.SocketError.ConnectionReset
+                ' An unreachable unit's answer to an earlier send: nothing was received, so listen on.
+                UDP_Port.BeginReceive(AddressOf ReceiveCallback, Nothing)
+                Exit Sub
             End Try
 
             For ConnIndex = 0 To NbreOfConnectedSurf - 1
@@ -545,15 +549,19 @@ Partial Public Class SURFMainWindow
                     Surf_Ip = System.Net.IPAddress.Parse(SURFIPs(ConnectedSurfIndices(ConnIndex)))
                 Catch ex As Exception
 
-                    Dim host As System.Net.IPHostEntry = System.Net.Dns.GetHostEntry(SURFIPs(ConnectedSurfIndices(ConnIndex)))
+                    Try
+                        Dim host As System.Net.IPHostEntry = System.Net.Dns.GetHostEntry(SURFIPs(ConnectedSurfIndices(ConnIndex)))
 
-                    Surf_Ip = host.AddressList(0)
+                        Surf_Ip = host.AddressList(0)
+                    Catch NotResolved As Exception
+                        Continue For ' A name that cannot be resolved matches no sender.
+                    End Try
 
                 End Try
 
                 If ConnIndex = ActiveUDPPort And (Equals(ep.Address, Surf_Ip)) Then
                     Me.BeginInvoke(New DetectMessageDelegate(AddressOf CheckMessage), New Object() {receiveBytes})
-                ElseIf Equals(ep.Address, System.Net.IPAddress.Parse(SURFIPs(ConnectedSurfIndices(ConnIndex)))) Then
+                ElseIf Equals(ep.Address, Surf_Ip) Then
                     Dim TestBytes As Byte() = New Byte(ExpectedMessageLength) {}
                     Array.Copy(receiveBytes, TestBytes, Math.Min(receiveBytes.Length, ExpectedMessageLength))
                     TestBytes(ExpectedMessageLength) = ConnIndex

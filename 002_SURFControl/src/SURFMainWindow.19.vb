@@ -132,7 +132,7 @@ Partial Public Class SURFMainWindow
             ' (1*256 + 244) / 10 = 50.0 Hz.
             If temporary > 100 Or temporary < 0 Then Exit Sub
             If temporary <> GPrevious_Frequency Then
-                GPrevious_Frequency = CInt(temporary)
+                GPrevious_Frequency = temporary
                 spdG_Freq.Speed = temporary
             End If
 
@@ -205,7 +205,7 @@ Partial Public Class SURFMainWindow
             temporary = (Rec_Byte(DCVoltIndex(SurfVersion) + 1) * 256 + Rec_Byte(DCVoltIndex(SurfVersion))) / 10
             If temporary > 100 Or temporary < 0 Then Exit Sub
             If temporary <> Previous_VDC Then
-                Previous_VDC = CInt(temporary)
+                Previous_VDC = temporary
                 spdVDC.Speed = temporary
             End If
 
@@ -443,10 +443,10 @@ Partial Public Class SURFMainWindow
                     engine_running = False
                 End If
                 ' The date string is built as day/month/(year + 2000) hour:minute, with hour =
-                ' AmPm * 12 + hour Mod 12, so hour 12 with AmPm 0 gives 0. CDate parses it with
-                ' the current culture, and any parse failure shows the local time instead.
+                ' AmPm * 12 + hour Mod 12, so hour 12 with AmPm 0 gives 0. It is parsed as
+                ' day/month in any culture, and any parse failure shows the local time instead.
                 Try
-                    DateTimePicker2.Value = CDate(Preset_Values(PresetDate(SurfVersion)).ToString & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString & " " & (Preset_Values(PresetAmPm(SurfVersion)) * 12 + (Preset_Values(PresetHour(SurfVersion)) Mod (12))).ToString & ":" & Preset_Values(PresetMinutes(SurfVersion)).ToString & ":00")
+                    DateTimePicker2.Value = Date.ParseExact(Preset_Values(PresetDate(SurfVersion)).ToString & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString & " " & (Preset_Values(PresetAmPm(SurfVersion)) * 12 + (Preset_Values(PresetHour(SurfVersion)) Mod (12))).ToString & ":" & Preset_Values(PresetMinutes(SurfVersion)).ToString & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     DateTimePicker2.Value = System.DateTime.Now
                 End Try
@@ -704,7 +704,7 @@ Partial Public Class SURFMainWindow
                 ' re-enabling are skipped on that pass.
                 If temporary > 100 Or temporary < 0 Then Exit Sub
                 If temporary <> UPrevious_Frequency Then
-                    UPrevious_Frequency = CInt(temporary)
+                    UPrevious_Frequency = temporary
                     spdU_Freq.Speed = temporary
                 End If
                 lblUStatus.Text = Utility_Status(Rec_Byte(UtilityStatusIndex(SurfVersion)))
@@ -805,7 +805,7 @@ Partial Public Class SURFMainWindow
                                 If (temporary = 4294967295) Then
                                     faultinfo(18) = "------"
                                 Else
-                                    faultinfo(18) = CStr(FaultData(60 * i + DGV_PresetLOP) * 256 + FaultData(60 * i + DGV_PresetOPS)) & CStr(FaultData(60 * i + 35) * 256 + FaultData(60 * i + 34)) & ":" & CStr((FaultData(60 * i + 39) * 256 + FaultData(60 * i + DGV_PresetLOA)) \ 10)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Tens of hrs
+                                    faultinfo(18) = CStr(temporary) & ":" & CStr((FaultData(60 * i + 39) * 256 + FaultData(60 * i + DGV_PresetLOA)) \ 10)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Tens of hrs
                                 End If
                             End If
                             FaultLog.DataGridView1.Rows.Insert(CInt(i), faultinfo)
@@ -847,7 +847,7 @@ Partial Public Class SURFMainWindow
                                 If (temporary = 4294967295) Then
                                     faultinfo(18) = "------"
                                 Else
-                                    faultinfo(18) = CStr(FaultData(DGV_PresetDSD * i + 31) * 256 + FaultData(DGV_PresetDSD * i + 32)) & CStr(FaultData(DGV_PresetDSD * i + 33) * 256 + FaultData(DGV_PresetDSD * i + 34)) & ":" & CStr((FaultData(DGV_PresetDSD * i + 35) * 256 + FaultData(DGV_PresetDSD * i + DGV_PresetOPS)) \ 10)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Tens of hrs
+                                    faultinfo(18) = CStr(temporary) & ":" & CStr((FaultData(DGV_PresetDSD * i + 35) * 256 + FaultData(DGV_PresetDSD * i + DGV_PresetOPS)) \ 10)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Tens of hrs
                                 End If
                             End If
                             FaultLog.DataGridView1.Rows.Insert(CInt(i), faultinfo)

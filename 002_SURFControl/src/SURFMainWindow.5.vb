@@ -120,6 +120,7 @@ Partial Public Class SURFMainWindow
                     Exit Do
                 End If
             Loop
+            IPAdd.Close()
         End If
 
         'Provide 1st record & Set connection to OFF

@@ -139,14 +139,15 @@ Partial Public Class SURFMainWindow
 
     Private Sub CutMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CutMenuItem.Click
 
-        My.Computer.Clipboard.SetText(ActiveControl.Text)
+        ' The clipboard takes no empty text, so an empty control leaves it as it is.
+        If ActiveControl.Text <> "" Then My.Computer.Clipboard.SetText(ActiveControl.Text)
         ActiveControl.Text = ""
     End Sub
 
     Private Sub CopyMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyMenuItem.Click
 
         ' Reve possible le lancement du texte au clipboard en caractres
-        My.Computer.Clipboard.SetText(ActiveControl.Text)
+        If ActiveControl.Text <> "" Then My.Computer.Clipboard.SetText(ActiveControl.Text)
     End Sub
 
     Private Sub PasteMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PasteMenuItem.Click
@@ -612,7 +613,15 @@ Partial Public Class SURFMainWindow
 
             Catch ex As Exception
                 Dim ipHost As IPHostEntry
-                ipHost = Dns.GetHostEntry(SURFIPs(lstRemoteIP.SelectedIndex))
+                Try
+                    ipHost = Dns.GetHostEntry(SURFIPs(lstRemoteIP.SelectedIndex))
+                Catch NotResolved As Exception
+                    ' A name that cannot be resolved: the bound port is dropped as Disconnect
+                    ' does, and the status says why.
+                    Disconnect_Click(sender, e)
+                    StatusLabel.Text = NotResolved.Message
+                    Exit Sub
+                End Try
                 ' Use the first IP address in the array
                 RemoteEndpoint = New IPEndPoint(ipHost.AddressList(0), 30303)
 

@@ -381,11 +381,11 @@ Partial Public Class SURFMainWindow
             ByteToSend(111) = 0
         End If
         ' The CRC is computed only after every byte is filled, over indices 0 to ParamMaxBytes+1,
-        ' which are the header plus all parameters. Every parameter is then flagged so later saves
-        ' and updates use ModifiedParameters for it.
+        ' which are the header plus all parameters. Every parameter is then flagged, with its
+        ' factory byte in ModifiedParameters, so later saves and updates use that byte.
         For MemoryCounter = 0 To ParamMaxBytes(SurfVersion) + 1
             CRCGeneration(ByteToSend(MemoryCounter))
-            If (MemoryCounter < ParamMaxBytes(SurfVersion)) Then ParametersToUpdate(MemoryCounter) = True
+            If (MemoryCounter < ParamMaxBytes(SurfVersion)) Then ParametersToUpdate(MemoryCounter) = True : ModifiedParameters(MemoryCounter) = ByteToSend(MemoryCounter + 2)
         Next
         ByteToSend(ParamMaxBytes(SurfVersion) + 2) = CRCHi
         ByteToSend(ParamMaxBytes(SurfVersion) + 3) = CRCLo
@@ -437,6 +437,7 @@ Partial Public Class SURFMainWindow
                     memcounter += 1
                 Next
             End While
+            ParameterFILE.Close()
             DisplayLoadedParametersInTable()
         End If
     End Sub

@@ -1160,7 +1160,7 @@ Partial Public Class SURFMainWindow
                     CType(DataGridView1.Rows(I1).Cells(2), DataGridViewTextBoxCell).MaxInputLength = 5
                 ElseIf I1 = DGV_PresetKWHr Then
                     CType(DataGridView1.Rows(I1).Cells(2), DataGridViewTextBoxCell).MaxInputLength = 6
-                ElseIf I1 < DGV_PresetDate And I1 > DGV_PresetWeeklyExercise Then
+                ElseIf I1 < DGV_PresetDate Or I1 > DGV_PresetWeeklyExercise Then
                     CType(DataGridView1.Rows(I1).Cells(2), DataGridViewTextBoxCell).MaxInputLength = 3
                 End If
             End If

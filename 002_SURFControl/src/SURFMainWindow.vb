@@ -554,9 +554,9 @@ Partial Public Class SURFMainWindow
 
     Private GPrevious_Voltage As Integer
     Private UPrevious_Voltage As Integer
-    Private GPrevious_Frequency As Integer
-    Private UPrevious_Frequency As Integer
-    Private Previous_VDC As Integer
+    Private GPrevious_Frequency As Double
+    Private UPrevious_Frequency As Double
+    Private Previous_VDC As Double
     Private longtemp As Double
     Private temporary As Double
 

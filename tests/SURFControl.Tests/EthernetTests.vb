@@ -151,6 +151,48 @@ Public Class ManySurfTests
                    End Using
                End Sub)
     End Sub
+    <Fact>
+    Public Sub ConnectToManyWithNoSurfTickedLeavesTheTimerQuiet()
+        Ui.Run(Sub()
+                   Ui.NewWorkFolder("Surf1" & vbTab & "127.0.0.1")
+                   Dim w = Ui.MainWindow()
+                   Try
+                       ' No SURF ticked: Ethernet with none connected, and a tab change starts Timer1.
+                       Ui.WhenShown(Of ConnectToMany)(Sub(d) d.btnConnect.PerformClick())
+                       w.btnConnectToMany.PerformClick()
+                       w.MainTabs.SelectedTab = w.ReadingsTab
+                       Dim ticks As Integer = 0
+                       AddHandler w.Timer1.Tick, Sub() ticks += 1
+                       Assert.True(Ui.WaitFor(Function() ticks >= 2, 5))
+                       Assert.True(w.btnConnect.Enabled)
+                   Finally
+                       Ui.CloseAll()
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RecordsByNameConnectAndOneThatCannotBeResolvedIsRefused()
+        Ui.Run(Sub()
+                   Using dev1 As New Device("--udp", "127.0.0.1"), dev2 As New Device("--udp", "127.0.0.2")
+                       Try
+                           Ui.NewWorkFolder("Surf1" & vbTab & "localhost", "Surf2" & vbTab & "127.0.0.2", "Bad" & vbTab & "nosuchhost.invalid")
+                           Dim w = Ui.MainWindow()
+                           w.lstRemoteIP.SelectedIndex = 2
+                           w.btnConnect.PerformClick()
+                           Assert.Contains("nosuchhost.invalid", w.StatusLabel.Text)
+                           Assert.True(w.btnConnect.Enabled AndAlso w.btnConnectToMany.Enabled AndAlso Not w.btnDisconnect.Enabled)
+
+                           ' Surf1 by name is displayed, Surf2 answers beside it, and Bad stays silent.
+                           Ui.ConnectToAll(w)
+                           Assert.True(Ui.WaitFor(Function() w.CommunicationEstablished(0) AndAlso w.CommunicationEstablished(1), 20), w.StatusLabel.Text)
+                           Assert.False(w.CommunicationEstablished(2))
+                       Finally
+                           Ui.CloseAll()
+                       End Try
+                   End Using
+               End Sub)
+    End Sub
 End Class
 
 Public Class ReplyRuleTests

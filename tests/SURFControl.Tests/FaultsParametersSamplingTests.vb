@@ -139,6 +139,8 @@ Public Class FaultsParametersSamplingTests
     Public Sub CellRulesClampShowNYAndEncodeWhatTheSurfReads()
         Ui.Run(Sub()
                    Ui.NewWorkFolder(Surf1)
+                   Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
                    Using dev As New Device("--udp", "127.0.0.11")
                        Dim w = Ui.MainWindow()
                        Dim g = w.DataGridView1
@@ -148,6 +150,18 @@ Public Class FaultsParametersSamplingTests
                            ' The phone number and site ID rows are shown for ES controllers only.
                            g.Rows(73).Visible = True
                            g.Rows(82).Visible = True
+                           ' Backspace edits a value; a letter is refused.
+                           g.CurrentCell = g(2, 16)
+                           Assert.True(g.BeginEdit(True))
+                           Dim keyPress = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                           For Each k In {(ControlChars.Back, False), ("x"c, True)}
+                               Dim press As New KeyPressEventArgs(k.Item1)
+                               keyPress.Invoke(g.EditingControl, {press})
+                               Assert.Equal(k.Item2, press.Handled)
+                           Next
+                           ' The stored kWh (12345) entered again is no change.
+                           Edit(w, 177, Sub(e) e.Text = "12345")
+                           Assert.False(w.ParametersToUpdate(166))
                            For Each c In {(2, "0", "1"), (35, "9", "5"), (35, "", "Y"), (12, "", "N"), (43, "40", "26"), (44, "3", "N"),
                                           (28, "70000", "65530"), (175, "2000", "2000"), (177, "70000", "70000"),
                                           (89, "10.1.2.3", "10.1.2.3"), (73, "12345", "12345"), (82, "AB12", "AB12")}
@@ -179,7 +193,11 @@ Public Class FaultsParametersSamplingTests
                            Assert.Equal({7, 5, 31, 3, 1}, {103, 104, 105, 106, 108}.Select(Function(i) CInt(stored(i))))
                            Assert.Equal(2000, stored(164) + stored(165) * 256)
                            Assert.Equal(70000, stored(166) + stored(167) * 256 + (stored(168) + stored(169) * 256) * 65536)
+                           ' The SURF's date reads day first in a month-first culture too, in the grid and on the Control tab.
+                           Assert.Equal(New Date(2031, 5, 7), CDate(w.date1.Value).Date)
+                           Assert.True(Ui.WaitFor(Function() w.DateTimePicker2.Value.Date = New Date(2031, 5, 7)), w.DateTimePicker2.Value.ToString())
                        Finally
+                           Threading.Thread.CurrentThread.CurrentCulture = culture
                            Ui.CloseAll()
                        End Try
                    End Using
@@ -206,15 +224,26 @@ Public Class FaultsParametersSamplingTests
                            Assert.Equal({"4", "210", "0", "0", "48", "57"}, values.Skip(164))
 
                            values(16) = "230"
+                           values(115) = "128"
                            IO.File.WriteAllText(file, String.Join(vbCr, values) & vbCr)
                            w.OpenFileDialog1.FileName = file
                            Ui.WhenShown("DialogForm", Sub(f) Ui.ClickButton(f, "Open"))
                            w.LoadToolStrip.PerformClick()
                            Assert.Equal("230", CStr(w.DataGridView1(2, 16).Value))
                            Assert.True(Enumerable.Range(0, 170).All(Function(i) w.ParametersToUpdate(i)))
+                           ' Ready days: bit 7 of the loaded byte picks the row's item.
+                           Assert.Equal(CType(w.DataGridView1(2, 115), DataGridViewComboBoxCell).Items(1), w.DataGridView1(2, 115).Value)
                            w.btnUpdateParameter.PerformClick()
                            Assert.True(Ui.WaitFor(Function() dev.Printed("parameters stored")))
-                           Assert.True(dev.Printed("parameters stored, 1 change(s): 16:240->230;"))
+                           Assert.True(dev.Printed("parameters stored, 2 change(s): 16:240->230 115:0->128;"))
+
+                           ' Factory settings not yet sent (as while the SURF has not answered) are what a save writes.
+                           Assert.True(Ui.WaitFor(Function() w.btnLoadFactorySettings.Enabled))
+                           w.Timer1.Enabled = False
+                           w.btnLoadFactorySettings.PerformClick()
+                           Ui.WhenShown("DialogForm", Sub(f) Ui.ClickButton(f, "Save"))
+                           w.SaveToolStrip.PerformClick()
+                           Assert.Equal({"240", "150"}, {16, 62}.Select(Function(i) Lines(file)(i)))
                        Finally
                            Ui.CloseAll()
                        End Try

@@ -77,6 +77,12 @@ Public Class RecordsAndMenusTests
                        w.txtPhoneNbre.Text = "7778"
                        w.PasteMenuItem.PerformClick()
                        Assert.Equal("777", w.txtPhoneNbre.Text)
+                       ' Copying or cutting an empty text leaves the clipboard as it was.
+                       w.txtPhoneNbre.Text = ""
+                       w.CopyMenuItem.PerformClick()
+                       w.CutMenuItem.PerformClick()
+                       w.PasteMenuItem.PerformClick()
+                       Assert.Equal("777", w.txtPhoneNbre.Text)
 
                        w.StatusBar.PerformClick()
                        w.CalenderToolStripMenuItem.PerformClick()

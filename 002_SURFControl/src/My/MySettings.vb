@@ -51,6 +51,18 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        ''' <summary>
+        ''' ParameterLogin's fixed code, which opens the highest parameter level. A site may set
+        ''' its own in the application's configuration file.
+        ''' </summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("494")> _
+        Public ReadOnly Property FixedParameterCode() As String
+            Get
+                Return CType(Me("FixedParameterCode"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
