@@ -570,7 +570,11 @@ Partial Public Class SURFMainWindow
                 End If
             Next
 
-            UDP_Port.BeginReceive(AddressOf ReceiveCallback, Nothing)
+            Try
+                UDP_Port.BeginReceive(AddressOf ReceiveCallback, Nothing)
+            Catch ex As ObjectDisposedException
+                ' Disconnect closed the port while this reply was handled: nothing more to receive.
+            End Try
 
         End If
 
