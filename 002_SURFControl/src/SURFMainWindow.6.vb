@@ -548,7 +548,8 @@ Partial Public Class SURFMainWindow
                     ' buffered. The modem branch below lowers this to one so that every response
                     ' character is handled.
                     Serial_Port.ReceivedBytesThreshold = 3
-                    StatusLabel.Text = "Listening On " & lstCOMPorts.SelectedItem & " for device response..."
+                    ' A port that failed to open keeps its error shown; the ticks try it again.
+                    If Serial_Port.IsOpen Then StatusLabel.Text = "Listening On " & lstCOMPorts.SelectedItem & " for device response..."
                     WaitingForSerialDetection = False
                     CommunicationEstablished(0) = False
                 ElseIf ConnectionType = 2 Or ConnectionType = 3 Then
@@ -570,7 +571,7 @@ Partial Public Class SURFMainWindow
                     Else
                         NbreOfInitBytes = Len(arrayOfGSMInitString(GSMInitStringIndex))
                     End If
-                    StatusLabel.Text = "Initializing Modem..."
+                    If Serial_Port.IsOpen Then StatusLabel.Text = "Initializing Modem..."
                 End If
                 btnConnect.Enabled = False
             Else

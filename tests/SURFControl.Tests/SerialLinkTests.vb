@@ -157,6 +157,11 @@ Public Class SerialLinkTests
                        w.btnUSBCheck.PerformClick()
                        Assert.Equal({"COM4", "COM5"}, Ports(w))
                        Assert.Equal("COM4", w.lstCOMPorts.Text)
+                       ' COM4 is listed but not there: Connect says so, and the ticks go on trying it.
+                       w.lstCOMPorts.SelectedIndex = 0
+                       w.btnConnect.PerformClick()
+                       Assert.Equal("Error Opening Port. ", w.StatusLabel.Text)
+                       w.btnDisconnect.PerformClick()
                        ' Modems: every port the system has.
                        w.btnLineModemCheck.PerformClick()
                        Assert.Equal({"COM3", "COM7"}, Ports(w))
