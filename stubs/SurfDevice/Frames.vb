@@ -1,9 +1,10 @@
 ' Stand-in for the SURF controller device, for running and testing SURF Control on a machine without
 ' one. This file holds what the wire looks like: the CRC and the byte layout of the frames, both taken
-' from SURFMainWindow (CRCGeneration in SURFMainWindow.4.vb and its tables in SURFMainWindow.5.vb, the
-' index pairs of SURFMainWindow.2.vb, CheckMessage and the serial handler in SURFMainWindow.17.vb,
-' CheckHiddenUDPMessage in SURFMainWindow.18.vb, UpdateScreen in SURFMainWindow.19.vb,
-' ParameterUpdateInTable in SURFMainWindow.12.vb). Nothing here knows about sockets or serial lines.
+' from SURFMainWindow (CRCGeneration in SURFMainWindow.RowColorsAndCRC.vb and its tables in
+' SURFMainWindow.Load.vb, the index pairs of SURFMainWindow.Fields.vb, CheckMessage and the serial
+' handler in SURFMainWindow.Receive.vb, CheckHiddenUDPMessage in SURFMainWindow.OtherSurfMessage.vb,
+' UpdateScreen in SURFMainWindow.UpdateScreen.vb, ParameterUpdateInTable in
+' SURFMainWindow.ParameterUpdateInTable.vb). Nothing here knows about sockets or serial lines.
 
 Imports System.Collections.Generic
 
@@ -63,7 +64,7 @@ Namespace SurfDevice
 
     ''' <summary>
     ''' One controller layout: the byte offsets of a data frame and of a fault record, and the codes
-    ''' the program reads. Amf is the first slot of every index pair in SURFMainWindow.2.vb
+    ''' the program reads. Amf is the first slot of every index pair in SURFMainWindow.Fields.vb
     ''' (SurfVersion 0, 265-byte frames), Vi the second (SurfVersion 1, 194-byte frames).
     ''' Multi-byte readings are little-endian in data frames.
     ''' </summary>
