@@ -558,10 +558,10 @@ Partial Public Class SURFMainWindow
                     Serial_Port.ReceivedBytesThreshold = 1
                     txtPhoneNbre.Enabled = False
                     Timer2.Enabled = False
-                    ' For modems, Timer2 is restarted with the interval DGV_PresetO1 instead of
+                    ' For modems, Timer2 is restarted with the interval 50 instead of
                     ' 500 ms. ByteIndex and NbreOfInitBytes are set for the init string chosen
                     ' below: the line-modem string, or the GSM string at GSMInitStringIndex.
-                    Timer2.Interval = DGV_PresetO1
+                    Timer2.Interval = 50
                     Timer2.Enabled = True
                     ModemCommStatus = 1
                     ByteIndex = 0
@@ -765,10 +765,10 @@ Partial Public Class SURFMainWindow
         If OperatingMode <> 4 Then
             OperatingMode = 4
             DisableAllButtons()
-            ByteToSend(0) = DGV_PresetLOA
+            ByteToSend(0) = 38
             ByteToSend(1) = 4
-            ByteToSend(2) = DGV_PresetUUVD
-            ByteToSend(3) = DGV_PresetGUV
+            ByteToSend(2) = 19
+            ByteToSend(3) = 26
             RequestToSend = True
         End If
 
@@ -778,10 +778,10 @@ Partial Public Class SURFMainWindow
         If OperatingMode <> 3 Then
             OperatingMode = 3
             DisableAllButtons()
-            ByteToSend(0) = DGV_PresetLOP
+            ByteToSend(0) = 37
             ByteToSend(1) = 4
             ByteToSend(2) = 227
-            ByteToSend(3) = DGV_PresetGUV
+            ByteToSend(3) = 26
             RequestToSend = True
         End If
 
@@ -794,10 +794,10 @@ Partial Public Class SURFMainWindow
         If OperatingMode <> 2 Then
             OperatingMode = 2
             DisableAllButtons()
-            ByteToSend(0) = DGV_PresetOPS
+            ByteToSend(0) = 36
             ByteToSend(1) = 4
-            ByteToSend(2) = DGV_PresetReadyDays
-            ByteToSend(3) = DGV_PresetGUVD
+            ByteToSend(2) = 115
+            ByteToSend(3) = 27
             RequestToSend = True
         End If
 
@@ -810,8 +810,8 @@ Partial Public Class SURFMainWindow
         ' Off is sent on every click, with no mode check.
         ByteToSend(0) = 35
         ByteToSend(1) = 4
-        ByteToSend(2) = DGV_PresetUserPass
-        ByteToSend(3) = DGV_PresetGOVD
+        ByteToSend(2) = 67
+        ByteToSend(3) = 25
         RequestToSend = True
 
 
@@ -824,7 +824,7 @@ Partial Public Class SURFMainWindow
         ByteToSend(0) = 33
         ByteToSend(1) = 4
         ByteToSend(2) = 35
-        ByteToSend(3) = DGV_PresetGOV
+        ByteToSend(3) = 24
         RequestToSend = True
 
 
@@ -843,7 +843,7 @@ Partial Public Class SURFMainWindow
         ElseIf SurfVersion = 1 Then
             ByteToSend(1) = 4
             ByteToSend(2) = 131
-            ByteToSend(3) = DGV_PresetGUVD
+            ByteToSend(3) = 27
         End If
         RequestToSend = True
 

@@ -80,72 +80,72 @@ Partial Public Class SURFMainWindow
     Public EngineTempIndex() As Object = {10, 9}
 
     Public U_V_RN() As Object = {13, 10}
-    Public U_V_SN() As Object = {DGV_PresetUUFD, DGV_PresetUOF}
-    Public U_V_TN() As Object = {DGV_PresetUOVD, DGV_PresetUUF}
+    Public U_V_SN() As Object = {15, 12}
+    Public U_V_TN() As Object = {17, 14}
 
-    Public U_V_RS() As Object = {DGV_PresetUUVD, 16}
-    Public U_V_ST() As Object = {DGV_PresetGOFD, DGV_PresetUUV}
-    Public U_V_TR() As Object = {DGV_PresetGUFD, DGV_PresetGOF}
+    Public U_V_RS() As Object = {19, 16}
+    Public U_V_ST() As Object = {21, 18}
+    Public U_V_TR() As Object = {23, 20}
 
-    Public G_V_RN() As Object = {DGV_PresetGOVD, DGV_PresetGUF}
-    Public G_V_SN() As Object = {DGV_PresetGUVD, DGV_PresetGOV}
-    Public G_V_TN() As Object = {29, DGV_PresetGUV}
+    Public G_V_RN() As Object = {25, 22}
+    Public G_V_SN() As Object = {27, 24}
+    Public G_V_TN() As Object = {29, 26}
 
-    Public G_V_RS() As Object = {31, DGV_PresetCT}
+    Public G_V_RS() As Object = {31, 28}
     Public G_V_ST() As Object = {33, 30}
     Public G_V_TR() As Object = {35, 32}
 
-    Public U_Freq_Index() As Object = {DGV_PresetLOP, 34}
-    Public G_Freq_Index() As Object = {39, DGV_PresetOPS}
+    Public U_Freq_Index() As Object = {37, 34}
+    Public G_Freq_Index() As Object = {39, 36}
 
 
-    Public DCVoltIndex() As Object = {41, DGV_PresetLOA}
-    Public RPMIndex() As Object = {49, DGV_PresetHiBatD}
+    Public DCVoltIndex() As Object = {41, 38}
+    Public RPMIndex() As Object = {49, 46}
 
 
     ' CAN messages
     Public LiterPerHrIndex() As Object = {51, 48}
 
-    Public CANHrMeterHiIndex() As Object = {DGV_PresetO4, DGV_PresetO1}
+    Public CANHrMeterHiIndex() As Object = {53, 50}
     Public LitersHiIndex() As Object = {55, 52}
 
 
-    Public OilHrIndex() As Object = {DGV_PresetI1, 54}
+    Public OilHrIndex() As Object = {57, 54}
 
-    Public CANHrMeterLoIndex() As Object = {DGV_PresetI5, DGV_PresetI2}
-    Public LitersLoIndex() As Object = {DGV_PresetECU, 60}
+    Public CANHrMeterLoIndex() As Object = {61, 58}
+    Public LitersLoIndex() As Object = {63, 60}
 
-    Public CANMinutesIndex() As Object = {DGV_PresetIDL, DGV_PresetRHR}
+    Public CANMinutesIndex() As Object = {65, 62}
 
-    Public NbreOfSecondsIndex() As Object = {DGV_PresetUserPass, DGV_PresetAPP}
+    Public NbreOfSecondsIndex() As Object = {67, 64}
 
-    Public PKwIndex() As Object = {DGV_PresetClientPass, 66}
+    Public PKwIndex() As Object = {69, 66}
 
-    Public HrmeterIndex() As Object = {DGV_PresetPhoneNb, 68}
+    Public HrmeterIndex() As Object = {73, 68}
 
     Public CurrentRIndex() As Object = {77, 70}
     Public CurrentSIndex() As Object = {81, 74}
     Public CurrentTIndex() As Object = {85, 78}
 
-    Public KWHrIndex0() As Object = {DGV_PresetIPAddr, DGV_PresetSiteID}
+    Public KWHrIndex0() As Object = {89, 82}
     Public KWHrIndex1() As Object = {91, 84}
 
 
-    Public PresetValueIndex() As Object = {DGV_PresetSubnetMask, 86}
+    Public PresetValueIndex() As Object = {93, 86}
 
     Public UtilityOverFreqIndex() As Object = {105, 98}
     Public UtilityUnderFreqIndex() As Object = {107, 100}
 
-    Public UtilityOverVoltIndex() As Object = {DGV_PresetReadyHour, DGV_PresetG_PHC}
+    Public UtilityOverVoltIndex() As Object = {109, 102}
     Public UtilityUnderVoltIndex() As Object = {111, 104}
 
-    Public GeneratorOverFreqIndex() As Object = {113, DGV_PresetHour}
-    Public GeneratorUnderFreqIndex() As Object = {DGV_PresetReadyDays, 108}
+    Public GeneratorOverFreqIndex() As Object = {113, 106}
+    Public GeneratorUnderFreqIndex() As Object = {115, 108}
 
-    Public GeneratorOverVoltIndex() As Object = {DGV_PresetReadyMonday, DGV_PresetReadyMinutes}
-    Public GeneratorUnderVoltIndex() As Object = {DGV_PresetReadyWednesday, DGV_PresetStandByHour}
+    Public GeneratorOverVoltIndex() As Object = {117, 110}
+    Public GeneratorUnderVoltIndex() As Object = {119, 112}
 
-    Public GeneratorOverLoadIndex() As Object = {DGV_PresetWeeklyExercise, DGV_PresetReadySunday}
+    Public GeneratorOverLoadIndex() As Object = {123, 116}
 
     Public HiBatVoltIndex() As Object = {138, 131}
     Public LoBatVoltIndex() As Object = {140, 133}
@@ -279,7 +279,7 @@ Partial Public Class SURFMainWindow
     ''' Changing one slot does not change the other.
     ''' </summary>
     Public PresetU_PHC() As Object = {DGV_PresetU_PHC, 255}
-    Public PresetG_PHC() As Object = {DGV_PresetG_PHC, DGV_PresetU_PHC}
+    Public PresetG_PHC() As Object = {DGV_PresetG_PHC, 101}
     Public PresetDate() As Object = {DGV_PresetDate, 255}
     Public PresetMonth() As Object = {104, 255}
     Public PresetYear() As Object = {105, 255}
@@ -296,14 +296,14 @@ Partial Public Class SURFMainWindow
     Public PresetStandByAmPm() As Object = {114, 255}
 
     Public PresetReadyDays() As Object = {DGV_PresetReadyDays, 255}
-    Public PresetWeeklyExercise() As Object = {DGV_PresetReadySunday, 255}
-    Public PresetExtraBytes() As Object = {DGV_PresetReadyMonday, 255}
+    Public PresetWeeklyExercise() As Object = {116, 255}
+    Public PresetExtraBytes() As Object = {117, 255}
     Public PresetServerName() As Object = {130, 255}
     Public PresetServerIp() As Object = {160, 255}
     Public PresetHourMeter() As Object = {164, 104}
-    Public PresetKWHr() As Object = {166, DGV_PresetHour}
-    Public PresetAN1_AN2() As Object = {255, DGV_PresetG_PHC}
-    Public PresetAN3_AN4() As Object = {255, DGV_PresetDate}
+    Public PresetKWHr() As Object = {166, 106}
+    Public PresetAN1_AN2() As Object = {255, 102}
+    Public PresetAN3_AN4() As Object = {255, 103}
 
     ''' <summary>
     ''' Fields below are sized from SurfVersion while the form is built, when it is still 0.
@@ -324,13 +324,13 @@ Partial Public Class SURFMainWindow
     ''' initializers run in textual order, so moving it below them leaves it Nothing when they are
     ''' sized.
     ''' </summary>
-    Public ParamMaxBytes() As Object = {170, DGV_PresetReadyMinutes}
+    Public ParamMaxBytes() As Object = {170, 110}
 
     ''' <summary>
     ''' With SurfVersion 0 this gives 265, which matches TempBuffer(264), a 265-byte buffer.
     ''' </summary>
     Public NormalDataBytes() As Object = {265, 194}
-    Public SetParametersBytes() As Object = {DGV_Preset_AN4, 114}
+    Public SetParametersBytes() As Object = {174, 114}
     ''' <summary>
     ''' Starts True, so no partial frame is assumed before the first reception.
     ''' </summary>
@@ -348,7 +348,7 @@ Partial Public Class SURFMainWindow
     ''' parameter byte, 170 in all.
     ''' </summary>
     Public ParametersToUpdate(ParamMaxBytes(SurfVersion) - 1) As Boolean
-    Public ReadingsToSample(DGV_PresetGUVD - 1) As Boolean
+    Public ReadingsToSample(26) As Boolean
     Public SurfsToConnect(99) As Boolean
     Public SurfsToSample(99) As Boolean
     ''' <summary>
@@ -384,7 +384,7 @@ Partial Public Class SURFMainWindow
     ''' <summary>
     ''' One row per first index and one column per received byte, sized like Rec_Byte.
     ''' </summary>
-    Public Rec_Bytex(DGV_PresetU_PHC - 1, NormalDataBytes(SurfVersion)) As Byte
+    Public Rec_Bytex(100, NormalDataBytes(SurfVersion)) As Byte
     Public RequestTimeOut(99) As Byte
 
     Public ConnectedSurfIndices(99) As Byte
@@ -399,24 +399,24 @@ Partial Public Class SURFMainWindow
     ''' <summary>
     ''' The first dimension has bound 1, so it holds exactly two rows.
     ''' </summary>
-    Public Generator_Status(1, DGV_PresetHiBat - 1) As String
+    Public Generator_Status(1, 44) As String
 
     Public Utility_Status(30) As String
     Public RCLabels(1) As String  ' Names for Remote start inputs 
     Public LCLLabels(1) As String
-    Public ErrorCodeDescription(DGV_PresetGUV - 1) As String
-    Public OutputLabels(DGV_PresetUUF - 1) As String
+    Public ErrorCodeDescription(25) As String
+    Public OutputLabels(13) As String
     Public InputLabels(7) As String
 
     ''' <summary>
-    ''' Sized from the same constant as Rec_Bytex's first dimension, so a name exists for each row
+    ''' Sized like Rec_Bytex's first dimension, so a name exists for each row
     ''' there.
     ''' </summary>
-    Public FName(DGV_PresetU_PHC - 1) As String 'first names of analogic inputs
+    Public FName(100) As String 'first names of analogic inputs
     ''' <summary>
     ''' Sized like ReadingsToSample, so each reading flag has a matching name.
     ''' </summary>
-    Public ReadingNames(DGV_PresetGUVD - 1) As String 'Utility and generator readings names
+    Public ReadingNames(26) As String 'Utility and generator readings names
     Public Letters(50) As String
     Public SURFNames(99) As String
     Public SURFIPs(99) As String

@@ -20,12 +20,12 @@ Partial Public Class SURFMainWindow
             If CStr(DataGridView1.Rows(LV_Index).Cells(2).Value) = "n" Or CStr(DataGridView1.Rows(LV_Index).Cells(2).Value) = "N" Or CStr(DataGridView1.Rows(LV_Index).Cells(2).Value) = "y" Or CStr(DataGridView1.Rows(LV_Index).Cells(2).Value) = "Y" Then
                 DataGridView1.Rows(LV_Index).Cells(2).Value = 0
             End If
-            ' In version 1, one byte holds both AN1 and AN2. The bits kept by DGV_PresetUUFD
+            ' In version 1, one byte holds both AN1 and AN2. The bits kept by &HF
             ' choose the AN1 item. A high nibble of 2 gives AN2 item 1, and anything else gives
             ' item 0. For example, 35 masked with 240 is 32, and 32 / 16 = 2.
             If LV_Index = PresetAN1_AN2(SurfVersion) And SurfVersion = 1 Then
-                If CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN1_AN2(SurfVersion))) And DGV_PresetUUFD) <> DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value Then
-                    DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN1_AN2(SurfVersion))) And DGV_PresetUUFD)
+                If CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN1_AN2(SurfVersion))) And &HF) <> DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value Then
+                    DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN1_AN2(SurfVersion))) And &HF)
                 End If
 
                 If (Preset_Values(CInt(PresetAN1_AN2(SurfVersion))) And 240) / 16 = 2 Then
@@ -34,8 +34,8 @@ Partial Public Class SURFMainWindow
                     DataGridView1.Rows(DGV_Preset_AN2).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN2).Cells(2), DataGridViewComboBoxCell).Items.Item(0)
                 End If
             ElseIf LV_Index = PresetAN3_AN4(SurfVersion) And SurfVersion = 1 Then
-                If CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN3_AN4(SurfVersion))) And DGV_PresetUUFD) <> DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value Then
-                    DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN3_AN4(SurfVersion))) And DGV_PresetUUFD)
+                If CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN3_AN4(SurfVersion))) And &HF) <> DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value Then
+                    DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN3_AN4(SurfVersion))) And &HF)
                 End If
                 If (Preset_Values(CInt(PresetAN3_AN4(SurfVersion))) And 240) / 16 = 2 Then
                     DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN4).Cells(2), DataGridViewComboBoxCell).Items.Item(1)
@@ -173,8 +173,8 @@ Partial Public Class SURFMainWindow
                     ' The string is built day/month/year and parsed as such in any culture. Any
                     ' text that does not parse leaves the picker at the current date and time. The
                     ' year byte counts years after 2000. Mod binds tighter than +, so the hour is
-                    ' AmPm * DGV_PresetUOF + (Hour Mod DGV_PresetUOF).
-                    tempdtp.Value = Date.ParseExact(ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetAmPm(SurfVersion)) * DGV_PresetUOF + ModifiedParameters(PresetHour(SurfVersion)) Mod DGV_PresetUOF).ToString & ":" & ModifiedParameters(PresetMinutes(SurfVersion)).ToString & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
+                    ' AmPm * 12 + (Hour Mod 12).
+                    tempdtp.Value = Date.ParseExact(ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetAmPm(SurfVersion)) * 12 + ModifiedParameters(PresetHour(SurfVersion)) Mod 12).ToString & ":" & ModifiedParameters(PresetMinutes(SurfVersion)).ToString & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     tempdtp.Value = Date.Now
                 End Try
@@ -186,7 +186,7 @@ Partial Public Class SURFMainWindow
             ElseIf LV_Index = PresetReadyHour(SurfVersion) Then
                 ' This branch does not advance LV_Index. The next pass handles PresetReadyMinutes,
                 ' which builds readytime from this same ReadyHour byte.
-                If ModifiedParameters(LV_Index) > DGV_PresetUOF Then
+                If ModifiedParameters(LV_Index) > 12 Then
                     DataGridView1.Rows(DGV_PresetReadyMinutes).Visible = False
                     DataGridView1.Rows(DGV_PresetStandByHour).Visible = False
                     DataGridView1.Rows(DGV_PresetReadyHour).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetReadyHour).Cells(2), DataGridViewComboBoxCell).Items.Item(1)
@@ -199,7 +199,7 @@ Partial Public Class SURFMainWindow
             ElseIf LV_Index = PresetReadyMinutes(SurfVersion) Then
                 Dim tempdtp As New DateTimePicker
                 Try
-                    tempdtp.Value = Date.ParseExact(ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetReadyAmPm(SurfVersion)) * DGV_PresetUOF + ModifiedParameters(PresetReadyHour(SurfVersion)) Mod DGV_PresetUOF).ToString & ":" & ModifiedParameters(PresetReadyMinutes(SurfVersion)).ToString & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
+                    tempdtp.Value = Date.ParseExact(ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetReadyAmPm(SurfVersion)) * 12 + ModifiedParameters(PresetReadyHour(SurfVersion)) Mod 12).ToString & ":" & ModifiedParameters(PresetReadyMinutes(SurfVersion)).ToString & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     tempdtp.Value = Date.Now
                 End Try
@@ -208,7 +208,7 @@ Partial Public Class SURFMainWindow
             ElseIf LV_Index = PresetStandByHour(SurfVersion) Then
                 Dim tempdtp As New DateTimePicker
                 Try
-                    tempdtp.Value = Date.ParseExact(ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetStandByAmPm(SurfVersion)) * DGV_PresetUOF + ModifiedParameters(PresetStandByHour(SurfVersion)) Mod DGV_PresetUOF).ToString & ":" & ModifiedParameters(PresetStandByMinutes(SurfVersion)).ToString & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
+                    tempdtp.Value = Date.ParseExact(ModifiedParameters(PresetDate(SurfVersion)).ToString & "/" & ModifiedParameters(PresetMonth(SurfVersion)).ToString & "/" & (ModifiedParameters(PresetYear(SurfVersion)) + 2000).ToString & " " & (ModifiedParameters(PresetStandByAmPm(SurfVersion)) * 12 + ModifiedParameters(PresetStandByHour(SurfVersion)) Mod 12).ToString & ":" & ModifiedParameters(PresetStandByMinutes(SurfVersion)).ToString & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     tempdtp.Value = Date.Now
                 End Try

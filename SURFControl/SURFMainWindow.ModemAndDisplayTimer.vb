@@ -242,7 +242,7 @@ Partial Public Class SURFMainWindow
             Serial_Port.ReceivedBytesThreshold = 1
             StatusLabel.Text = "Initialization Failed. Sending Initialization Again..."
             Timer2.Enabled = False
-            Timer2.Interval = DGV_PresetO1
+            Timer2.Interval = 50
             Timer2.Enabled = True
 
         ElseIf ModemCommStatus = 4 Then

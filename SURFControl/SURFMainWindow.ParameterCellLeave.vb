@@ -60,7 +60,7 @@ Partial Public Class SURFMainWindow
                     DataGridView1.EditingControl.Text = 0
                 End If
                 If DataGridView1.EditingControl.Text > 26 Then
-                    DataGridView1.EditingControl.Text = DGV_PresetGUV
+                    DataGridView1.EditingControl.Text = 26
                 End If
                 ' Values below 10 switch the setting off (0), so an accepted value is either 0 or
                 ' at least 10.
@@ -244,11 +244,11 @@ Partial Public Class SURFMainWindow
                 ' minus 48, and upper-case letters up to 'Z' map to their code minus 54 ('Z' gives
                 ' 36). Anything unmatched, including the padding space, becomes 10.
                 For i = 0 To 5
-                    If Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= 48 And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= DGV_PresetI1 Then
+                    If Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= 48 And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= 57 Then
                         ModifiedParameters(DataGridView1.CurrentCell.RowIndex + i) = Asc(Microsoft.VisualBasic.Left(temp1, 1)) - 48
-                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= DGV_PresetIDL And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= 90 Then
+                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= 65 And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= 90 Then
                         ModifiedParameters(DataGridView1.CurrentCell.RowIndex + i) = Asc(Microsoft.VisualBasic.Left(temp1, 1)) - 54
-                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= DGV_PresetGateway And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= DGV_PresetReadySaturday Then
+                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= 97 And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= 122 Then
                         ModifiedParameters(DataGridView1.CurrentCell.RowIndex + i) = Asc(Microsoft.VisualBasic.Left(temp1, 1)) - 86
                     Else
                         ModifiedParameters(DataGridView1.CurrentCell.RowIndex + i) = 10
@@ -275,22 +275,22 @@ Partial Public Class SURFMainWindow
                 ' Digits and letters use the same mapping as the site ID, plus a few
                 ' single-character codes.
                 For i = 0 To len1 - 1
-                    If Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= 48 And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= DGV_PresetI1 Then
+                    If Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= 48 And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= 57 Then
                         ModifiedParameters(PresetServerName(SurfVersion) + i) = Asc(Microsoft.VisualBasic.Left(temp1, 1)) - 48
-                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= DGV_PresetIDL And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= 90 Then
+                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= 65 And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= 90 Then
                         ModifiedParameters(PresetServerName(SurfVersion) + i) = Asc(Microsoft.VisualBasic.Left(temp1, 1)) - 54
-                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= DGV_PresetGateway And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= DGV_PresetReadySaturday Then
+                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) >= 97 And Asc(Microsoft.VisualBasic.Left(temp1, 1)) <= 122 Then
                         ModifiedParameters(PresetServerName(SurfVersion) + i) = Asc(Microsoft.VisualBasic.Left(temp1, 1)) - 86
-                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) = DGV_PresetHiBat Then
+                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) = 45 Then
                         ModifiedParameters(PresetServerName(SurfVersion) + i) = 39
-                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) = DGV_PresetLoBat Then
+                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) = 47 Then
                         ModifiedParameters(PresetServerName(SurfVersion) + i) = 41
                     ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) = 95 Then
-                        ModifiedParameters(PresetServerName(SurfVersion) + i) = DGV_PresetI1
+                        ModifiedParameters(PresetServerName(SurfVersion) + i) = 57
                     ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) = 92 Then
-                        ModifiedParameters(PresetServerName(SurfVersion) + i) = DGV_PresetI2
-                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) = DGV_PresetHiBatD Then
-                        ModifiedParameters(PresetServerName(SurfVersion) + i) = DGV_PresetI3
+                        ModifiedParameters(PresetServerName(SurfVersion) + i) = 58
+                    ElseIf Asc(Microsoft.VisualBasic.Left(temp1, 1)) = 46 Then
+                        ModifiedParameters(PresetServerName(SurfVersion) + i) = 59
                     End If
                     ' Drop the character just encoded.
                     temp1 = Microsoft.VisualBasic.Right(temp1, len1 - i - 1)

@@ -124,8 +124,7 @@ Partial Public Class SURFMainWindow
 
                 ByteToSend(1) = 4
                 ByteToSend(2) = 211
-                ' This writes DGV_PresetGOV, which is 24.
-                ByteToSend(3) = DGV_PresetGOV
+                ByteToSend(3) = 24
             ' Raised last so the flag is never set while the frame is only partly written.
             RequestToSend = True
 

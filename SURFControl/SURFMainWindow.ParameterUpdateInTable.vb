@@ -29,11 +29,11 @@ Partial Public Class SURFMainWindow
                 DataGridView1.Rows(i).Cells(2).Value = 0
             End If
             If i = PresetAN1_AN2(SurfVersion) And SurfVersion = 1 Then
-                ' The low bits of the shared AN1/AN2 byte, masked with DGV_PresetUUFD, index AN1's
+                ' The low bits of the shared AN1/AN2 byte, masked with &HF, index AN1's
                 ' combo items. Only SurfVersion 1 stores the two inputs packed this way.
-                If CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN1_AN2(SurfVersion)) And DGV_PresetUUFD) <> DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value Then
+                If CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN1_AN2(SurfVersion)) And &HF) <> DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value Then
 
-                    DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN1_AN2(SurfVersion)) And DGV_PresetUUFD)
+                    DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN1_AN2(SurfVersion)) And &HF)
 
                 End If
 
@@ -47,9 +47,9 @@ Partial Public Class SURFMainWindow
                 End If
             ElseIf i = PresetAN3_AN4(SurfVersion) And SurfVersion = 1 Then
 
-                If CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN3_AN4(SurfVersion)) And DGV_PresetUUFD) <> DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value Then
+                If CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN3_AN4(SurfVersion)) And &HF) <> DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value Then
 
-                    DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN3_AN4(SurfVersion)) And DGV_PresetUUFD)
+                    DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN3_AN4(SurfVersion)) And &HF)
 
                 End If
 
@@ -243,9 +243,9 @@ Partial Public Class SURFMainWindow
                 Try
                     ' The text is built day/month/year and parsed as such in any culture. The
                     ' year is stored as an offset from 2000, so 24 becomes 2024. The hour is AmPm
-                    ' * DGV_PresetUOF plus hour Mod DGV_PresetUOF. Any text that does not parse
+                    ' * 12 plus hour Mod 12. Any text that does not parse
                     ' falls back to the current time.
-                    Datepicker.Value = Date.ParseExact(Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetAmPm(SurfVersion)) * DGV_PresetUOF) + (Preset_Values(PresetHour(SurfVersion)) Mod DGV_PresetUOF)).ToString() & ":" & Preset_Values(PresetMinutes(SurfVersion)).ToString() & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
+                    Datepicker.Value = Date.ParseExact(Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetAmPm(SurfVersion)) * 12) + (Preset_Values(PresetHour(SurfVersion)) Mod 12)).ToString() & ":" & Preset_Values(PresetMinutes(SurfVersion)).ToString() & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     Datepicker.Value = System.DateTime.Now
                 End Try
@@ -257,7 +257,7 @@ Partial Public Class SURFMainWindow
                 'End Start Date
             ElseIf i = PresetReadyHour(SurfVersion) Then
                 'Start Ready Hour
-                If Preset_Values(i) > DGV_PresetUOF Then
+                If Preset_Values(i) > 12 Then
                     DataGridView1.Rows(DGV_PresetReadyMinutes).Visible = False
                     DataGridView1.Rows(DGV_PresetStandByHour).Visible = False
                     DataGridView1.Rows(DGV_PresetReadyHour).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetReadyHour).Cells(2), DataGridViewComboBoxCell).Items(1)
@@ -274,7 +274,7 @@ Partial Public Class SURFMainWindow
                 Try
                     ' The ready time uses the same stored date as the start date, and falls back
                     ' to the current time if the text does not parse.
-                    ReadyDisplayTimePicker.Value = Date.ParseExact(Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetReadyAmPm(SurfVersion)) * DGV_PresetUOF) + (Preset_Values(PresetReadyHour(SurfVersion)) Mod DGV_PresetUOF)).ToString() & ":" & Preset_Values(PresetReadyMinutes(SurfVersion)).ToString() & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
+                    ReadyDisplayTimePicker.Value = Date.ParseExact(Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetReadyAmPm(SurfVersion)) * 12) + (Preset_Values(PresetReadyHour(SurfVersion)) Mod 12)).ToString() & ":" & Preset_Values(PresetReadyMinutes(SurfVersion)).ToString() & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     ReadyDisplayTimePicker.Value = System.DateTime.Now
                 End Try
@@ -285,7 +285,7 @@ Partial Public Class SURFMainWindow
                 'Start Standby hrs and StandbyMinutes
                 Dim StandByDisplayTimePicker As New DateTimePicker
                 Try
-                    StandByDisplayTimePicker.Value = Date.ParseExact(Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetStandByAmPm(SurfVersion)) * DGV_PresetUOF) + (Preset_Values(PresetStandByHour(SurfVersion)) Mod DGV_PresetUOF)).ToString() & ":" & Preset_Values(PresetStandByMinutes(SurfVersion)).ToString() & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
+                    StandByDisplayTimePicker.Value = Date.ParseExact(Preset_Values(PresetDate(SurfVersion)).ToString() & "/" & Preset_Values(PresetMonth(SurfVersion)).ToString() & "/" & (Preset_Values(PresetYear(SurfVersion)) + 2000).ToString() & " " & ((Preset_Values(PresetStandByAmPm(SurfVersion)) * 12) + (Preset_Values(PresetStandByHour(SurfVersion)) Mod 12)).ToString() & ":" & Preset_Values(PresetStandByMinutes(SurfVersion)).ToString() & ":00", "d/M/yyyy H:m:ss", Globalization.CultureInfo.InvariantCulture)
                 Catch ex As Exception
                     StandByDisplayTimePicker.Value = System.DateTime.Now
                 End Try

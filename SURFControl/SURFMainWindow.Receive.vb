@@ -275,12 +275,12 @@ Partial Public Class SURFMainWindow
                         End If
 
                     ElseIf Message(0) = 35 Then 'Reset fault
-                        If Message(GenStatusIndex(SurfVersion)) = 1 And Message(ErrorcodeIndex(SurfVersion)) <> DGV_PresetUOVD Then
+                        If Message(GenStatusIndex(SurfVersion)) = 1 And Message(ErrorcodeIndex(SurfVersion)) <> 17 Then
                             UpdatingFailed = True
                             Exit Sub
                         End If
 
-                    ElseIf Message(0) = DGV_PresetLOA Or Message(0) = DGV_PresetOPS Or Message(0) = DGV_PresetLOP Then
+                    ElseIf Message(0) = 38 Or Message(0) = 36 Or Message(0) = 37 Then
                         If Message(ModeIndex(SurfVersion)) <> Message(0) - 35 + 1 Then
                             UpdatingFailed = True
                             Exit Sub
@@ -315,7 +315,7 @@ Partial Public Class SURFMainWindow
                             Serial_Port.ReceivedBytesThreshold = 1
                             ExpectedMessageLength = 1
                             Timer2.Enabled = False
-                            Timer2.Interval = DGV_PresetO1
+                            Timer2.Interval = 50
                             Timer2.Enabled = True
 
                         Else
@@ -496,7 +496,7 @@ Partial Public Class SURFMainWindow
                     ModemCommStatus = 1
                     GSMInitStringIndex = CByte((GSMInitStringIndex + 1) Mod 3)
                     Timer2.Enabled = False
-                    Timer2.Interval = DGV_PresetO1
+                    Timer2.Interval = 50
                     Timer2.Enabled = True
 
                 ElseIf ModemCommStatus = 9 Then

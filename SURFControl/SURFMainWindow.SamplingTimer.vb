@@ -53,7 +53,7 @@ Partial Public Class SURFMainWindow
                     End If
                 Next i
 
-                If ReadingsToSample(DGV_PresetCrF) Then 'Full Power
+                If ReadingsToSample(11) Then 'Full Power
                     temporary = CInt(Rec_Byte(PKwIndex(SurfVersion))) + CInt(Rec_Byte(PKwIndex(SurfVersion) + 1)) * CDbl(256)
                     ' The two bytes are read as a signed 16-bit value. For example, 65336 becomes
                     ' -200 and 65535 becomes -1.
@@ -63,7 +63,7 @@ Partial Public Class SURFMainWindow
                     tempString = tempString & CStr(temporary) & Chr(9)
                 End If
 
-                If ReadingsToSample(DGV_PresetUOF) Then  'Alternator [batt] Voltage 
+                If ReadingsToSample(12) Then  'Alternator [batt] Voltage 
                     ' The low byte is below 256, so Or gives the same result as adding. Raw 125
                     ' logs as 12.5.
                     temporary = (CInt(Rec_Byte(DCVoltIndex(SurfVersion) + 1)) * 256 _
@@ -84,7 +84,7 @@ Partial Public Class SURFMainWindow
                     End If
                 End If
 
-                If ReadingsToSample(DGV_PresetUUF) Then 'Liters
+                If ReadingsToSample(14) Then 'Liters
                     ' The value is 32 bits: a high word times 65536 plus a low word. When every
                     ' bit is set (4294967295), or the ECU byte is zero, the column is logged as
                     ' six dashes.
@@ -97,7 +97,7 @@ Partial Public Class SURFMainWindow
                     End If
                 End If
 
-                If ReadingsToSample(DGV_PresetUUFD) Then 'Oil Pressure
+                If ReadingsToSample(15) Then 'Oil Pressure
                     temporary = CInt(Rec_Byte(OilPressureIndex(SurfVersion)))
                     tempString = tempString & CStr(temporary) & Chr(9)
                 End If
@@ -120,7 +120,7 @@ Partial Public Class SURFMainWindow
                     End If
                 End If
 
-                If ReadingsToSample(DGV_PresetUOVD) Then   'LitersPerHour
+                If ReadingsToSample(17) Then   'LitersPerHour
                     temporary = (CInt(Rec_Byte(LiterPerHrIndex(SurfVersion))) + CInt(Rec_Byte(LiterPerHrIndex(SurfVersion) + 1)) * CDbl(256)) / 10
                     ' 6553.5 is the all-ones value 65535 after the divide by 10.
                     If CInt(Rec_Byte(ECUIndex(SurfVersion))) And (temporary <> 6553.5) Then
@@ -130,7 +130,7 @@ Partial Public Class SURFMainWindow
                     End If
                 End If
 
-                If ReadingsToSample(DGV_PresetUUV) Then 'Engine Temperature
+                If ReadingsToSample(18) Then 'Engine Temperature
                     ' With a nonzero ECU byte the raw byte is offset by 40, so raw 130 logs as 90.
                     ' Otherwise the byte is logged as is.
                     If CInt(Rec_Byte(ECUIndex(SurfVersion))) Then
@@ -141,14 +141,14 @@ Partial Public Class SURFMainWindow
                     tempString = tempString & CStr(temporary) & Chr(9)
                 End If
 
-                If ReadingsToSample(DGV_PresetUUVD) Then 'OilHour
+                If ReadingsToSample(19) Then 'OilHour
                     temporary = CInt(Rec_Byte(OilHrIndex(SurfVersion) + 1)) * 256 + CInt(Rec_Byte(OilHrIndex(SurfVersion)))
                     tempString = tempString & CStr(temporary) & Chr(9)
                 End If
 
                 ' Utility voltages and utility frequency are logged only for device types 0 and 2.
                 If (DeviceType = 0) Or (DeviceType = 2) Then
-                    For i As Integer = DGV_PresetGOF To DGV_PresetGOVD
+                    For i As Integer = 20 To 25
                         If ReadingsToSample(i) Then
                             ' i runs from 20 to 25, so 2 * i - 40 gives offsets 0, 2, ..., 10.
                             ' That is six 16-bit words starting at U_V_RN(SurfVersion).
@@ -157,7 +157,7 @@ Partial Public Class SURFMainWindow
                         End If
                     Next i
 
-                    If ReadingsToSample(DGV_PresetGUV) Then
+                    If ReadingsToSample(26) Then
                         temporary = (CInt(Rec_Byte(U_Freq_Index(SurfVersion) + 1)) * 256 + CInt(Rec_Byte(U_Freq_Index(SurfVersion)))) / 10
                         tempString = tempString & CStr(temporary) & Chr(9)
                     End If
@@ -208,7 +208,7 @@ Partial Public Class SURFMainWindow
                         End If
                     Next j
 
-                    If ReadingsToSample(DGV_PresetCrF) Then 'Full Power
+                    If ReadingsToSample(11) Then 'Full Power
                         temporary = CInt(Rec_Bytex(i, PKwIndex(SurfVersion))) + CInt(Rec_Bytex(i, PKwIndex(SurfVersion) + 1)) * CDbl(256)
                         If temporary >= 32768 Then
                             temporary = -(CDbl(65536) - (temporary))
@@ -216,7 +216,7 @@ Partial Public Class SURFMainWindow
                         tempString = tempString & CStr(temporary) & Chr(9)
                     End If
 
-                    If ReadingsToSample(DGV_PresetUOF) Then  'Alternator [batt] Voltage 
+                    If ReadingsToSample(12) Then  'Alternator [batt] Voltage 
                         temporary = (CInt(Rec_Bytex(i, DCVoltIndex(SurfVersion) + 1)) * 256 _
                             Or CInt(Rec_Bytex(i, DCVoltIndex(SurfVersion))) _
                             ) / 10
@@ -232,7 +232,7 @@ Partial Public Class SURFMainWindow
                         End If
                     End If
 
-                    If ReadingsToSample(DGV_PresetUUF) Then 'Liters
+                    If ReadingsToSample(14) Then 'Liters
                         temporary = (CInt(Rec_Bytex(i, LitersHiIndex(SurfVersion))) + CInt(Rec_Bytex(i, LitersHiIndex(SurfVersion) + 1)) * CDbl(256)) * CDbl(65536) _
                         + CInt(Rec_Bytex(i, LitersLoIndex(SurfVersion))) + CInt(Rec_Bytex(i, LitersLoIndex(SurfVersion) + 1)) * CDbl(256)
                         If CInt(Rec_Bytex(i, ECUIndex(SurfVersion))) And (temporary <> 4294967295) Then
@@ -242,7 +242,7 @@ Partial Public Class SURFMainWindow
                         End If
                     End If
 
-                    If ReadingsToSample(DGV_PresetUUFD) Then 'Oil Pressure
+                    If ReadingsToSample(15) Then 'Oil Pressure
                         temporary = CInt(Rec_Bytex(i, OilPressureIndex(SurfVersion)))
                         tempString = tempString & CStr(temporary) & Chr(9)
                     End If
@@ -262,7 +262,7 @@ Partial Public Class SURFMainWindow
                         End If
                     End If
 
-                    If ReadingsToSample(DGV_PresetUOVD) Then   'LitersPerHour
+                    If ReadingsToSample(17) Then   'LitersPerHour
                         temporary = (CInt(Rec_Bytex(i, LiterPerHrIndex(SurfVersion))) + CInt(Rec_Bytex(i, LiterPerHrIndex(SurfVersion) + 1)) * CDbl(256)) / 10
                         If CInt(Rec_Bytex(i, ECUIndex(SurfVersion))) And (temporary <> 6553.5) Then
                             tempString = tempString & CStr(temporary) & Chr(9)
@@ -271,7 +271,7 @@ Partial Public Class SURFMainWindow
                         End If
                     End If
 
-                    If ReadingsToSample(DGV_PresetUUV) Then 'Engine Temperature
+                    If ReadingsToSample(18) Then 'Engine Temperature
                         If CInt(Rec_Bytex(i, ECUIndex(SurfVersion))) Then
                             temporary = CInt(Rec_Bytex(i, EngineTempIndex(SurfVersion))) - 40
                         Else
@@ -280,7 +280,7 @@ Partial Public Class SURFMainWindow
                         tempString = tempString & CStr(temporary) & Chr(9)
                     End If
 
-                    If ReadingsToSample(DGV_PresetUUVD) Then 'OilHour
+                    If ReadingsToSample(19) Then 'OilHour
                         temporary = CInt(Rec_Bytex(i, OilHrIndex(SurfVersion) + 1)) * 256 + CInt(Rec_Bytex(i, OilHrIndex(SurfVersion)))
                         tempString = tempString & CStr(temporary) & Chr(9)
                     End If
@@ -288,14 +288,14 @@ Partial Public Class SURFMainWindow
                     ' Here the device type comes from each controller's own SurfTypeIndex byte
                     ' rather than from DeviceType.
                     If (CInt(Rec_Bytex(i, SurfTypeIndex(SurfVersion))) = 0) Or (CInt(Rec_Bytex(i, SurfTypeIndex(SurfVersion))) = 2) Then
-                        For j As Integer = DGV_PresetGOF To DGV_PresetGOVD
+                        For j As Integer = 20 To 25
                             If ReadingsToSample(j) Then
                                 temporary = CInt(Rec_Bytex(i, U_V_RN(SurfVersion) + 2 * j - 39)) * 256 + CInt(Rec_Bytex(i, U_V_RN(SurfVersion) + 2 * j - 40))
                                 tempString = tempString & CStr(temporary) & Chr(9)
                             End If
                         Next j
 
-                        If ReadingsToSample(DGV_PresetGUV) Then
+                        If ReadingsToSample(26) Then
                             temporary = (CInt(Rec_Bytex(i, U_Freq_Index(SurfVersion) + 1)) * 256 + CInt(Rec_Bytex(i, U_Freq_Index(SurfVersion)))) / 10
                             tempString = tempString & CStr(temporary) & Chr(9)
                         End If

@@ -239,10 +239,10 @@ Partial Public Class SURFMainWindow
                 Else
                     If ByteToSend_(0) <> &H21 Then 'no reply was expected from the ECU 
                         RequestTimeOut(ActiveUDPPort) = RequestTimeOut(ActiveUDPPort) + 1
-                        ' Modem links (types 2 and 3) allow DGV_PresetGOF (20) unanswered ticks,
+                        ' Modem links (types 2 and 3) allow 20 unanswered ticks,
                         ' the others 10. The counter is compared for an exact value, so it must be
                         ' reset to 0 whenever a wait starts.
-                        If (((ConnectionType = 2) Or (ConnectionType = 3)) And (RequestTimeOut(ActiveUDPPort) = DGV_PresetGOF)) Or (Not ((ConnectionType = 2) Or (ConnectionType = 3)) And (RequestTimeOut(ActiveUDPPort) = 10)) Then '2 second then time out (GSM Modem)
+                        If (((ConnectionType = 2) Or (ConnectionType = 3)) And (RequestTimeOut(ActiveUDPPort) = 20)) Or (Not ((ConnectionType = 2) Or (ConnectionType = 3)) And (RequestTimeOut(ActiveUDPPort) = 10)) Then '2 second then time out (GSM Modem)
                             RequestTimeOut(ActiveUDPPort) = 0
                             WaitingForReply(ActiveUDPPort) = False
                             frameComplete = True

@@ -60,10 +60,10 @@ Partial Public Class SURFMainWindow
                     lblUStatus.Visible = True
                     btnMainsOnly.Text = "Mains Only"
                     grpUtility.Visible = True
-                    Location.X = DGV_RstOilh
+                    Location.X = 181
                     Location.Y = 218
                     grpEngine.Location = Location
-                    Location.X = DGV_RstOilh
+                    Location.X = 181
                     Location.Y = 3
                     grpGLoad.Location = Location
                     Location.X = 672
@@ -499,7 +499,7 @@ Partial Public Class SURFMainWindow
                 ' bit 2, index 1 (O2) bit 3, index 2 (O3) bit 1, index 3 (O4) bit 0 and index 5
                 ' (O6) bit 7. Index 6 means "no output", and every use is guarded by a <> 6 test
                 ' first, because the array only has indexes 0 to 5.
-                TempByteArray = New Byte() {4, 8, 2, 1, DGV_PresetAPP, 128}
+                TempByteArray = New Byte() {4, 8, 2, 1, 64, 128}
 
                 ' An error code of 2 or more takes precedence over every status-specific text and
                 ' always stops the warming indication.
@@ -516,12 +516,12 @@ Partial Public Class SURFMainWindow
                         ' initialised with on the first pass.
                         If CutOffOutputIndex <> 6 Then                                  'Check if we use a Cut_Off output
                             If ((Rec_Byte(OutputsIndex(SurfVersion)) And TempByteArray(CutOffOutputIndex)) = TempByteArray(CutOffOutputIndex)) Then
-                                lblGStatus.Text = Generator_Status(SurfVersion, DGV_PresetCrF)
+                                lblGStatus.Text = Generator_Status(SurfVersion, 11)
                             Else
-                                lblGStatus.Text = Generator_Status(SurfVersion, DGV_PresetUOF)
+                                lblGStatus.Text = Generator_Status(SurfVersion, 12)
                             End If
                         Else
-                            lblGStatus.Text = Generator_Status(SurfVersion, DGV_PresetUOF)
+                            lblGStatus.Text = Generator_Status(SurfVersion, 12)
                         End If
                     Else
                         ' True when remote start is inactive. That is bit 0 clear with a
@@ -539,9 +539,9 @@ Partial Public Class SURFMainWindow
                     If Rec_Byte(GeneratorAnomaly(SurfVersion)) = 0 Then
                         lblGStatus.Text = Generator_Status(SurfVersion, Rec_Byte(GenStatusIndex(SurfVersion)))
                     ElseIf Rec_Byte(GeneratorAnomaly(SurfVersion)) = 1 Then
-                        lblGStatus.Text = Generator_Status(SurfVersion, DGV_PresetUUF)
+                        lblGStatus.Text = Generator_Status(SurfVersion, 14)
                     ElseIf Rec_Byte(GeneratorAnomaly(SurfVersion)) = 2 Then
-                        lblGStatus.Text = Generator_Status(SurfVersion, DGV_PresetUUFD)
+                        lblGStatus.Text = Generator_Status(SurfVersion, 15)
                     ElseIf Rec_Byte(GeneratorAnomaly(SurfVersion)) = 3 Then
                         lblGStatus.Text = Generator_Status(SurfVersion, 16)
                     End If
@@ -555,7 +555,7 @@ Partial Public Class SURFMainWindow
                             ' starting to take the load once warming has finished.
                             If ((Rec_Byte(OutputsIndex(SurfVersion)) And (TempByteArray(ContUOutputIndex) Or TempByteArray(ContUOutputIndex))) = 0) Then        'And the mains are set to be starting to take on the load by setting    UOVD
                                 WarmingInProgress = False
-                                lblGStatus.Text = Generator_Status(SurfVersion, DGV_PresetUOVD)
+                                lblGStatus.Text = Generator_Status(SurfVersion, 17)
                             Else
                                 lblGStatus.Text = Generator_Status(SurfVersion, Rec_Byte(GenStatusIndex(SurfVersion)))
                             End If
@@ -766,7 +766,7 @@ Partial Public Class SURFMainWindow
                         ' first, each word little-endian, e.g. bytes 15, 14, 17, 16.
                         For i = 0 To NbreOfFaults - 1
                             faultinfo(0) = CStr(i + 1)
-                            faultinfo(1) = FaultData(60 * i + 48).ToString & "/" & FaultData(60 * i + DGV_PresetO1).ToString & "/" & (FaultData(60 * i + 52) + 2000).ToString & " " & (FaultData(60 * i + DGV_PresetI2) * 12 + (FaultData(60 * i + 54) Mod 12)).ToString & ":" & FaultData(60 * i + DGV_PresetRC).ToString("##,00")
+                            faultinfo(1) = FaultData(60 * i + 48).ToString & "/" & FaultData(60 * i + 50).ToString & "/" & (FaultData(60 * i + 52) + 2000).ToString & " " & (FaultData(60 * i + 58) * 12 + (FaultData(60 * i + 54) Mod 12)).ToString & ":" & FaultData(60 * i + 56).ToString("##,00")
                             faultinfo(2) = ErrorCodeDescription(FaultData(60 * i + 1) * 256 + FaultData(60 * i))
                             faultinfo(3) = CStr(Math.Round((FaultData(60 * i + 15) * 256 ^ 3 + FaultData(60 * i + 14) * 256 ^ 2 + FaultData(60 * i + 17) * 256 + FaultData(60 * i + 16)) / 10, 1))
                             faultinfo(4) = CStr(Math.Round((FaultData(60 * i + 19) * 256 ^ 3 + FaultData(60 * i + 18) * 256 ^ 2 + FaultData(60 * i + 21) * 256 + FaultData(60 * i + 20)) / 10, 1))
@@ -779,7 +779,7 @@ Partial Public Class SURFMainWindow
                             faultinfo(11) = CStr(FaultData(60 * i + 13) * 256 + FaultData(60 * i + 12))
                             faultinfo(12) = CStr(Math.Round((FaultData(60 * i + 27) * 256 + FaultData(60 * i + 26)) / 10, 1))
                             faultinfo(13) = CStr(FaultData(60 * i + 29) * 256 + FaultData(60 * i + 28))
-                            shortint = CShort(FaultData(60 * i + DGV_PresetLoBat) * 256 + FaultData(60 * i + DGV_PresetHiBatD))
+                            shortint = CShort(FaultData(60 * i + 47) * 256 + FaultData(60 * i + 46))
                             ' A nonzero flag word selects the engine-link record format:
                             ' temperature offset by 40 and a 32-bit hour meter.
                             If shortint = 0 Then
@@ -787,25 +787,25 @@ Partial Public Class SURFMainWindow
                             Else
                                 faultinfo(14) = CStr(FaultData(60 * i + 31) * 256 + FaultData(60 * i + 30) - 40)
                             End If
-                            faultinfo(15) = CStr(Math.Round((FaultData(60 * i + DGV_PresetHiBat) * 256 + FaultData(60 * i + DGV_PresetDSD)) / 10, 1))
+                            faultinfo(15) = CStr(Math.Round((FaultData(60 * i + 45) * 256 + FaultData(60 * i + 44)) / 10, 1))
                             ' The kW field is signed 16-bit, converted as in the live display.
                             If (FaultData(60 * i + 33) * 256 + FaultData(60 * i + 32)) >= 32768 Then
                                 faultinfo(16) = CStr(-(65536 - (FaultData(60 * i + 33) * 256 + FaultData(60 * i + 32))))
                             Else
                                 faultinfo(16) = CStr(FaultData(60 * i + 33) * 256 + FaultData(60 * i + 32))
                             End If
-                            faultinfo(17) = CStr(FaultData(60 * i + 41) * 256 ^ 3 + FaultData(60 * i + 40) * 256 ^ 2 + FaultData(60 * i + DGV_PresetDCD) * 256 + FaultData(60 * i + DGV_PresetCHT))
+                            faultinfo(17) = CStr(FaultData(60 * i + 41) * 256 ^ 3 + FaultData(60 * i + 40) * 256 ^ 2 + FaultData(60 * i + 43) * 256 + FaultData(60 * i + 42))
                             If shortint = 0 Then
                                 ' Hour meter without the engine link: the value after the colon is
                                 ' the seconds counter \ 640, as on the live display.
-                                faultinfo(18) = CStr(FaultData(60 * i + 35) * 256 + FaultData(60 * i + 34)) & ":" & CStr((FaultData(60 * i + 39) * 256 + FaultData(60 * i + DGV_PresetLOA)) \ 640)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Ten thousands of hrs
+                                faultinfo(18) = CStr(FaultData(60 * i + 35) * 256 + FaultData(60 * i + 34)) & ":" & CStr((FaultData(60 * i + 39) * 256 + FaultData(60 * i + 38)) \ 640)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Ten thousands of hrs
                             Else
-                                temporary = (FaultData(60 * i + DGV_PresetLOP) * 256 + FaultData(60 * i + DGV_PresetOPS)) * 65536.0 + (FaultData(60 * i + 35) * 256 + FaultData(60 * i + 34))
+                                temporary = (FaultData(60 * i + 37) * 256 + FaultData(60 * i + 36)) * 65536.0 + (FaultData(60 * i + 35) * 256 + FaultData(60 * i + 34))
                                 ' All 32 bits set means no hour reading, and dashes are shown.
                                 If (temporary = 4294967295) Then
                                     faultinfo(18) = "------"
                                 Else
-                                    faultinfo(18) = CStr(temporary) & ":" & CStr((FaultData(60 * i + 39) * 256 + FaultData(60 * i + DGV_PresetLOA)) \ 10)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Tens of hrs
+                                    faultinfo(18) = CStr(temporary) & ":" & CStr((FaultData(60 * i + 39) * 256 + FaultData(60 * i + 38)) \ 10)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Tens of hrs
                                 End If
                             End If
                             FaultLog.DataGridView1.Rows.Insert(CInt(i), faultinfo)
@@ -816,38 +816,38 @@ Partial Public Class SURFMainWindow
                         ' the date column is hidden below.
                         For i = 0 To NbreOfFaults - 1
                             faultinfo(0) = CStr(i + 1)
-                            faultinfo(2) = ErrorCodeDescription(FaultData(DGV_PresetDSD * i))
-                            faultinfo(3) = CStr(Math.Round((FaultData(DGV_PresetDSD * i + 13) * 256 ^ 3 + FaultData(DGV_PresetDSD * i + 14) * 256 ^ 2 + FaultData(DGV_PresetDSD * i + 15) * 256 + FaultData(DGV_PresetDSD * i + 16)) / 10, 1))
-                            faultinfo(4) = CStr(Math.Round((FaultData(DGV_PresetDSD * i + 17) * 256 ^ 3 + FaultData(DGV_PresetDSD * i + 18) * 256 ^ 2 + FaultData(DGV_PresetDSD * i + 19) * 256 + FaultData(DGV_PresetDSD * i + 20)) / 10, 1))
-                            faultinfo(5) = CStr(Math.Round((FaultData(DGV_PresetDSD * i + 21) * 256 ^ 3 + FaultData(DGV_PresetDSD * i + 22) * 256 ^ 2 + FaultData(DGV_PresetDSD * i + 23) * 256 + FaultData(DGV_PresetDSD * i + 24)) / 10, 1))
-                            faultinfo(6) = CStr(FaultData(DGV_PresetDSD * i + 1) * 256 + FaultData(DGV_PresetDSD * i + 2))
-                            faultinfo(7) = CStr(FaultData(DGV_PresetDSD * i + 3) * 256 + FaultData(DGV_PresetDSD * i + 4))
-                            faultinfo(8) = CStr(FaultData(DGV_PresetDSD * i + 5) * 256 + FaultData(DGV_PresetDSD * i + 6))
-                            faultinfo(9) = CStr(FaultData(DGV_PresetDSD * i + 7) * 256 + FaultData(DGV_PresetDSD * i + 8))
-                            faultinfo(10) = CStr(FaultData(DGV_PresetDSD * i + 9) * 256 + FaultData(DGV_PresetDSD * i + 10))
-                            faultinfo(11) = CStr(FaultData(DGV_PresetDSD * i + 11) * 256 + FaultData(DGV_PresetDSD * i + 12))
-                            faultinfo(12) = CStr(Math.Round((FaultData(DGV_PresetDSD * i + 25) * 256 + FaultData(DGV_PresetDSD * i + 26)) / 10, 1))
-                            faultinfo(13) = CStr(FaultData(DGV_PresetDSD * i + 27))
-                            If FaultData(DGV_PresetDSD * i + DGV_PresetDCD) = 0 Then
-                                faultinfo(14) = CStr(FaultData(DGV_PresetDSD * i + 28))
+                            faultinfo(2) = ErrorCodeDescription(FaultData(44 * i))
+                            faultinfo(3) = CStr(Math.Round((FaultData(44 * i + 13) * 256 ^ 3 + FaultData(44 * i + 14) * 256 ^ 2 + FaultData(44 * i + 15) * 256 + FaultData(44 * i + 16)) / 10, 1))
+                            faultinfo(4) = CStr(Math.Round((FaultData(44 * i + 17) * 256 ^ 3 + FaultData(44 * i + 18) * 256 ^ 2 + FaultData(44 * i + 19) * 256 + FaultData(44 * i + 20)) / 10, 1))
+                            faultinfo(5) = CStr(Math.Round((FaultData(44 * i + 21) * 256 ^ 3 + FaultData(44 * i + 22) * 256 ^ 2 + FaultData(44 * i + 23) * 256 + FaultData(44 * i + 24)) / 10, 1))
+                            faultinfo(6) = CStr(FaultData(44 * i + 1) * 256 + FaultData(44 * i + 2))
+                            faultinfo(7) = CStr(FaultData(44 * i + 3) * 256 + FaultData(44 * i + 4))
+                            faultinfo(8) = CStr(FaultData(44 * i + 5) * 256 + FaultData(44 * i + 6))
+                            faultinfo(9) = CStr(FaultData(44 * i + 7) * 256 + FaultData(44 * i + 8))
+                            faultinfo(10) = CStr(FaultData(44 * i + 9) * 256 + FaultData(44 * i + 10))
+                            faultinfo(11) = CStr(FaultData(44 * i + 11) * 256 + FaultData(44 * i + 12))
+                            faultinfo(12) = CStr(Math.Round((FaultData(44 * i + 25) * 256 + FaultData(44 * i + 26)) / 10, 1))
+                            faultinfo(13) = CStr(FaultData(44 * i + 27))
+                            If FaultData(44 * i + 43) = 0 Then
+                                faultinfo(14) = CStr(FaultData(44 * i + 28))
                             Else
-                                faultinfo(14) = CStr(FaultData(DGV_PresetDSD * i + 28) - 40)
+                                faultinfo(14) = CStr(FaultData(44 * i + 28) - 40)
                             End If
-                            faultinfo(15) = CStr(Math.Round((FaultData(DGV_PresetDSD * i + 41) * 256 + FaultData(DGV_PresetDSD * i + DGV_PresetCHT)) / 10, 1))
-                            If (FaultData(DGV_PresetDSD * i + 29) * 256 + FaultData(DGV_PresetDSD * i + 30)) >= 32768 Then
-                                faultinfo(16) = CStr(-(65536 - (FaultData(DGV_PresetDSD * i + 29) * 256 + FaultData(DGV_PresetDSD * i + 30))))
+                            faultinfo(15) = CStr(Math.Round((FaultData(44 * i + 41) * 256 + FaultData(44 * i + 42)) / 10, 1))
+                            If (FaultData(44 * i + 29) * 256 + FaultData(44 * i + 30)) >= 32768 Then
+                                faultinfo(16) = CStr(-(65536 - (FaultData(44 * i + 29) * 256 + FaultData(44 * i + 30))))
                             Else
-                                faultinfo(16) = CStr(FaultData(DGV_PresetDSD * i + 29) * 256 + FaultData(DGV_PresetDSD * i + 30))
+                                faultinfo(16) = CStr(FaultData(44 * i + 29) * 256 + FaultData(44 * i + 30))
                             End If
-                            faultinfo(17) = CStr(FaultData(DGV_PresetDSD * i + DGV_PresetLOP) * 256 ^ 3 + FaultData(DGV_PresetDSD * i + DGV_PresetLOA) * 256 ^ 2 + FaultData(DGV_PresetDSD * i + 39) * 256 + FaultData(DGV_PresetDSD * i + 40))
-                            If FaultData(DGV_PresetDSD * i + DGV_PresetDCD) = 0 Then
-                                faultinfo(18) = CStr(FaultData(DGV_PresetDSD * i + 31) * 256 + FaultData(DGV_PresetDSD * i + 32)) & ":" & CStr((FaultData(DGV_PresetDSD * i + 35) * 256 + FaultData(DGV_PresetDSD * i + DGV_PresetOPS)) \ 640)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Ten thousands of hrs
+                            faultinfo(17) = CStr(FaultData(44 * i + 37) * 256 ^ 3 + FaultData(44 * i + 38) * 256 ^ 2 + FaultData(44 * i + 39) * 256 + FaultData(44 * i + 40))
+                            If FaultData(44 * i + 43) = 0 Then
+                                faultinfo(18) = CStr(FaultData(44 * i + 31) * 256 + FaultData(44 * i + 32)) & ":" & CStr((FaultData(44 * i + 35) * 256 + FaultData(44 * i + 36)) \ 640)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Ten thousands of hrs
                             Else
-                                temporary = (FaultData(DGV_PresetDSD * i + 31) * 256 + FaultData(DGV_PresetDSD * i + 32)) * 65536.0 + (FaultData(DGV_PresetDSD * i + 33) * 256 + FaultData(DGV_PresetDSD * i + 34))
+                                temporary = (FaultData(44 * i + 31) * 256 + FaultData(44 * i + 32)) * 65536.0 + (FaultData(44 * i + 33) * 256 + FaultData(44 * i + 34))
                                 If (temporary = 4294967295) Then
                                     faultinfo(18) = "------"
                                 Else
-                                    faultinfo(18) = CStr(temporary) & ":" & CStr((FaultData(DGV_PresetDSD * i + 35) * 256 + FaultData(DGV_PresetDSD * i + DGV_PresetOPS)) \ 10)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Tens of hrs
+                                    faultinfo(18) = CStr(temporary) & ":" & CStr((FaultData(44 * i + 35) * 256 + FaultData(44 * i + 36)) \ 10)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Tens of hrs
                                 End If
                             End If
                             FaultLog.DataGridView1.Rows.Insert(CInt(i), faultinfo)

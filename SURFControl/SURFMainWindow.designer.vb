@@ -245,7 +245,7 @@ Partial Class SURFMainWindow
         Me.MainTabs.Controls.Add(Me.ReadingsTab)
         Me.MainTabs.Controls.Add(Me.ParamTab)
         Me.MainTabs.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.MainTabs.Location = New System.Drawing.Point(0, DGV_PresetGUVD)
+        Me.MainTabs.Location = New System.Drawing.Point(0, 27)
         Me.MainTabs.Multiline = True
         Me.MainTabs.Name = "MainTabs"
         Me.MainTabs.SelectedIndex = 0
@@ -259,7 +259,7 @@ Partial Class SURFMainWindow
         Me.CommTab.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.CommTab.Controls.Add(Me.grpAddData)
         Me.CommTab.Controls.Add(Me.grpConnection)
-        Me.CommTab.Location = New System.Drawing.Point(4, DGV_PresetGOVD)
+        Me.CommTab.Location = New System.Drawing.Point(4, 25)
         Me.CommTab.Name = "CommTab"
         Me.CommTab.Padding = New System.Windows.Forms.Padding(3)
         Me.CommTab.Size = New System.Drawing.Size(853, 526)
@@ -293,9 +293,9 @@ Partial Class SURFMainWindow
         '
         Me.Label3.BackColor = System.Drawing.Color.Transparent
         Me.Label3.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label3.Location = New System.Drawing.Point(DGV_PresetGUVD, 217)
+        Me.Label3.Location = New System.Drawing.Point(27, 217)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(DGV_PresetExtraBytes, DGV_PresetGUF)
+        Me.Label3.Size = New System.Drawing.Size(124, 22)
         Me.Label3.TabIndex = 31
         Me.Label3.Text = "Displayed SURF"
         '
@@ -303,7 +303,7 @@ Partial Class SURFMainWindow
         '
         Me.btnConnectToMany.Location = New System.Drawing.Point(202, 298)
         Me.btnConnectToMany.Name = "btnConnectToMany"
-        Me.btnConnectToMany.Size = New System.Drawing.Size(139, DGV_PresetGOVD)
+        Me.btnConnectToMany.Size = New System.Drawing.Size(139, 25)
         Me.btnConnectToMany.TabIndex = 30
         Me.btnConnectToMany.Text = "Connect To Many"
         Me.btnConnectToMany.UseVisualStyleBackColor = True
@@ -313,14 +313,14 @@ Partial Class SURFMainWindow
         Me.lstConnectedSurfs.FormattingEnabled = True
         Me.lstConnectedSurfs.Location = New System.Drawing.Point(191, 214)
         Me.lstConnectedSurfs.Name = "lstConnectedSurfs"
-        Me.lstConnectedSurfs.Size = New System.Drawing.Size(160, DGV_PresetGOV)
+        Me.lstConnectedSurfs.Size = New System.Drawing.Size(160, 24)
         Me.lstConnectedSurfs.TabIndex = 32
         '
         'btnAddRecord
         '
         Me.btnAddRecord.Location = New System.Drawing.Point(370, 185)
         Me.btnAddRecord.Name = "btnAddRecord"
-        Me.btnAddRecord.Size = New System.Drawing.Size(139, DGV_PresetGOVD)
+        Me.btnAddRecord.Size = New System.Drawing.Size(139, 25)
         Me.btnAddRecord.TabIndex = 29
         Me.btnAddRecord.Text = "Add Record"
         Me.btnAddRecord.UseVisualStyleBackColor = True
@@ -330,17 +330,17 @@ Partial Class SURFMainWindow
         Me.btnDisconnect.Enabled = False
         Me.btnDisconnect.Location = New System.Drawing.Point(370, 298)
         Me.btnDisconnect.Name = "btnDisconnect"
-        Me.btnDisconnect.Size = New System.Drawing.Size(139, DGV_PresetGOVD)
-        Me.btnDisconnect.TabIndex = DGV_PresetGOV
+        Me.btnDisconnect.Size = New System.Drawing.Size(139, 25)
+        Me.btnDisconnect.TabIndex = 24
         Me.btnDisconnect.Text = "Disconnect"
         Me.btnDisconnect.UseVisualStyleBackColor = True
         '
         'btnConnect
         '
-        Me.btnConnect.Location = New System.Drawing.Point(DGV_PresetGUVD, 298)
+        Me.btnConnect.Location = New System.Drawing.Point(27, 298)
         Me.btnConnect.Name = "btnConnect"
-        Me.btnConnect.Size = New System.Drawing.Size(139, DGV_PresetGOVD)
-        Me.btnConnect.TabIndex = DGV_PresetGUFD
+        Me.btnConnect.Size = New System.Drawing.Size(139, 25)
+        Me.btnConnect.TabIndex = 23
         Me.btnConnect.Text = "Connect"
         Me.btnConnect.UseVisualStyleBackColor = True
         '
@@ -348,8 +348,8 @@ Partial Class SURFMainWindow
         '
         Me.btnDeleteRecord.Location = New System.Drawing.Point(370, 133)
         Me.btnDeleteRecord.Name = "btnDeleteRecord"
-        Me.btnDeleteRecord.Size = New System.Drawing.Size(139, DGV_PresetGOVD)
-        Me.btnDeleteRecord.TabIndex = DGV_PresetGUF
+        Me.btnDeleteRecord.Size = New System.Drawing.Size(139, 25)
+        Me.btnDeleteRecord.TabIndex = 22
         Me.btnDeleteRecord.Text = "Delete Record"
         Me.btnDeleteRecord.UseVisualStyleBackColor = True
         '
@@ -358,31 +358,31 @@ Partial Class SURFMainWindow
         Me.lstRemoteIP.FormattingEnabled = True
         Me.lstRemoteIP.Location = New System.Drawing.Point(191, 156)
         Me.lstRemoteIP.Name = "lstRemoteIP"
-        Me.lstRemoteIP.Size = New System.Drawing.Size(160, DGV_PresetGOV)
-        Me.lstRemoteIP.TabIndex = DGV_PresetGOFD
+        Me.lstRemoteIP.Size = New System.Drawing.Size(160, 24)
+        Me.lstRemoteIP.TabIndex = 21
         '
         'Label8
         '
         Me.Label8.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label8.Location = New System.Drawing.Point(DGV_PresetGOV, 156)
+        Me.Label8.Location = New System.Drawing.Point(24, 156)
         Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(161, DGV_PresetGOV)
+        Me.Label8.Size = New System.Drawing.Size(161, 24)
         Me.Label8.TabIndex = 15
         Me.Label8.Text = "SURF Ethernet Records"
         '
         'txtPhoneNbre
         '
-        Me.txtPhoneNbre.Location = New System.Drawing.Point(191, DGV_PresetU_PHC)
+        Me.txtPhoneNbre.Location = New System.Drawing.Point(191, 101)
         Me.txtPhoneNbre.Name = "txtPhoneNbre"
-        Me.txtPhoneNbre.Size = New System.Drawing.Size(160, DGV_PresetGUFD)
+        Me.txtPhoneNbre.Size = New System.Drawing.Size(160, 23)
         Me.txtPhoneNbre.TabIndex = 3
         Me.txtPhoneNbre.Visible = False
         '
         'Label2
         '
-        Me.Label2.Location = New System.Drawing.Point(DGV_PresetGUVD, DGV_PresetU_PHC)
+        Me.Label2.Location = New System.Drawing.Point(27, 101)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(158, DGV_PresetGOV)
+        Me.Label2.Size = New System.Drawing.Size(158, 24)
         Me.Label2.TabIndex = 2
         Me.Label2.Text = "Phone Number"
         Me.Label2.Visible = False
@@ -390,17 +390,17 @@ Partial Class SURFMainWindow
         'lstCOMPorts
         '
         Me.lstCOMPorts.FormattingEnabled = True
-        Me.lstCOMPorts.Location = New System.Drawing.Point(191, DGV_PresetDSD)
+        Me.lstCOMPorts.Location = New System.Drawing.Point(191, 44)
         Me.lstCOMPorts.Name = "lstCOMPorts"
-        Me.lstCOMPorts.Size = New System.Drawing.Size(160, DGV_PresetGOV)
+        Me.lstCOMPorts.Size = New System.Drawing.Size(160, 24)
         Me.lstCOMPorts.TabIndex = 1
         Me.lstCOMPorts.Visible = False
         '
         'Label1
         '
-        Me.Label1.Location = New System.Drawing.Point(DGV_PresetGUVD, DGV_PresetLoBat)
+        Me.Label1.Location = New System.Drawing.Point(27, 47)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(158, DGV_PresetGOV)
+        Me.Label1.Size = New System.Drawing.Size(158, 24)
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "Available COM Ports"
         Me.Label1.Visible = False
@@ -424,7 +424,7 @@ Partial Class SURFMainWindow
         Me.btnRS232Check.AutoSize = True
         Me.btnRS232Check.Location = New System.Drawing.Point(51, 324)
         Me.btnRS232Check.Name = "btnRS232Check"
-        Me.btnRS232Check.Size = New System.Drawing.Size(113, DGV_PresetGOF)
+        Me.btnRS232Check.Size = New System.Drawing.Size(113, 20)
         Me.btnRS232Check.TabIndex = 1
         Me.btnRS232Check.Text = "Serial RS-232"
         Me.btnRS232Check.UseVisualStyleBackColor = True
@@ -435,7 +435,7 @@ Partial Class SURFMainWindow
         Me.btnGSMCheck.AutoSize = True
         Me.btnGSMCheck.Location = New System.Drawing.Point(51, 206)
         Me.btnGSMCheck.Name = "btnGSMCheck"
-        Me.btnGSMCheck.Size = New System.Drawing.Size(DGV_PresetDate, DGV_PresetGOF)
+        Me.btnGSMCheck.Size = New System.Drawing.Size(103, 20)
         Me.btnGSMCheck.TabIndex = 5
         Me.btnGSMCheck.Text = "GSM Modem"
         Me.btnGSMCheck.UseVisualStyleBackColor = True
@@ -446,7 +446,7 @@ Partial Class SURFMainWindow
         Me.btnEthernetCheck.Checked = True
         Me.btnEthernetCheck.Location = New System.Drawing.Point(52, 267)
         Me.btnEthernetCheck.Name = "btnEthernetCheck"
-        Me.btnEthernetCheck.Size = New System.Drawing.Size(83, DGV_PresetGOF)
+        Me.btnEthernetCheck.Size = New System.Drawing.Size(83, 20)
         Me.btnEthernetCheck.TabIndex = 3
         Me.btnEthernetCheck.TabStop = True
         Me.btnEthernetCheck.Text = "Ethernet"
@@ -457,7 +457,7 @@ Partial Class SURFMainWindow
         Me.btnUSBCheck.AutoSize = True
         Me.btnUSBCheck.Location = New System.Drawing.Point(52, 84)
         Me.btnUSBCheck.Name = "btnUSBCheck"
-        Me.btnUSBCheck.Size = New System.Drawing.Size(54, DGV_PresetGOF)
+        Me.btnUSBCheck.Size = New System.Drawing.Size(54, 20)
         Me.btnUSBCheck.TabIndex = 2
         Me.btnUSBCheck.Text = "USB "
         Me.btnUSBCheck.UseVisualStyleBackColor = True
@@ -467,7 +467,7 @@ Partial Class SURFMainWindow
         Me.btnLineModemCheck.AutoSize = True
         Me.btnLineModemCheck.Location = New System.Drawing.Point(52, 145)
         Me.btnLineModemCheck.Name = "btnLineModemCheck"
-        Me.btnLineModemCheck.Size = New System.Drawing.Size(DGV_PresetG_PHC, DGV_PresetGOF)
+        Me.btnLineModemCheck.Size = New System.Drawing.Size(102, 20)
         Me.btnLineModemCheck.TabIndex = 4
         Me.btnLineModemCheck.Text = "Line Modem"
         Me.btnLineModemCheck.UseVisualStyleBackColor = True
@@ -482,7 +482,7 @@ Partial Class SURFMainWindow
         Me.ControlTab.Controls.Add(Me.GroupBox6)
         Me.ControlTab.Controls.Add(Me.GroupBox5)
         Me.ControlTab.Controls.Add(Me.DataCenter)
-        Me.ControlTab.Location = New System.Drawing.Point(4, DGV_PresetGOVD)
+        Me.ControlTab.Location = New System.Drawing.Point(4, 25)
         Me.ControlTab.Name = "ControlTab"
         Me.ControlTab.Padding = New System.Windows.Forms.Padding(3)
         Me.ControlTab.Size = New System.Drawing.Size(853, 526)
@@ -495,8 +495,8 @@ Partial Class SURFMainWindow
         Me.Label4.AutoSize = True
         Me.Label4.Location = New System.Drawing.Point(76, 15)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(DGV_PresetReadyHour, 16)
-        Me.Label4.TabIndex = DGV_PresetGOVD
+        Me.Label4.Size = New System.Drawing.Size(109, 16)
+        Me.Label4.TabIndex = 25
         Me.Label4.Text = "SURF Date-Time"
         '
         'DateTimePicker2
@@ -509,8 +509,8 @@ Partial Class SURFMainWindow
         Me.DateTimePicker2.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DateTimePicker2.Location = New System.Drawing.Point(188, 11)
         Me.DateTimePicker2.Name = "DateTimePicker2"
-        Me.DateTimePicker2.Size = New System.Drawing.Size(271, DGV_PresetGUF)
-        Me.DateTimePicker2.TabIndex = DGV_PresetGOV
+        Me.DateTimePicker2.Size = New System.Drawing.Size(271, 22)
+        Me.DateTimePicker2.TabIndex = 24
         '
         'GroupBox6
         '
@@ -524,19 +524,19 @@ Partial Class SURFMainWindow
         Me.GroupBox6.Controls.Add(Me.btnViewFault)
         Me.GroupBox6.Controls.Add(Me.lblGStatus)
         Me.GroupBox6.Controls.Add(Me.lblUStatus)
-        Me.GroupBox6.Location = New System.Drawing.Point(32, DGV_PresetLOP)
+        Me.GroupBox6.Location = New System.Drawing.Point(32, 37)
         Me.GroupBox6.Name = "GroupBox6"
         Me.GroupBox6.Size = New System.Drawing.Size(462, 450)
-        Me.GroupBox6.TabIndex = DGV_PresetGUFD
+        Me.GroupBox6.TabIndex = 23
         Me.GroupBox6.TabStop = False
         Me.GroupBox6.Text = "Surf Status"
         '
         'btnManual
         '
         Me.btnManual.AutoSize = True
-        Me.btnManual.Location = New System.Drawing.Point(DGV_PresetGUF, 262)
+        Me.btnManual.Location = New System.Drawing.Point(22, 262)
         Me.btnManual.Name = "btnManual"
-        Me.btnManual.Size = New System.Drawing.Size(DGV_PresetModemType, DGV_PresetGOF)
+        Me.btnManual.Size = New System.Drawing.Size(72, 20)
         Me.btnManual.TabIndex = 18
         Me.btnManual.TabStop = True
         Me.btnManual.Text = "Manual"
@@ -545,9 +545,9 @@ Partial Class SURFMainWindow
         'btnAuto
         '
         Me.btnAuto.AutoSize = True
-        Me.btnAuto.Location = New System.Drawing.Point(DGV_PresetGUF, 217)
+        Me.btnAuto.Location = New System.Drawing.Point(22, 217)
         Me.btnAuto.Name = "btnAuto"
-        Me.btnAuto.Size = New System.Drawing.Size(DGV_PresetI2, DGV_PresetGOF)
+        Me.btnAuto.Size = New System.Drawing.Size(58, 20)
         Me.btnAuto.TabIndex = 17
         Me.btnAuto.TabStop = True
         Me.btnAuto.Text = "Auto"
@@ -556,9 +556,9 @@ Partial Class SURFMainWindow
         'btnMainsOnly
         '
         Me.btnMainsOnly.AutoSize = True
-        Me.btnMainsOnly.Location = New System.Drawing.Point(DGV_PresetGUF, DGV_Preset_AN2)
+        Me.btnMainsOnly.Location = New System.Drawing.Point(22, 172)
         Me.btnMainsOnly.Name = "btnMainsOnly"
-        Me.btnMainsOnly.Size = New System.Drawing.Size(95, DGV_PresetGOF)
+        Me.btnMainsOnly.Size = New System.Drawing.Size(95, 20)
         Me.btnMainsOnly.TabIndex = 16
         Me.btnMainsOnly.TabStop = True
         Me.btnMainsOnly.Text = "Mains Only"
@@ -579,7 +579,7 @@ Partial Class SURFMainWindow
         '
         Me.Label10.AutoSize = True
         Me.Label10.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label10.Location = New System.Drawing.Point(95, DGV_PresetKWHr)
+        Me.Label10.Location = New System.Drawing.Point(95, 177)
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(35, 13)
         Me.Label10.TabIndex = 3
@@ -589,7 +589,7 @@ Partial Class SURFMainWindow
         '
         Me.Label6.AutoSize = True
         Me.Label6.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label6.Location = New System.Drawing.Point(162, DGV_PresetGOFD)
+        Me.Label6.Location = New System.Drawing.Point(162, 21)
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(16, 13)
         Me.Label6.TabIndex = 1
@@ -610,27 +610,27 @@ Partial Class SURFMainWindow
         Me.LineShape12.BorderWidth = 2
         Me.LineShape12.Name = "LineShape12"
         Me.LineShape12.X1 = 105
-        Me.LineShape12.X2 = DGV_PresetReadySunday
-        Me.LineShape12.Y1 = DGV_PresetDate
-        Me.LineShape12.Y2 = DGV_PresetDate
+        Me.LineShape12.X2 = 116
+        Me.LineShape12.Y1 = 103
+        Me.LineShape12.Y2 = 103
         '
         'LineShape11
         '
         Me.LineShape11.BorderWidth = 2
         Me.LineShape11.Name = "LineShape11"
         Me.LineShape11.X1 = 111
-        Me.LineShape11.X2 = DGV_PresetReadySunday
-        Me.LineShape11.Y1 = DGV_PresetReadyWednesday
-        Me.LineShape11.Y2 = DGV_PresetG_PHC
+        Me.LineShape11.X2 = 116
+        Me.LineShape11.Y1 = 119
+        Me.LineShape11.Y2 = 102
         '
         'LineShape10
         '
         Me.LineShape10.BorderWidth = 2
         Me.LineShape10.Name = "LineShape10"
         Me.LineShape10.X1 = 105
-        Me.LineShape10.X2 = DGV_PresetReadyMinutes
-        Me.LineShape10.Y1 = DGV_PresetDate
-        Me.LineShape10.Y2 = DGV_PresetReadyWednesday
+        Me.LineShape10.X2 = 110
+        Me.LineShape10.Y1 = 103
+        Me.LineShape10.Y2 = 119
         '
         'LineShape9
         '
@@ -640,7 +640,7 @@ Partial Class SURFMainWindow
         Me.LineShape9.X1 = 66
         Me.LineShape9.X2 = 159
         Me.LineShape9.Y1 = 111
-        Me.LineShape9.Y2 = DGV_PresetReadyMinutes
+        Me.LineShape9.Y2 = 110
         '
         'LineShape8
         '
@@ -649,31 +649,31 @@ Partial Class SURFMainWindow
         Me.LineShape8.X1 = 184
         Me.LineShape8.X2 = 169
         Me.LineShape8.Y1 = 107
-        Me.LineShape8.Y2 = DGV_PresetWeeklyExercise
+        Me.LineShape8.Y2 = 123
         '
         'LineShape7
         '
         Me.LineShape7.BorderWidth = 2
         Me.LineShape7.Name = "LineShape7"
-        Me.LineShape7.X1 = DGV_PresetAPP
+        Me.LineShape7.X1 = 64
         Me.LineShape7.X2 = 49
         Me.LineShape7.Y1 = 107
-        Me.LineShape7.Y2 = DGV_PresetWeeklyExercise
+        Me.LineShape7.Y2 = 123
         '
         'LineShape6
         '
         Me.LineShape6.BorderWidth = 2
         Me.LineShape6.Name = "LineShape6"
-        Me.LineShape6.X1 = DGV_PresetStandByHour
-        Me.LineShape6.X2 = DGV_PresetStandByHour
+        Me.LineShape6.X1 = 112
+        Me.LineShape6.X2 = 112
         Me.LineShape6.Y1 = 147
-        Me.LineShape6.Y2 = DGV_Preset_AN3
+        Me.LineShape6.Y2 = 173
         '
         'LineShape5
         '
         Me.LineShape5.BorderWidth = 2
         Me.LineShape5.Name = "LineShape5"
-        Me.LineShape5.X1 = DGV_PresetO1
+        Me.LineShape5.X1 = 50
         Me.LineShape5.X2 = 169
         Me.LineShape5.Y1 = 146
         Me.LineShape5.Y2 = 146
@@ -684,7 +684,7 @@ Partial Class SURFMainWindow
         Me.LineShape4.Name = "LineShape4"
         Me.LineShape4.X1 = 169
         Me.LineShape4.X2 = 169
-        Me.LineShape4.Y1 = DGV_PresetWeeklyExercise
+        Me.LineShape4.Y1 = 123
         Me.LineShape4.Y2 = 146
         '
         'LineShape3
@@ -693,7 +693,7 @@ Partial Class SURFMainWindow
         Me.LineShape3.Name = "LineShape3"
         Me.LineShape3.X1 = 49
         Me.LineShape3.X2 = 49
-        Me.LineShape3.Y1 = DGV_PresetWeeklyExercise
+        Me.LineShape3.Y1 = 123
         Me.LineShape3.Y2 = 146
         '
         'LineShape2
@@ -703,7 +703,7 @@ Partial Class SURFMainWindow
         Me.LineShape2.X1 = 169
         Me.LineShape2.X2 = 169
         Me.LineShape2.Y1 = 54
-        Me.LineShape2.Y2 = DGV_PresetU_PHC
+        Me.LineShape2.Y2 = 101
         '
         'LineShape1
         '
@@ -712,14 +712,14 @@ Partial Class SURFMainWindow
         Me.LineShape1.X1 = 49
         Me.LineShape1.X2 = 49
         Me.LineShape1.Y1 = 68
-        Me.LineShape1.Y2 = DGV_PresetDate
+        Me.LineShape1.Y2 = 103
         '
         'Cont_U
         '
         Me.Cont_U.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.Cont_U.FillColor = System.Drawing.Color.DarkGreen
         Me.Cont_U.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.Cont_U.Location = New System.Drawing.Point(DGV_PresetDSD, DGV_PresetHour)
+        Me.Cont_U.Location = New System.Drawing.Point(44, 106)
         Me.Cont_U.Name = "Cont_U"
         Me.Cont_U.Size = New System.Drawing.Size(10, 10)
         '
@@ -728,7 +728,7 @@ Partial Class SURFMainWindow
         Me.AMFCont_G.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.AMFCont_G.FillColor = System.Drawing.Color.DarkGreen
         Me.AMFCont_G.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.AMFCont_G.Location = New System.Drawing.Point(164, DGV_PresetHour)
+        Me.AMFCont_G.Location = New System.Drawing.Point(164, 106)
         Me.AMFCont_G.Name = "AMFCont_G"
         Me.AMFCont_G.Size = New System.Drawing.Size(10, 10)
         '
@@ -738,7 +738,7 @@ Partial Class SURFMainWindow
         Me.UtilityLed.FillColor = System.Drawing.Color.DarkRed
         Me.UtilityLed.FillGradientColor = System.Drawing.Color.DarkRed
         Me.UtilityLed.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.UtilityLed.Location = New System.Drawing.Point(DGV_PresetDSD, 34)
+        Me.UtilityLed.Location = New System.Drawing.Point(44, 34)
         Me.UtilityLed.Name = "OvalShape5"
         Me.UtilityLed.Size = New System.Drawing.Size(10, 10)
         '
@@ -747,7 +747,7 @@ Partial Class SURFMainWindow
         Me.OvalShape2.BorderWidth = 2
         Me.OvalShape2.Location = New System.Drawing.Point(30, 13)
         Me.OvalShape2.Name = "OvalShape2"
-        Me.OvalShape2.Size = New System.Drawing.Size(DGV_PresetLOA, DGV_PresetOPS)
+        Me.OvalShape2.Size = New System.Drawing.Size(38, 36)
         '
         'AMFGLed
         '
@@ -763,14 +763,14 @@ Partial Class SURFMainWindow
         Me.OvalShape3.BorderWidth = 2
         Me.OvalShape3.Location = New System.Drawing.Point(30, 31)
         Me.OvalShape3.Name = "OvalShape3"
-        Me.OvalShape3.Size = New System.Drawing.Size(DGV_PresetLOA, DGV_PresetOPS)
+        Me.OvalShape3.Size = New System.Drawing.Size(38, 36)
         '
         'OvalShape1
         '
         Me.OvalShape1.BorderWidth = 2
         Me.OvalShape1.Location = New System.Drawing.Point(150, 16)
         Me.OvalShape1.Name = "OvalShape1"
-        Me.OvalShape1.Size = New System.Drawing.Size(DGV_PresetLOA, DGV_PresetLOP)
+        Me.OvalShape1.Size = New System.Drawing.Size(38, 37)
         '
         'btnOff
         '
@@ -778,7 +778,7 @@ Partial Class SURFMainWindow
         Me.btnOff.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnOff.Location = New System.Drawing.Point(76, 395)
         Me.btnOff.Name = "btnOff"
-        Me.btnOff.Size = New System.Drawing.Size(99, DGV_PresetCT)
+        Me.btnOff.Size = New System.Drawing.Size(99, 28)
         Me.btnOff.TabIndex = 14
         Me.btnOff.Text = "Reset"
         Me.btnOff.UseVisualStyleBackColor = False
@@ -799,7 +799,7 @@ Partial Class SURFMainWindow
         '
         Me.Label12.AutoSize = True
         Me.Label12.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label12.Location = New System.Drawing.Point(DGV_PresetIPAddr, 178)
+        Me.Label12.Location = New System.Drawing.Point(89, 178)
         Me.Label12.Name = "Label12"
         Me.Label12.Size = New System.Drawing.Size(35, 13)
         Me.Label12.TabIndex = 4
@@ -809,7 +809,7 @@ Partial Class SURFMainWindow
         '
         Me.Label11.AutoSize = True
         Me.Label11.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label11.Location = New System.Drawing.Point(99, DGV_PresetGUV)
+        Me.Label11.Location = New System.Drawing.Point(99, 26)
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(16, 13)
         Me.Label11.TabIndex = 2
@@ -830,24 +830,24 @@ Partial Class SURFMainWindow
         Me.ASTGLed.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.ASTGLed.FillColor = System.Drawing.Color.DarkRed
         Me.ASTGLed.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.ASTGLed.Location = New System.Drawing.Point(DGV_PresetU_PHC, DGV_PresetLOA)
+        Me.ASTGLed.Location = New System.Drawing.Point(101, 38)
         Me.ASTGLed.Name = "ASTGLed"
         Me.ASTGLed.Size = New System.Drawing.Size(10, 10)
         '
         'OvalShape10
         '
         Me.OvalShape10.BorderWidth = 2
-        Me.OvalShape10.Location = New System.Drawing.Point(87, DGV_PresetGOFD)
+        Me.OvalShape10.Location = New System.Drawing.Point(87, 21)
         Me.OvalShape10.Name = "OvalShape10"
-        Me.OvalShape10.Size = New System.Drawing.Size(DGV_PresetLOA, DGV_PresetLOP)
+        Me.OvalShape10.Size = New System.Drawing.Size(38, 37)
         '
         'LineShape17
         '
         Me.LineShape17.BorderWidth = 2
         Me.LineShape17.Name = "LineShape17"
-        Me.LineShape17.X1 = DGV_PresetHour
-        Me.LineShape17.X2 = DGV_PresetHour
-        Me.LineShape17.Y1 = DGV_PresetI2
+        Me.LineShape17.X1 = 106
+        Me.LineShape17.X2 = 106
+        Me.LineShape17.Y1 = 58
         Me.LineShape17.Y2 = 105
         '
         'ASTCont_G
@@ -855,7 +855,7 @@ Partial Class SURFMainWindow
         Me.ASTCont_G.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.ASTCont_G.FillColor = System.Drawing.Color.DarkGreen
         Me.ASTCont_G.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.ASTCont_G.Location = New System.Drawing.Point(DGV_PresetU_PHC, DGV_PresetReadyMinutes)
+        Me.ASTCont_G.Location = New System.Drawing.Point(101, 110)
         Me.ASTCont_G.Name = "ASTCont_G"
         Me.ASTCont_G.Size = New System.Drawing.Size(10, 10)
         '
@@ -863,17 +863,17 @@ Partial Class SURFMainWindow
         '
         Me.LineShape16.BorderWidth = 2
         Me.LineShape16.Name = "LineShape16"
-        Me.LineShape16.X1 = DGV_PresetHour
-        Me.LineShape16.X2 = DGV_PresetHour
+        Me.LineShape16.X1 = 106
+        Me.LineShape16.X2 = 106
         Me.LineShape16.Y1 = 127
-        Me.LineShape16.Y2 = DGV_Preset_AN3
+        Me.LineShape16.Y2 = 173
         '
         'LineShape14
         '
         Me.LineShape14.BorderWidth = 2
         Me.LineShape14.Name = "LineShape14"
-        Me.LineShape14.X1 = DGV_PresetReadyFriday
-        Me.LineShape14.X2 = DGV_PresetHour
+        Me.LineShape14.X1 = 121
+        Me.LineShape14.X2 = 106
         Me.LineShape14.Y1 = 111
         Me.LineShape14.Y2 = 127
         '
@@ -883,7 +883,7 @@ Partial Class SURFMainWindow
         Me.btnTestModule.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnTestModule.Location = New System.Drawing.Point(205, 395)
         Me.btnTestModule.Name = "btnTestModule"
-        Me.btnTestModule.Size = New System.Drawing.Size(99, DGV_PresetCT)
+        Me.btnTestModule.Size = New System.Drawing.Size(99, 28)
         Me.btnTestModule.TabIndex = 9
         Me.btnTestModule.Text = "Test Module"
         Me.btnTestModule.UseVisualStyleBackColor = False
@@ -904,7 +904,7 @@ Partial Class SURFMainWindow
         '
         Me.lblGStatus.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblGStatus.ImageAlign = System.Drawing.ContentAlignment.TopRight
-        Me.lblGStatus.Location = New System.Drawing.Point(DGV_PresetDate, 33)
+        Me.lblGStatus.Location = New System.Drawing.Point(103, 33)
         Me.lblGStatus.Name = "lblGStatus"
         Me.lblGStatus.Size = New System.Drawing.Size(279, 40)
         Me.lblGStatus.TabIndex = 12
@@ -928,10 +928,10 @@ Partial Class SURFMainWindow
         Me.GroupBox5.Controls.Add(Me.Label18)
         Me.GroupBox5.Controls.Add(Me.Panel3)
         Me.GroupBox5.Controls.Add(Me.Panel2)
-        Me.GroupBox5.Location = New System.Drawing.Point(518, DGV_PresetLOP)
+        Me.GroupBox5.Location = New System.Drawing.Point(518, 37)
         Me.GroupBox5.Name = "GroupBox5"
         Me.GroupBox5.Size = New System.Drawing.Size(301, 250)
-        Me.GroupBox5.TabIndex = DGV_PresetGUF
+        Me.GroupBox5.TabIndex = 22
         Me.GroupBox5.TabStop = False
         Me.GroupBox5.Text = "Inputs and Outputs"
         '
@@ -939,9 +939,9 @@ Partial Class SURFMainWindow
         '
         Me.Label19.Font = New System.Drawing.Font("Tahoma", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label19.ImageAlign = System.Drawing.ContentAlignment.TopRight
-        Me.Label19.Location = New System.Drawing.Point(17, DGV_PresetExtraBytes)
+        Me.Label19.Location = New System.Drawing.Point(17, 124)
         Me.Label19.Name = "Label19"
-        Me.Label19.Size = New System.Drawing.Size(83, DGV_PresetGUF)
+        Me.Label19.Size = New System.Drawing.Size(83, 22)
         Me.Label19.TabIndex = 17
         Me.Label19.Text = "Outputs"
         Me.Label19.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -952,7 +952,7 @@ Partial Class SURFMainWindow
         Me.Label18.ImageAlign = System.Drawing.ContentAlignment.TopRight
         Me.Label18.Location = New System.Drawing.Point(10, 19)
         Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(83, DGV_PresetGUF)
+        Me.Label18.Size = New System.Drawing.Size(83, 22)
         Me.Label18.TabIndex = 16
         Me.Label18.Text = "Inputs"
         Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -973,9 +973,9 @@ Partial Class SURFMainWindow
         Me.Panel3.Controls.Add(Me.O5)
         Me.Panel3.Controls.Add(Me.O6)
         Me.Panel3.Controls.Add(Me.ShapeContainer4)
-        Me.Panel3.Location = New System.Drawing.Point(DGV_PresetGUVD, 150)
+        Me.Panel3.Location = New System.Drawing.Point(27, 150)
         Me.Panel3.Name = "Panel3"
-        Me.Panel3.Size = New System.Drawing.Size(245, DGV_PresetI2)
+        Me.Panel3.Size = New System.Drawing.Size(245, 58)
         Me.Panel3.TabIndex = 7
         '
         'O1Name
@@ -1001,7 +1001,7 @@ Partial Class SURFMainWindow
         Me.O3Name.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.O3Name.Location = New System.Drawing.Point(125, 5)
         Me.O3Name.Name = "O3Name"
-        Me.O3Name.Size = New System.Drawing.Size(DGV_PresetGUVD, 13)
+        Me.O3Name.Size = New System.Drawing.Size(27, 13)
         Me.O3Name.TabIndex = 15
         Me.O3Name.Text = "O3:"
         '
@@ -1010,7 +1010,7 @@ Partial Class SURFMainWindow
         Me.O4Name.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.O4Name.Location = New System.Drawing.Point(90, 5)
         Me.O4Name.Name = "O4Name"
-        Me.O4Name.Size = New System.Drawing.Size(DGV_PresetCT, 13)
+        Me.O4Name.Size = New System.Drawing.Size(28, 13)
         Me.O4Name.TabIndex = 14
         Me.O4Name.Text = "O4:"
         '
@@ -1026,7 +1026,7 @@ Partial Class SURFMainWindow
         'O6Name
         '
         Me.O6Name.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.O6Name.Location = New System.Drawing.Point(DGV_PresetGOF, 5)
+        Me.O6Name.Location = New System.Drawing.Point(20, 5)
         Me.O6Name.Name = "O6Name"
         Me.O6Name.Size = New System.Drawing.Size(34, 13)
         Me.O6Name.TabIndex = 12
@@ -1035,7 +1035,7 @@ Partial Class SURFMainWindow
         'O1
         '
         Me.O1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.O1.Location = New System.Drawing.Point(196, DGV_PresetLOP)
+        Me.O1.Location = New System.Drawing.Point(196, 37)
         Me.O1.Name = "O1"
         Me.O1.Size = New System.Drawing.Size(41, 13)
         Me.O1.TabIndex = 6
@@ -1044,7 +1044,7 @@ Partial Class SURFMainWindow
         'O2
         '
         Me.O2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.O2.Location = New System.Drawing.Point(161, DGV_PresetLOP)
+        Me.O2.Location = New System.Drawing.Point(161, 37)
         Me.O2.Name = "O2"
         Me.O2.Size = New System.Drawing.Size(41, 13)
         Me.O2.TabIndex = 5
@@ -1053,7 +1053,7 @@ Partial Class SURFMainWindow
         'O3
         '
         Me.O3.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.O3.Location = New System.Drawing.Point(126, DGV_PresetLOP)
+        Me.O3.Location = New System.Drawing.Point(126, 37)
         Me.O3.Name = "O3"
         Me.O3.Size = New System.Drawing.Size(41, 13)
         Me.O3.TabIndex = 4
@@ -1062,7 +1062,7 @@ Partial Class SURFMainWindow
         'O4
         '
         Me.O4.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.O4.Location = New System.Drawing.Point(91, DGV_PresetLOP)
+        Me.O4.Location = New System.Drawing.Point(91, 37)
         Me.O4.Name = "O4"
         Me.O4.Size = New System.Drawing.Size(41, 13)
         Me.O4.TabIndex = 3
@@ -1071,7 +1071,7 @@ Partial Class SURFMainWindow
         'O5
         '
         Me.O5.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.O5.Location = New System.Drawing.Point(51, DGV_PresetLOP)
+        Me.O5.Location = New System.Drawing.Point(51, 37)
         Me.O5.Name = "O5"
         Me.O5.Size = New System.Drawing.Size(41, 13)
         Me.O5.TabIndex = 2
@@ -1080,7 +1080,7 @@ Partial Class SURFMainWindow
         'O6
         '
         Me.O6.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.O6.Location = New System.Drawing.Point(16, DGV_PresetLOP)
+        Me.O6.Location = New System.Drawing.Point(16, 37)
         Me.O6.Name = "O6"
         Me.O6.Size = New System.Drawing.Size(41, 13)
         Me.O6.TabIndex = 1
@@ -1092,7 +1092,7 @@ Partial Class SURFMainWindow
         Me.ShapeContainer4.Margin = New System.Windows.Forms.Padding(0)
         Me.ShapeContainer4.Name = "ShapeContainer4"
         Me.ShapeContainer4.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {Me.O3Led, Me.O6Led, Me.O5Led, Me.O4Led, Me.O2Led, Me.O1Led})
-        Me.ShapeContainer4.Size = New System.Drawing.Size(243, DGV_PresetRC)
+        Me.ShapeContainer4.Size = New System.Drawing.Size(243, 56)
         Me.ShapeContainer4.TabIndex = 0
         Me.ShapeContainer4.TabStop = False
         '
@@ -1101,7 +1101,7 @@ Partial Class SURFMainWindow
         Me.O3Led.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.O3Led.FillColor = System.Drawing.Color.DarkGreen
         Me.O3Led.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.O3Led.Location = New System.Drawing.Point(131, DGV_PresetGOV)
+        Me.O3Led.Location = New System.Drawing.Point(131, 24)
         Me.O3Led.Name = "O3Led"
         Me.O3Led.Size = New System.Drawing.Size(10, 10)
         '
@@ -1110,7 +1110,7 @@ Partial Class SURFMainWindow
         Me.O6Led.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.O6Led.FillColor = System.Drawing.Color.DarkRed
         Me.O6Led.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.O6Led.Location = New System.Drawing.Point(DGV_PresetGUV, DGV_PresetGOV)
+        Me.O6Led.Location = New System.Drawing.Point(26, 24)
         Me.O6Led.Name = "O6Led"
         Me.O6Led.Size = New System.Drawing.Size(10, 10)
         '
@@ -1120,7 +1120,7 @@ Partial Class SURFMainWindow
         Me.O5Led.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.O5Led.FillColor = System.Drawing.Color.DarkRed
         Me.O5Led.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.O5Led.Location = New System.Drawing.Point(DGV_PresetI5, DGV_PresetGOV)
+        Me.O5Led.Location = New System.Drawing.Point(61, 24)
         Me.O5Led.Name = "O5Led"
         Me.O5Led.Size = New System.Drawing.Size(10, 10)
         '
@@ -1129,7 +1129,7 @@ Partial Class SURFMainWindow
         Me.O4Led.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.O4Led.FillColor = System.Drawing.Color.DarkGreen
         Me.O4Led.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.O4Led.Location = New System.Drawing.Point(96, DGV_PresetGOV)
+        Me.O4Led.Location = New System.Drawing.Point(96, 24)
         Me.O4Led.Name = "O4Led"
         Me.O4Led.Size = New System.Drawing.Size(10, 10)
         '
@@ -1138,7 +1138,7 @@ Partial Class SURFMainWindow
         Me.O2Led.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.O2Led.FillColor = System.Drawing.Color.DarkRed
         Me.O2Led.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.O2Led.Location = New System.Drawing.Point(166, DGV_PresetGOV)
+        Me.O2Led.Location = New System.Drawing.Point(166, 24)
         Me.O2Led.Name = "O2Led"
         Me.O2Led.Size = New System.Drawing.Size(10, 10)
         '
@@ -1147,7 +1147,7 @@ Partial Class SURFMainWindow
         Me.O1Led.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.O1Led.FillColor = System.Drawing.Color.DarkRed
         Me.O1Led.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.O1Led.Location = New System.Drawing.Point(201, DGV_PresetGOV)
+        Me.O1Led.Location = New System.Drawing.Point(201, 24)
         Me.O1Led.Name = "O1Led"
         Me.O1Led.Size = New System.Drawing.Size(10, 10)
         '
@@ -1169,9 +1169,9 @@ Partial Class SURFMainWindow
         Me.Panel2.Controls.Add(Me.I4)
         Me.Panel2.Controls.Add(Me.I5)
         Me.Panel2.Controls.Add(Me.ShapeContainer3)
-        Me.Panel2.Location = New System.Drawing.Point(DGV_PresetGUV, DGV_PresetDSD)
+        Me.Panel2.Location = New System.Drawing.Point(26, 44)
         Me.Panel2.Name = "Panel2"
-        Me.Panel2.Size = New System.Drawing.Size(245, DGV_PresetI2)
+        Me.Panel2.Size = New System.Drawing.Size(245, 58)
         Me.Panel2.TabIndex = 0
         '
         'Label25
@@ -1186,16 +1186,16 @@ Partial Class SURFMainWindow
         'LCLType
         '
         Me.LCLType.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LCLType.Location = New System.Drawing.Point(185, DGV_PresetLOP)
+        Me.LCLType.Location = New System.Drawing.Point(185, 37)
         Me.LCLType.Name = "LCLType"
-        Me.LCLType.Size = New System.Drawing.Size(DGV_PresetGUVD, 13)
+        Me.LCLType.Size = New System.Drawing.Size(27, 13)
         Me.LCLType.TabIndex = 13
         Me.LCLType.Text = "NO"
         '
         'RCType
         '
         Me.RCType.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.RCType.Location = New System.Drawing.Point(212, DGV_PresetLOP)
+        Me.RCType.Location = New System.Drawing.Point(212, 37)
         Me.RCType.Name = "RCType"
         Me.RCType.Size = New System.Drawing.Size(34, 13)
         Me.RCType.TabIndex = 14
@@ -1206,7 +1206,7 @@ Partial Class SURFMainWindow
         Me.Label14.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label14.Location = New System.Drawing.Point(182, 5)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(DGV_PresetGUVD, 13)
+        Me.Label14.Size = New System.Drawing.Size(27, 13)
         Me.Label14.TabIndex = 12
         Me.Label14.Text = "LCL"
         '
@@ -1222,7 +1222,7 @@ Partial Class SURFMainWindow
         'I2Name
         '
         Me.I2Name.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.I2Name.Location = New System.Drawing.Point(DGV_PresetReadyDays, 5)
+        Me.I2Name.Location = New System.Drawing.Point(115, 5)
         Me.I2Name.Name = "I2Name"
         Me.I2Name.Size = New System.Drawing.Size(34, 13)
         Me.I2Name.TabIndex = 10
@@ -1240,7 +1240,7 @@ Partial Class SURFMainWindow
         'I4Name
         '
         Me.I4Name.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.I4Name.Location = New System.Drawing.Point(DGV_PresetHiBat, 5)
+        Me.I4Name.Location = New System.Drawing.Point(45, 5)
         Me.I4Name.Name = "I4Name"
         Me.I4Name.Size = New System.Drawing.Size(34, 13)
         Me.I4Name.TabIndex = 8
@@ -1258,7 +1258,7 @@ Partial Class SURFMainWindow
         'I1
         '
         Me.I1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.I1.Location = New System.Drawing.Point(150, DGV_PresetLOP)
+        Me.I1.Location = New System.Drawing.Point(150, 37)
         Me.I1.Name = "I1"
         Me.I1.Size = New System.Drawing.Size(41, 13)
         Me.I1.TabIndex = 5
@@ -1267,7 +1267,7 @@ Partial Class SURFMainWindow
         'I2
         '
         Me.I2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.I2.Location = New System.Drawing.Point(DGV_PresetReadyDays, DGV_PresetLOP)
+        Me.I2.Location = New System.Drawing.Point(115, 37)
         Me.I2.Name = "I2"
         Me.I2.Size = New System.Drawing.Size(41, 13)
         Me.I2.TabIndex = 4
@@ -1276,7 +1276,7 @@ Partial Class SURFMainWindow
         'I3
         '
         Me.I3.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.I3.Location = New System.Drawing.Point(80, DGV_PresetLOP)
+        Me.I3.Location = New System.Drawing.Point(80, 37)
         Me.I3.Name = "I3"
         Me.I3.Size = New System.Drawing.Size(41, 13)
         Me.I3.TabIndex = 3
@@ -1285,7 +1285,7 @@ Partial Class SURFMainWindow
         'I4
         '
         Me.I4.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.I4.Location = New System.Drawing.Point(40, DGV_PresetLOP)
+        Me.I4.Location = New System.Drawing.Point(40, 37)
         Me.I4.Name = "I4"
         Me.I4.Size = New System.Drawing.Size(41, 13)
         Me.I4.TabIndex = 2
@@ -1294,7 +1294,7 @@ Partial Class SURFMainWindow
         'I5
         '
         Me.I5.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.I5.Location = New System.Drawing.Point(5, DGV_PresetLOP)
+        Me.I5.Location = New System.Drawing.Point(5, 37)
         Me.I5.Name = "I5"
         Me.I5.Size = New System.Drawing.Size(41, 13)
         Me.I5.TabIndex = 1
@@ -1306,7 +1306,7 @@ Partial Class SURFMainWindow
         Me.ShapeContainer3.Margin = New System.Windows.Forms.Padding(0)
         Me.ShapeContainer3.Name = "ShapeContainer3"
         Me.ShapeContainer3.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {Me.LCLLed, Me.I2Led, Me.I5Led, Me.I4Led, Me.I3Led, Me.I1Led, Me.RCLed})
-        Me.ShapeContainer3.Size = New System.Drawing.Size(243, DGV_PresetRC)
+        Me.ShapeContainer3.Size = New System.Drawing.Size(243, 56)
         Me.ShapeContainer3.TabIndex = 0
         Me.ShapeContainer3.TabStop = False
         '
@@ -1315,7 +1315,7 @@ Partial Class SURFMainWindow
         Me.LCLLed.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.LCLLed.FillColor = System.Drawing.Color.DarkRed
         Me.LCLLed.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.LCLLed.Location = New System.Drawing.Point(188, DGV_PresetGOV)
+        Me.LCLLed.Location = New System.Drawing.Point(188, 24)
         Me.LCLLed.Name = "LCLLed"
         Me.LCLLed.Size = New System.Drawing.Size(10, 10)
         '
@@ -1324,7 +1324,7 @@ Partial Class SURFMainWindow
         Me.I2Led.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.I2Led.FillColor = System.Drawing.Color.DarkRed
         Me.I2Led.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.I2Led.Location = New System.Drawing.Point(DGV_PresetReadyThursday, DGV_PresetGOV)
+        Me.I2Led.Location = New System.Drawing.Point(120, 24)
         Me.I2Led.Name = "I2Led"
         Me.I2Led.Size = New System.Drawing.Size(10, 10)
         '
@@ -1333,7 +1333,7 @@ Partial Class SURFMainWindow
         Me.I5Led.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.I5Led.FillColor = System.Drawing.Color.DarkRed
         Me.I5Led.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.I5Led.Location = New System.Drawing.Point(15, DGV_PresetGOV)
+        Me.I5Led.Location = New System.Drawing.Point(15, 24)
         Me.I5Led.Name = "I5Led"
         Me.I5Led.Size = New System.Drawing.Size(10, 10)
         '
@@ -1343,7 +1343,7 @@ Partial Class SURFMainWindow
         Me.I4Led.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.I4Led.FillColor = System.Drawing.Color.DarkRed
         Me.I4Led.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.I4Led.Location = New System.Drawing.Point(DGV_PresetO1, DGV_PresetGOV)
+        Me.I4Led.Location = New System.Drawing.Point(50, 24)
         Me.I4Led.Name = "I4Led"
         Me.I4Led.Size = New System.Drawing.Size(10, 10)
         '
@@ -1352,7 +1352,7 @@ Partial Class SURFMainWindow
         Me.I3Led.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.I3Led.FillColor = System.Drawing.Color.DarkRed
         Me.I3Led.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.I3Led.Location = New System.Drawing.Point(85, DGV_PresetGOV)
+        Me.I3Led.Location = New System.Drawing.Point(85, 24)
         Me.I3Led.Name = "I3Led"
         Me.I3Led.Size = New System.Drawing.Size(10, 10)
         '
@@ -1361,7 +1361,7 @@ Partial Class SURFMainWindow
         Me.I1Led.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.I1Led.FillColor = System.Drawing.Color.DarkRed
         Me.I1Led.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.I1Led.Location = New System.Drawing.Point(155, DGV_PresetGOV)
+        Me.I1Led.Location = New System.Drawing.Point(155, 24)
         Me.I1Led.Name = "I1Led"
         Me.I1Led.Size = New System.Drawing.Size(10, 10)
         '
@@ -1370,7 +1370,7 @@ Partial Class SURFMainWindow
         Me.RCLed.BorderStyle = System.Drawing.Drawing2D.DashStyle.Custom
         Me.RCLed.FillColor = System.Drawing.Color.DarkGreen
         Me.RCLed.FillStyle = Microsoft.VisualBasic.PowerPacks.FillStyle.Solid
-        Me.RCLed.Location = New System.Drawing.Point(220, DGV_PresetGOV)
+        Me.RCLed.Location = New System.Drawing.Point(220, 24)
         Me.RCLed.Name = "OvalShape11"
         Me.RCLed.Size = New System.Drawing.Size(10, 10)
         '
@@ -1384,14 +1384,14 @@ Partial Class SURFMainWindow
         Me.DataCenter.Location = New System.Drawing.Point(519, 297)
         Me.DataCenter.Name = "DataCenter"
         Me.DataCenter.Size = New System.Drawing.Size(300, 190)
-        Me.DataCenter.TabIndex = DGV_PresetGOFD
+        Me.DataCenter.TabIndex = 21
         Me.DataCenter.TabStop = False
         Me.DataCenter.Text = "Data Collection"
         '
         'Label17
         '
         Me.Label17.AutoSize = True
-        Me.Label17.Location = New System.Drawing.Point(16, DGV_PresetIDL)
+        Me.Label17.Location = New System.Drawing.Point(16, 65)
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(148, 16)
         Me.Label17.TabIndex = 8
@@ -1400,7 +1400,7 @@ Partial Class SURFMainWindow
         'btnSamplingOptions
         '
         Me.btnSamplingOptions.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnSamplingOptions.Location = New System.Drawing.Point(170, DGV_PresetI2)
+        Me.btnSamplingOptions.Location = New System.Drawing.Point(170, 58)
         Me.btnSamplingOptions.Name = "btnSamplingOptions"
         Me.btnSamplingOptions.Size = New System.Drawing.Size(114, 30)
         Me.btnSamplingOptions.TabIndex = 7
@@ -1438,7 +1438,7 @@ Partial Class SURFMainWindow
         Me.ReadingsTab.Controls.Add(Me.grpUtility)
         Me.ReadingsTab.Controls.Add(Me.grpGLoad)
         Me.ReadingsTab.Controls.Add(Me.grpGenerator)
-        Me.ReadingsTab.Location = New System.Drawing.Point(4, DGV_PresetGOVD)
+        Me.ReadingsTab.Location = New System.Drawing.Point(4, 25)
         Me.ReadingsTab.Name = "ReadingsTab"
         Me.ReadingsTab.Padding = New System.Windows.Forms.Padding(3)
         Me.ReadingsTab.Size = New System.Drawing.Size(853, 526)
@@ -1462,10 +1462,10 @@ Partial Class SURFMainWindow
         Me.grpEngine.Controls.Add(Me.Label37)
         Me.grpEngine.Controls.Add(Me.Label38)
         Me.grpEngine.Controls.Add(Me.Label41)
-        Me.grpEngine.Location = New System.Drawing.Point(DGV_RstOilh, 218)
+        Me.grpEngine.Location = New System.Drawing.Point(181, 218)
         Me.grpEngine.Name = "grpEngine"
         Me.grpEngine.Size = New System.Drawing.Size(486, 302)
-        Me.grpEngine.TabIndex = DGV_PresetO1
+        Me.grpEngine.TabIndex = 50
         Me.grpEngine.TabStop = False
         Me.grpEngine.Text = "Engine Readings"
         '
@@ -1473,7 +1473,7 @@ Partial Class SURFMainWindow
         '
         Me.spdDegC.BackColor = System.Drawing.Color.Transparent
         Me.spdDegC.FiveSubDiv = False
-        Me.spdDegC.Location = New System.Drawing.Point(0, DGV_PresetGOVD)
+        Me.spdDegC.Location = New System.Drawing.Point(0, 25)
         Me.spdDegC.Margin = New System.Windows.Forms.Padding(4)
         Me.spdDegC.MaxValue = 210
         Me.spdDegC.MinValue = -40.0!
@@ -1482,7 +1482,7 @@ Partial Class SURFMainWindow
         Me.spdDegC.ParameterName = ""
         Me.spdDegC.Size = New System.Drawing.Size(161, 158)
         Me.spdDegC.Speed = 0.0!
-        Me.spdDegC.TabIndex = DGV_PresetAPP
+        Me.spdDegC.TabIndex = 64
         Me.spdDegC.UnderValue = 0
         Me.spdDegC.UnitValue = "DegC"
         '
@@ -1490,7 +1490,7 @@ Partial Class SURFMainWindow
         '
         Me.spdVDC.BackColor = System.Drawing.Color.Transparent
         Me.spdVDC.FiveSubDiv = True
-        Me.spdVDC.Location = New System.Drawing.Point(323, DGV_PresetGOVD)
+        Me.spdVDC.Location = New System.Drawing.Point(323, 25)
         Me.spdVDC.Margin = New System.Windows.Forms.Padding(5)
         Me.spdVDC.MaxValue = 50
         Me.spdVDC.MinValue = 0.0!
@@ -1499,7 +1499,7 @@ Partial Class SURFMainWindow
         Me.spdVDC.ParameterName = ""
         Me.spdVDC.Size = New System.Drawing.Size(161, 158)
         Me.spdVDC.Speed = 0.0!
-        Me.spdVDC.TabIndex = DGV_PresetECU
+        Me.spdVDC.TabIndex = 63
         Me.spdVDC.UnderValue = 0
         Me.spdVDC.UnitValue = "VDC"
         '
@@ -1507,7 +1507,7 @@ Partial Class SURFMainWindow
         '
         Me.spdPSI.BackColor = System.Drawing.Color.Transparent
         Me.spdPSI.FiveSubDiv = True
-        Me.spdPSI.Location = New System.Drawing.Point(161, DGV_PresetGOVD)
+        Me.spdPSI.Location = New System.Drawing.Point(161, 25)
         Me.spdPSI.Margin = New System.Windows.Forms.Padding(5)
         Me.spdPSI.MaxValue = 100
         Me.spdPSI.MinValue = 0.0!
@@ -1516,7 +1516,7 @@ Partial Class SURFMainWindow
         Me.spdPSI.ParameterName = ""
         Me.spdPSI.Size = New System.Drawing.Size(161, 158)
         Me.spdPSI.Speed = 0.0!
-        Me.spdPSI.TabIndex = DGV_PresetRHR
+        Me.spdPSI.TabIndex = 62
         Me.spdPSI.UnderValue = 0
         Me.spdPSI.UnitValue = "PSI"
         '
@@ -1525,9 +1525,9 @@ Partial Class SURFMainWindow
         Me.lblKWHr.BackColor = System.Drawing.Color.FloralWhite
         Me.lblKWHr.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblKWHr.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblKWHr.Location = New System.Drawing.Point(DGV_PresetLOA, 273)
+        Me.lblKWHr.Location = New System.Drawing.Point(38, 273)
         Me.lblKWHr.Name = "lblKWHr"
-        Me.lblKWHr.Size = New System.Drawing.Size(92, DGV_PresetGOFD)
+        Me.lblKWHr.Size = New System.Drawing.Size(92, 21)
         Me.lblKWHr.TabIndex = 60
         Me.lblKWHr.Text = "0"
         Me.lblKWHr.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -1539,8 +1539,8 @@ Partial Class SURFMainWindow
         Me.lblHourMeter.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblHourMeter.Location = New System.Drawing.Point(201, 273)
         Me.lblHourMeter.Name = "lblHourMeter"
-        Me.lblHourMeter.Size = New System.Drawing.Size(92, DGV_PresetGOFD)
-        Me.lblHourMeter.TabIndex = DGV_PresetI3
+        Me.lblHourMeter.Size = New System.Drawing.Size(92, 21)
+        Me.lblHourMeter.TabIndex = 59
         Me.lblHourMeter.Text = "0"
         Me.lblHourMeter.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1551,8 +1551,8 @@ Partial Class SURFMainWindow
         Me.lblFuelRate.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblFuelRate.Location = New System.Drawing.Point(360, 219)
         Me.lblFuelRate.Name = "lblFuelRate"
-        Me.lblFuelRate.Size = New System.Drawing.Size(92, DGV_PresetGOFD)
-        Me.lblFuelRate.TabIndex = DGV_PresetI1
+        Me.lblFuelRate.Size = New System.Drawing.Size(92, 21)
+        Me.lblFuelRate.TabIndex = 57
         Me.lblFuelRate.Text = "0"
         Me.lblFuelRate.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1563,7 +1563,7 @@ Partial Class SURFMainWindow
         Me.Label29.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label29.Location = New System.Drawing.Point(66, 257)
         Me.Label29.Name = "Label29"
-        Me.Label29.Size = New System.Drawing.Size(DGV_PresetLOP, 16)
+        Me.Label29.Size = New System.Drawing.Size(37, 16)
         Me.Label29.TabIndex = 39
         Me.Label29.Text = "KWh"
         Me.Label29.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -1573,9 +1573,9 @@ Partial Class SURFMainWindow
         Me.lblFuellvl.BackColor = System.Drawing.Color.FloralWhite
         Me.lblFuellvl.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblFuellvl.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblFuellvl.Location = New System.Drawing.Point(DGV_PresetLOA, 219)
+        Me.lblFuellvl.Location = New System.Drawing.Point(38, 219)
         Me.lblFuellvl.Name = "lblFuellvl"
-        Me.lblFuellvl.Size = New System.Drawing.Size(92, DGV_PresetGOFD)
+        Me.lblFuellvl.Size = New System.Drawing.Size(92, 21)
         Me.lblFuellvl.TabIndex = 54
         Me.lblFuellvl.Text = "0"
         Me.lblFuellvl.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -1588,7 +1588,7 @@ Partial Class SURFMainWindow
         Me.Label27.Location = New System.Drawing.Point(361, 186)
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(91, 32)
-        Me.Label27.TabIndex = DGV_PresetRC
+        Me.Label27.TabIndex = 56
         Me.Label27.Text = "Rate of Fuel " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Consumption"
         Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1599,7 +1599,7 @@ Partial Class SURFMainWindow
         Me.lblRPM.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblRPM.Location = New System.Drawing.Point(201, 219)
         Me.lblRPM.Name = "lblRPM"
-        Me.lblRPM.Size = New System.Drawing.Size(92, DGV_PresetGOFD)
+        Me.lblRPM.Size = New System.Drawing.Size(92, 21)
         Me.lblRPM.TabIndex = 55
         Me.lblRPM.Text = "0"
         Me.lblRPM.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -1611,7 +1611,7 @@ Partial Class SURFMainWindow
         Me.lblOilHr.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblOilHr.Location = New System.Drawing.Point(360, 273)
         Me.lblOilHr.Name = "lblOilHr"
-        Me.lblOilHr.Size = New System.Drawing.Size(92, DGV_PresetGOFD)
+        Me.lblOilHr.Size = New System.Drawing.Size(92, 21)
         Me.lblOilHr.TabIndex = 49
         Me.lblOilHr.Text = "0"
         Me.lblOilHr.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -1635,7 +1635,7 @@ Partial Class SURFMainWindow
         Me.Label37.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label37.Location = New System.Drawing.Point(374, 256)
         Me.Label37.Name = "Label37"
-        Me.Label37.Size = New System.Drawing.Size(DGV_PresetIDL, 16)
+        Me.Label37.Size = New System.Drawing.Size(65, 16)
         Me.Label37.TabIndex = 48
         Me.Label37.Text = "Oil Hours"
         Me.Label37.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -1647,8 +1647,8 @@ Partial Class SURFMainWindow
         Me.Label38.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label38.Location = New System.Drawing.Point(229, 203)
         Me.Label38.Name = "Label38"
-        Me.Label38.Size = New System.Drawing.Size(DGV_PresetOPS, 16)
-        Me.Label38.TabIndex = DGV_PresetO1
+        Me.Label38.Size = New System.Drawing.Size(36, 16)
+        Me.Label38.TabIndex = 50
         Me.Label38.Text = "RPM"
         Me.Label38.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1671,17 +1671,17 @@ Partial Class SURFMainWindow
         Me.grpUtility.Controls.Add(Me.spdU_Voltage)
         Me.grpUtility.Location = New System.Drawing.Point(5, 3)
         Me.grpUtility.Name = "grpUtility"
-        Me.grpUtility.Size = New System.Drawing.Size(DGV_Preset_AN1, 517)
+        Me.grpUtility.Size = New System.Drawing.Size(171, 517)
         Me.grpUtility.TabIndex = 49
         Me.grpUtility.TabStop = False
         Me.grpUtility.Text = "Utility Readings"
         '
         'btnUScroll
         '
-        Me.btnUScroll.Location = New System.Drawing.Point(DGV_PresetI2, 190)
+        Me.btnUScroll.Location = New System.Drawing.Point(58, 190)
         Me.btnUScroll.Name = "btnUScroll"
-        Me.btnUScroll.Size = New System.Drawing.Size(DGV_PresetO4, DGV_PresetGUFD)
-        Me.btnUScroll.TabIndex = DGV_PresetHiBat
+        Me.btnUScroll.Size = New System.Drawing.Size(53, 23)
+        Me.btnUScroll.TabIndex = 45
         Me.btnUScroll.Text = "Scroll"
         Me.btnUScroll.UseVisualStyleBackColor = True
         '
@@ -1706,7 +1706,7 @@ Partial Class SURFMainWindow
         '
         Me.spdU_Voltage.BackColor = System.Drawing.Color.Transparent
         Me.spdU_Voltage.FiveSubDiv = True
-        Me.spdU_Voltage.Location = New System.Drawing.Point(3, DGV_PresetGOVD)
+        Me.spdU_Voltage.Location = New System.Drawing.Point(3, 25)
         Me.spdU_Voltage.Margin = New System.Windows.Forms.Padding(4)
         Me.spdU_Voltage.MaxValue = 500
         Me.spdU_Voltage.MinValue = 0.0!
@@ -1726,7 +1726,7 @@ Partial Class SURFMainWindow
         Me.grpGLoad.Controls.Add(Me.lblGKW)
         Me.grpGLoad.Controls.Add(Me.spdG_I_R)
         Me.grpGLoad.Controls.Add(Me.spdG_I_S)
-        Me.grpGLoad.Location = New System.Drawing.Point(DGV_RstOilh, 3)
+        Me.grpGLoad.Location = New System.Drawing.Point(181, 3)
         Me.grpGLoad.Name = "grpGLoad"
         Me.grpGLoad.Size = New System.Drawing.Size(486, 212)
         Me.grpGLoad.TabIndex = 48
@@ -1737,7 +1737,7 @@ Partial Class SURFMainWindow
         '
         Me.spdG_I_T.BackColor = System.Drawing.Color.Transparent
         Me.spdG_I_T.FiveSubDiv = True
-        Me.spdG_I_T.Location = New System.Drawing.Point(322, DGV_PresetGOVD)
+        Me.spdG_I_T.Location = New System.Drawing.Point(322, 25)
         Me.spdG_I_T.Margin = New System.Windows.Forms.Padding(4)
         Me.spdG_I_T.MaxValue = 400
         Me.spdG_I_T.MinValue = 0.0!
@@ -1746,7 +1746,7 @@ Partial Class SURFMainWindow
         Me.spdG_I_T.ParameterName = "I  -  T"
         Me.spdG_I_T.Size = New System.Drawing.Size(161, 157)
         Me.spdG_I_T.Speed = 0.0!
-        Me.spdG_I_T.TabIndex = DGV_PresetHiBatD
+        Me.spdG_I_T.TabIndex = 46
         Me.spdG_I_T.UnderValue = 0
         Me.spdG_I_T.UnitValue = "A"
         '
@@ -1755,10 +1755,10 @@ Partial Class SURFMainWindow
         Me.Label52.AutoSize = True
         Me.Label52.BackColor = System.Drawing.Color.Transparent
         Me.Label52.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label52.Location = New System.Drawing.Point(DGV_PresetServerIp, 186)
+        Me.Label52.Location = New System.Drawing.Point(167, 186)
         Me.Label52.Name = "Label52"
         Me.Label52.Size = New System.Drawing.Size(29, 16)
-        Me.Label52.TabIndex = DGV_PresetLOA
+        Me.Label52.TabIndex = 38
         Me.Label52.Text = "KW"
         Me.Label52.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1769,8 +1769,8 @@ Partial Class SURFMainWindow
         Me.lblGKW.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblGKW.Location = New System.Drawing.Point(202, 186)
         Me.lblGKW.Name = "lblGKW"
-        Me.lblGKW.Size = New System.Drawing.Size(75, DGV_PresetGOF)
-        Me.lblGKW.TabIndex = DGV_PresetDCD
+        Me.lblGKW.Size = New System.Drawing.Size(75, 20)
+        Me.lblGKW.TabIndex = 43
         Me.lblGKW.Text = "0"
         Me.lblGKW.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1778,7 +1778,7 @@ Partial Class SURFMainWindow
         '
         Me.spdG_I_R.BackColor = System.Drawing.Color.Transparent
         Me.spdG_I_R.FiveSubDiv = True
-        Me.spdG_I_R.Location = New System.Drawing.Point(1, DGV_PresetGOVD)
+        Me.spdG_I_R.Location = New System.Drawing.Point(1, 25)
         Me.spdG_I_R.Margin = New System.Windows.Forms.Padding(4)
         Me.spdG_I_R.MaxValue = 400
         Me.spdG_I_R.MinValue = 0.0!
@@ -1787,7 +1787,7 @@ Partial Class SURFMainWindow
         Me.spdG_I_R.ParameterName = "I  -  R"
         Me.spdG_I_R.Size = New System.Drawing.Size(161, 157)
         Me.spdG_I_R.Speed = 0.0!
-        Me.spdG_I_R.TabIndex = DGV_PresetDSD
+        Me.spdG_I_R.TabIndex = 44
         Me.spdG_I_R.UnderValue = 0
         Me.spdG_I_R.UnitValue = "A"
         '
@@ -1795,7 +1795,7 @@ Partial Class SURFMainWindow
         '
         Me.spdG_I_S.BackColor = System.Drawing.Color.Transparent
         Me.spdG_I_S.FiveSubDiv = True
-        Me.spdG_I_S.Location = New System.Drawing.Point(161, DGV_PresetGOVD)
+        Me.spdG_I_S.Location = New System.Drawing.Point(161, 25)
         Me.spdG_I_S.Margin = New System.Windows.Forms.Padding(4)
         Me.spdG_I_S.MaxValue = 400
         Me.spdG_I_S.MinValue = 0.0!
@@ -1804,7 +1804,7 @@ Partial Class SURFMainWindow
         Me.spdG_I_S.ParameterName = "I  -  S"
         Me.spdG_I_S.Size = New System.Drawing.Size(161, 157)
         Me.spdG_I_S.Speed = 0.0!
-        Me.spdG_I_S.TabIndex = DGV_PresetHiBat
+        Me.spdG_I_S.TabIndex = 45
         Me.spdG_I_S.UnderValue = 0
         Me.spdG_I_S.UnitValue = "A"
         '
@@ -1815,17 +1815,17 @@ Partial Class SURFMainWindow
         Me.grpGenerator.Controls.Add(Me.spdG_Voltage)
         Me.grpGenerator.Location = New System.Drawing.Point(672, 3)
         Me.grpGenerator.Name = "grpGenerator"
-        Me.grpGenerator.Size = New System.Drawing.Size(DGV_Preset_AN1, 517)
+        Me.grpGenerator.Size = New System.Drawing.Size(171, 517)
         Me.grpGenerator.TabIndex = 39
         Me.grpGenerator.TabStop = False
         Me.grpGenerator.Text = "Generator Readings"
         '
         'btnGScroll
         '
-        Me.btnGScroll.Location = New System.Drawing.Point(DGV_PresetECU, 190)
+        Me.btnGScroll.Location = New System.Drawing.Point(63, 190)
         Me.btnGScroll.Name = "btnGScroll"
-        Me.btnGScroll.Size = New System.Drawing.Size(DGV_PresetO4, DGV_PresetGUFD)
-        Me.btnGScroll.TabIndex = DGV_PresetDSD
+        Me.btnGScroll.Size = New System.Drawing.Size(53, 23)
+        Me.btnGScroll.TabIndex = 44
         Me.btnGScroll.Text = "Scroll"
         Me.btnGScroll.UseVisualStyleBackColor = True
         '
@@ -1842,7 +1842,7 @@ Partial Class SURFMainWindow
         Me.spdG_Freq.ParameterName = "G Freq"
         Me.spdG_Freq.Size = New System.Drawing.Size(161, 157)
         Me.spdG_Freq.Speed = 0.0!
-        Me.spdG_Freq.TabIndex = DGV_PresetDCD
+        Me.spdG_Freq.TabIndex = 43
         Me.spdG_Freq.UnderValue = 0
         Me.spdG_Freq.UnitValue = "Hz"
         '
@@ -1850,7 +1850,7 @@ Partial Class SURFMainWindow
         '
         Me.spdG_Voltage.BackColor = System.Drawing.Color.Transparent
         Me.spdG_Voltage.FiveSubDiv = True
-        Me.spdG_Voltage.Location = New System.Drawing.Point(7, DGV_PresetGOVD)
+        Me.spdG_Voltage.Location = New System.Drawing.Point(7, 25)
         Me.spdG_Voltage.Margin = New System.Windows.Forms.Padding(5)
         Me.spdG_Voltage.MaxValue = 500
         Me.spdG_Voltage.MinValue = 0.0!
@@ -1859,7 +1859,7 @@ Partial Class SURFMainWindow
         Me.spdG_Voltage.ParameterName = " "
         Me.spdG_Voltage.Size = New System.Drawing.Size(161, 157)
         Me.spdG_Voltage.Speed = 0.0!
-        Me.spdG_Voltage.TabIndex = DGV_PresetCHT
+        Me.spdG_Voltage.TabIndex = 42
         Me.spdG_Voltage.UnderValue = 0
         Me.spdG_Voltage.UnitValue = "V"
         '
@@ -1872,7 +1872,7 @@ Partial Class SURFMainWindow
         Me.ParamTab.Controls.Add(Me.btnUpdateParameter)
         Me.ParamTab.Controls.Add(Me.btnLoadFactorySettings)
         Me.ParamTab.Controls.Add(Me.DataGridView1)
-        Me.ParamTab.Location = New System.Drawing.Point(4, DGV_PresetGOVD)
+        Me.ParamTab.Location = New System.Drawing.Point(4, 25)
         Me.ParamTab.Name = "ParamTab"
         Me.ParamTab.Padding = New System.Windows.Forms.Padding(3)
         Me.ParamTab.Size = New System.Drawing.Size(853, 526)
@@ -1885,7 +1885,7 @@ Partial Class SURFMainWindow
         Me.btnSaveParameters.Location = New System.Drawing.Point(10, 329)
         Me.btnSaveParameters.Name = "btnSaveParameters"
         Me.btnSaveParameters.Size = New System.Drawing.Size(142, 29)
-        Me.btnSaveParameters.TabIndex = DGV_PresetStandByHour
+        Me.btnSaveParameters.TabIndex = 112
         Me.btnSaveParameters.Text = "Save Parameters"
         Me.btnSaveParameters.UseVisualStyleBackColor = True
         '
@@ -1912,7 +1912,7 @@ Partial Class SURFMainWindow
         Me.btnLoadFactorySettings.Location = New System.Drawing.Point(703, 141)
         Me.btnLoadFactorySettings.Name = "btnLoadFactorySettings"
         Me.btnLoadFactorySettings.Size = New System.Drawing.Size(142, 29)
-        Me.btnLoadFactorySettings.TabIndex = DGV_PresetReadyMinutes
+        Me.btnLoadFactorySettings.TabIndex = 110
         Me.btnLoadFactorySettings.Text = "Factory Settings"
         Me.btnLoadFactorySettings.UseVisualStyleBackColor = True
         '
@@ -1970,7 +1970,7 @@ Partial Class SURFMainWindow
         Me.StatusStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StatusLabel, Me.OtherSurfStatus})
         Me.StatusStrip.Location = New System.Drawing.Point(0, 585)
         Me.StatusStrip.Name = "StatusStrip"
-        Me.StatusStrip.Size = New System.Drawing.Size(861, DGV_PresetGUF)
+        Me.StatusStrip.Size = New System.Drawing.Size(861, 22)
         Me.StatusStrip.TabIndex = 13
         Me.StatusStrip.Text = "StatusStrip"
         '
@@ -1997,7 +1997,7 @@ Partial Class SURFMainWindow
         Me.MainToolBar.MdiWindowListItem = Me.WindowsMenu
         Me.MainToolBar.Name = "MainToolBar"
         Me.MainToolBar.RenderMode = System.Windows.Forms.ToolStripRenderMode.Professional
-        Me.MainToolBar.Size = New System.Drawing.Size(861, DGV_PresetGOV)
+        Me.MainToolBar.Size = New System.Drawing.Size(861, 24)
         Me.MainToolBar.TabIndex = 16
         Me.MainToolBar.Text = "MenuStrip"
         '
@@ -2007,7 +2007,7 @@ Partial Class SURFMainWindow
         Me.ConnectionMenu.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.ConnectionMenu.ImageTransparentColor = System.Drawing.SystemColors.ActiveBorder
         Me.ConnectionMenu.Name = "ConnectionMenu"
-        Me.ConnectionMenu.Size = New System.Drawing.Size(DGV_PresetLOA, DGV_PresetGOF)
+        Me.ConnectionMenu.Size = New System.Drawing.Size(38, 20)
         Me.ConnectionMenu.Text = "&File"
         '
         'LoadToolStrip
@@ -2016,7 +2016,7 @@ Partial Class SURFMainWindow
         Me.LoadToolStrip.ImageTransparentColor = System.Drawing.Color.Black
         Me.LoadToolStrip.Name = "LoadToolStrip"
         Me.LoadToolStrip.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.O), System.Windows.Forms.Keys)
-        Me.LoadToolStrip.Size = New System.Drawing.Size(215, DGV_PresetGUF)
+        Me.LoadToolStrip.Size = New System.Drawing.Size(215, 22)
         Me.LoadToolStrip.Text = "&Load Parameters"
         '
         'SaveToolStrip
@@ -2025,7 +2025,7 @@ Partial Class SURFMainWindow
         Me.SaveToolStrip.ImageTransparentColor = System.Drawing.Color.Black
         Me.SaveToolStrip.Name = "SaveToolStrip"
         Me.SaveToolStrip.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
-        Me.SaveToolStrip.Size = New System.Drawing.Size(215, DGV_PresetGUF)
+        Me.SaveToolStrip.Size = New System.Drawing.Size(215, 22)
         Me.SaveToolStrip.Text = "&Save Parameters"
         '
         'ToolStripSeparator16
@@ -2037,20 +2037,20 @@ Partial Class SURFMainWindow
         '
         Me.OptionToolStrip.ImageTransparentColor = System.Drawing.Color.Black
         Me.OptionToolStrip.Name = "OptionToolStrip"
-        Me.OptionToolStrip.Size = New System.Drawing.Size(215, DGV_PresetGUF)
+        Me.OptionToolStrip.Size = New System.Drawing.Size(215, 22)
         Me.OptionToolStrip.Text = "Sampling Options"
         '
         'StartToolStrip
         '
         Me.StartToolStrip.ImageTransparentColor = System.Drawing.Color.Black
         Me.StartToolStrip.Name = "StartToolStrip"
-        Me.StartToolStrip.Size = New System.Drawing.Size(215, DGV_PresetGUF)
+        Me.StartToolStrip.Size = New System.Drawing.Size(215, 22)
         Me.StartToolStrip.Text = "Start Sampling"
         '
         'StopToolStrip
         '
         Me.StopToolStrip.Name = "StopToolStrip"
-        Me.StopToolStrip.Size = New System.Drawing.Size(215, DGV_PresetGUF)
+        Me.StopToolStrip.Size = New System.Drawing.Size(215, 22)
         Me.StopToolStrip.Text = "Stop Sampling"
         '
         'ToolStripSeparator19
@@ -2061,7 +2061,7 @@ Partial Class SURFMainWindow
         'ExitToolStripMenuItem1
         '
         Me.ExitToolStripMenuItem1.Name = "ExitToolStripMenuItem1"
-        Me.ExitToolStripMenuItem1.Size = New System.Drawing.Size(215, DGV_PresetGUF)
+        Me.ExitToolStripMenuItem1.Size = New System.Drawing.Size(215, 22)
         Me.ExitToolStripMenuItem1.Text = "E&xit"
         '
         'EditMenu
@@ -2069,7 +2069,7 @@ Partial Class SURFMainWindow
         Me.EditMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CutMenuItem, Me.CopyMenuItem, Me.PasteMenuItem})
         Me.EditMenu.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.EditMenu.Name = "EditMenu"
-        Me.EditMenu.Size = New System.Drawing.Size(40, DGV_PresetGOF)
+        Me.EditMenu.Size = New System.Drawing.Size(40, 20)
         Me.EditMenu.Text = "&Edit"
         '
         'CutMenuItem
@@ -2078,7 +2078,7 @@ Partial Class SURFMainWindow
         Me.CutMenuItem.ImageTransparentColor = System.Drawing.Color.Black
         Me.CutMenuItem.Name = "CutMenuItem"
         Me.CutMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.X), System.Windows.Forms.Keys)
-        Me.CutMenuItem.Size = New System.Drawing.Size(149, DGV_PresetGUF)
+        Me.CutMenuItem.Size = New System.Drawing.Size(149, 22)
         Me.CutMenuItem.Text = "Cu&t"
         '
         'CopyMenuItem
@@ -2087,7 +2087,7 @@ Partial Class SURFMainWindow
         Me.CopyMenuItem.ImageTransparentColor = System.Drawing.Color.Black
         Me.CopyMenuItem.Name = "CopyMenuItem"
         Me.CopyMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
-        Me.CopyMenuItem.Size = New System.Drawing.Size(149, DGV_PresetGUF)
+        Me.CopyMenuItem.Size = New System.Drawing.Size(149, 22)
         Me.CopyMenuItem.Text = "&Copy"
         '
         'PasteMenuItem
@@ -2096,7 +2096,7 @@ Partial Class SURFMainWindow
         Me.PasteMenuItem.ImageTransparentColor = System.Drawing.Color.Black
         Me.PasteMenuItem.Name = "PasteMenuItem"
         Me.PasteMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.V), System.Windows.Forms.Keys)
-        Me.PasteMenuItem.Size = New System.Drawing.Size(149, DGV_PresetGUF)
+        Me.PasteMenuItem.Size = New System.Drawing.Size(149, 22)
         Me.PasteMenuItem.Text = "&Paste"
         '
         'ViewMenu
@@ -2104,7 +2104,7 @@ Partial Class SURFMainWindow
         Me.ViewMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StatusBar, Me.CalenderToolStripMenuItem})
         Me.ViewMenu.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.ViewMenu.Name = "ViewMenu"
-        Me.ViewMenu.Size = New System.Drawing.Size(DGV_PresetHiBat, DGV_PresetGOF)
+        Me.ViewMenu.Size = New System.Drawing.Size(45, 20)
         Me.ViewMenu.Text = "&View"
         '
         'StatusBar
@@ -2113,7 +2113,7 @@ Partial Class SURFMainWindow
         Me.StatusBar.CheckOnClick = True
         Me.StatusBar.CheckState = System.Windows.Forms.CheckState.Checked
         Me.StatusBar.Name = "StatusBar"
-        Me.StatusBar.Size = New System.Drawing.Size(146, DGV_PresetGUF)
+        Me.StatusBar.Size = New System.Drawing.Size(146, 22)
         Me.StatusBar.Text = "&Status Bar"
         '
         'CalenderToolStripMenuItem
@@ -2122,7 +2122,7 @@ Partial Class SURFMainWindow
         Me.CalenderToolStripMenuItem.CheckOnClick = True
         Me.CalenderToolStripMenuItem.CheckState = System.Windows.Forms.CheckState.Checked
         Me.CalenderToolStripMenuItem.Name = "CalenderToolStripMenuItem"
-        Me.CalenderToolStripMenuItem.Size = New System.Drawing.Size(146, DGV_PresetGUF)
+        Me.CalenderToolStripMenuItem.Size = New System.Drawing.Size(146, 22)
         Me.CalenderToolStripMenuItem.Text = "Calender Bar"
         '
         'ToolsMenu
@@ -2130,13 +2130,13 @@ Partial Class SURFMainWindow
         Me.ToolsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Options})
         Me.ToolsMenu.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.ToolsMenu.Name = "ToolsMenu"
-        Me.ToolsMenu.Size = New System.Drawing.Size(49, DGV_PresetGOF)
+        Me.ToolsMenu.Size = New System.Drawing.Size(49, 20)
         Me.ToolsMenu.Text = "&Tools"
         '
         'Options
         '
         Me.Options.Name = "Options"
-        Me.Options.Size = New System.Drawing.Size(DGV_PresetReadyMonday, DGV_PresetGUF)
+        Me.Options.Size = New System.Drawing.Size(117, 22)
         Me.Options.Text = "&Options"
         '
         'WindowsMenu
@@ -2144,37 +2144,37 @@ Partial Class SURFMainWindow
         Me.WindowsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ShowCommunication, Me.ShowSurfStatus, Me.ShowDataCollection, Me.ShowGenReading, Me.ShowParameters})
         Me.WindowsMenu.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.WindowsMenu.Name = "WindowsMenu"
-        Me.WindowsMenu.Size = New System.Drawing.Size(DGV_PresetClientPass, DGV_PresetGOF)
+        Me.WindowsMenu.Size = New System.Drawing.Size(69, 20)
         Me.WindowsMenu.Text = "&Windows"
         '
         'ShowCommunication
         '
         Me.ShowCommunication.Name = "ShowCommunication"
-        Me.ShowCommunication.Size = New System.Drawing.Size(200, DGV_PresetGUF)
+        Me.ShowCommunication.Size = New System.Drawing.Size(200, 22)
         Me.ShowCommunication.Text = "Connection"
         '
         'ShowSurfStatus
         '
         Me.ShowSurfStatus.Name = "ShowSurfStatus"
-        Me.ShowSurfStatus.Size = New System.Drawing.Size(200, DGV_PresetGUF)
+        Me.ShowSurfStatus.Size = New System.Drawing.Size(200, 22)
         Me.ShowSurfStatus.Text = "SURF Status"
         '
         'ShowDataCollection
         '
         Me.ShowDataCollection.Name = "ShowDataCollection"
-        Me.ShowDataCollection.Size = New System.Drawing.Size(200, DGV_PresetGUF)
+        Me.ShowDataCollection.Size = New System.Drawing.Size(200, 22)
         Me.ShowDataCollection.Text = "Data Collection Center"
         '
         'ShowGenReading
         '
         Me.ShowGenReading.Name = "ShowGenReading"
-        Me.ShowGenReading.Size = New System.Drawing.Size(200, DGV_PresetGUF)
+        Me.ShowGenReading.Size = New System.Drawing.Size(200, 22)
         Me.ShowGenReading.Text = "Readings"
         '
         'ShowParameters
         '
         Me.ShowParameters.Name = "ShowParameters"
-        Me.ShowParameters.Size = New System.Drawing.Size(200, DGV_PresetGUF)
+        Me.ShowParameters.Size = New System.Drawing.Size(200, 22)
         Me.ShowParameters.Text = "Parameters"
         '
         'HelpMenu
@@ -2182,14 +2182,14 @@ Partial Class SURFMainWindow
         Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem53, Me.ToolStripMenuItem54, Me.ToolStripMenuItem55, Me.ToolStripSeparator23, Me.ShowAbout})
         Me.HelpMenu.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.HelpMenu.Name = "HelpMenu"
-        Me.HelpMenu.Size = New System.Drawing.Size(DGV_PresetDSD, DGV_PresetGOF)
+        Me.HelpMenu.Size = New System.Drawing.Size(44, 20)
         Me.HelpMenu.Text = "&Help"
         '
         'ToolStripMenuItem53
         '
         Me.ToolStripMenuItem53.Name = "ToolStripMenuItem53"
         Me.ToolStripMenuItem53.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F1), System.Windows.Forms.Keys)
-        Me.ToolStripMenuItem53.Size = New System.Drawing.Size(DGV_Preset_AN4, DGV_PresetGUF)
+        Me.ToolStripMenuItem53.Size = New System.Drawing.Size(174, 22)
         Me.ToolStripMenuItem53.Text = "&Contents"
         '
         'ToolStripMenuItem54
@@ -2197,7 +2197,7 @@ Partial Class SURFMainWindow
         Me.ToolStripMenuItem54.Image = CType(resources.GetObject("ToolStripMenuItem54.Image"), System.Drawing.Image)
         Me.ToolStripMenuItem54.ImageTransparentColor = System.Drawing.Color.Black
         Me.ToolStripMenuItem54.Name = "ToolStripMenuItem54"
-        Me.ToolStripMenuItem54.Size = New System.Drawing.Size(DGV_Preset_AN4, DGV_PresetGUF)
+        Me.ToolStripMenuItem54.Size = New System.Drawing.Size(174, 22)
         Me.ToolStripMenuItem54.Text = "&Index"
         '
         'ToolStripMenuItem55
@@ -2205,18 +2205,18 @@ Partial Class SURFMainWindow
         Me.ToolStripMenuItem55.Image = CType(resources.GetObject("ToolStripMenuItem55.Image"), System.Drawing.Image)
         Me.ToolStripMenuItem55.ImageTransparentColor = System.Drawing.Color.Black
         Me.ToolStripMenuItem55.Name = "ToolStripMenuItem55"
-        Me.ToolStripMenuItem55.Size = New System.Drawing.Size(DGV_Preset_AN4, DGV_PresetGUF)
+        Me.ToolStripMenuItem55.Size = New System.Drawing.Size(174, 22)
         Me.ToolStripMenuItem55.Text = "&Search"
         '
         'ToolStripSeparator23
         '
         Me.ToolStripSeparator23.Name = "ToolStripSeparator23"
-        Me.ToolStripSeparator23.Size = New System.Drawing.Size(DGV_Preset_AN1, 6)
+        Me.ToolStripSeparator23.Size = New System.Drawing.Size(171, 6)
         '
         'ShowAbout
         '
         Me.ShowAbout.Name = "ShowAbout"
-        Me.ShowAbout.Size = New System.Drawing.Size(DGV_Preset_AN4, DGV_PresetGUF)
+        Me.ShowAbout.Size = New System.Drawing.Size(174, 22)
         Me.ShowAbout.Text = "&About ..."
         '
         'DateTimePicker1
@@ -2226,9 +2226,9 @@ Partial Class SURFMainWindow
         Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DateTimePicker1.Location = New System.Drawing.Point(612, 1)
         Me.DateTimePicker1.Name = "DateTimePicker1"
-        Me.DateTimePicker1.Size = New System.Drawing.Size(249, DGV_PresetGOF)
+        Me.DateTimePicker1.Size = New System.Drawing.Size(249, 20)
         Me.DateTimePicker1.TabIndex = 14
-        Me.DateTimePicker1.Value = New Date(2009, 6, DGV_PresetGUFD, 12, 0, 0, 0)
+        Me.DateTimePicker1.Value = New Date(2009, 6, 23, 12, 0, 0, 0)
         '
         'OpenFileDialog1
         '
@@ -2250,7 +2250,7 @@ Partial Class SURFMainWindow
         Me.Label32.Location = New System.Drawing.Point(238, 160)
         Me.Label32.Name = "Label32"
         Me.Label32.Size = New System.Drawing.Size(49, 16)
-        Me.Label32.TabIndex = DGV_PresetHiBatD
+        Me.Label32.TabIndex = 46
         Me.Label32.Text = "Deg. C"
         Me.Label32.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
