@@ -10,7 +10,7 @@ Public Class FaultLog
 
         Call SURFMainWindow.DisableAllButtons()
 
-        SURFMainWindow.ByteToSend(0) = 31
+        SURFMainWindow.ByteToSend(0) = SURFMainWindow.EraseErrorsFC
         SURFMainWindow.ByteToSend(1) = 4
         SURFMainWindow.ByteToSend(2) = 67
         SURFMainWindow.ByteToSend(3) = 8

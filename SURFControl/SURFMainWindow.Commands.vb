@@ -84,7 +84,7 @@ Partial Public Class SURFMainWindow
         DataGridView1.Rows(PresetIPAddr(SurfVersion)).Visible = False
         DataGridView1.Rows(PresetSubnetMask(SurfVersion)).Visible = False
         DataGridView1.Rows(PresetGateway(SurfVersion)).Visible = False
-        If SurfVersion = 0 Then
+        If SurfVersion = SurfVersionCode.SurfAMF Then
             DataGridView1.Rows(DGV_PresetServerIp).Visible = False
             DataGridView1.Rows(DGV_PresetServerName).Visible = False
         End If
@@ -97,7 +97,7 @@ Partial Public Class SURFMainWindow
         DataGridView1.Rows(PresetPhoneNb(SurfVersion)).Visible = True
         DataGridView1.Rows(PresetSiteID(SurfVersion)).Visible = True
         DataGridView1.Rows(PresetDHCP(SurfVersion)).Visible = True
-        If SurfVersion = 0 Then
+        If SurfVersion = SurfVersionCode.SurfAMF Then
             DataGridView1.Rows(DGV_PresetServerIp).Visible = True
             DataGridView1.Rows(DGV_PresetServerName).Visible = True
         End If
@@ -498,19 +498,19 @@ Partial Public Class SURFMainWindow
         ' Codes: 1 RS232, 2 line modem, 3 GSM modem, 4 USB, 5 UDP. Disconnect sets 6, which
         ' matches none of them.
         If btnRS232Check.Checked Then
-            ConnectionType = 1
+            ConnectionType = RS232
         End If
         If btnUSBCheck.Checked Then
-            ConnectionType = 4
+            ConnectionType = USB
         End If
         If btnLineModemCheck.Checked Then
-            ConnectionType = 2
+            ConnectionType = LineModem
         End If
         If btnGSMCheck.Checked Then
-            ConnectionType = 3
+            ConnectionType = GSMModem
         End If
         If btnEthernetCheck.Checked Then
-            ConnectionType = 5
+            ConnectionType = Ethernet
         End If
         '''''
         '''''' Disconnect button enabled
@@ -522,7 +522,7 @@ Partial Public Class SURFMainWindow
         Timer2.Interval = 500
         Timer2.Enabled = True
 
-        If ConnectionType <> 5 Then
+        If ConnectionType <> Ethernet Then
             '''''''' serial IO communication
             If lstCOMPorts.Items.Count = 1 Then
                 lstCOMPorts.SelectedItem = lstCOMPorts.Items(0)
@@ -541,7 +541,7 @@ Partial Public Class SURFMainWindow
                     End Try
 
                 End If
-                If ConnectionType = 4 Or ConnectionType = 1 Then
+                If ConnectionType = USB Or ConnectionType = RS232 Then
                     Timer1.Enabled = True
                     ExpectedMessageLength = ExpectedResponseLength
                     ' On a direct link, DataReceived is raised only once at least three bytes are
@@ -552,7 +552,7 @@ Partial Public Class SURFMainWindow
                     If Serial_Port.IsOpen Then StatusLabel.Text = "Listening On " & lstCOMPorts.SelectedItem & " for device response..."
                     WaitingForSerialDetection = False
                     CommunicationEstablished(0) = False
-                ElseIf ConnectionType = 2 Or ConnectionType = 3 Then
+                ElseIf ConnectionType = LineModem Or ConnectionType = GSMModem Then
                     Timer1.Enabled = False
 
                     Serial_Port.ReceivedBytesThreshold = 1
@@ -563,9 +563,9 @@ Partial Public Class SURFMainWindow
                     ' below: the line-modem string, or the GSM string at GSMInitStringIndex.
                     Timer2.Interval = 50
                     Timer2.Enabled = True
-                    ModemCommStatus = 1
+                    ModemCommStatus = StartModemInitialization
                     ByteIndex = 0
-                    If ConnectionType = 2 Then
+                    If ConnectionType = LineModem Then
                         ' Initialise the modem
                         NbreOfInitBytes = Len(LineModemInitialisingString)
                     Else
@@ -648,7 +648,7 @@ Partial Public Class SURFMainWindow
         ''''' Allows to connect to more than one SURF simultaneously. Only usable with UDP connection
         ConnectToMany.ShowDialog()
         If Not ConnectionCanceled Then
-            ConnectionType = 5
+            ConnectionType = Ethernet
             lstConnectedSurfs.Items.Clear()
             Dim ConnectionIndex As Byte = 0
             Dim CntIndex As Byte
@@ -719,14 +719,14 @@ Partial Public Class SURFMainWindow
         Timer2.Enabled = False
         Timer3.Enabled = False
         RetryCnt = 0
-        If ConnectionType <> 5 Then ''''' For non UDP type of connection
+        If ConnectionType <> Ethernet Then ''''' For non UDP type of connection
             lstCOMPorts.Enabled = True
             btnConnect.Enabled = True
             btnDisconnect.Enabled = False
-            If ConnectionType = 2 Or ConnectionType = 3 Then ''''' Modem type of connection
+            If ConnectionType = LineModem Or ConnectionType = GSMModem Then ''''' Modem type of connection
                 txtPhoneNbre.Enabled = True
             End If
-            ConnectionType = 6
+            ConnectionType = NoConnection
             StatusLabel.Text = "SURF Disconnected"
 
             ' RunWorkerAsync throws InvalidOperationException while the worker is busy, so it is
@@ -742,7 +742,7 @@ Partial Public Class SURFMainWindow
             btnConnect.Enabled = True
             btnConnectToMany.Enabled = True
             btnDisconnect.Enabled = False
-            ConnectionType = 6
+            ConnectionType = NoConnection
             Dim CntIndex As Integer
 
             ' Only slots up to the connected count are reset. The count then goes to zero, so the
@@ -762,8 +762,8 @@ Partial Public Class SURFMainWindow
 
     Private Sub MainsOnlyButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMainsOnly.Click
         ''''' Handles the Mains Only button
-        If OperatingMode <> 4 Then
-            OperatingMode = 4
+        If OperatingMode <> MainsOnlyMode Then
+            OperatingMode = MainsOnlyMode
             DisableAllButtons()
             ByteToSend(0) = 38
             ByteToSend(1) = 4
@@ -775,8 +775,8 @@ Partial Public Class SURFMainWindow
     End Sub
     Private Sub AutoButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAuto.Click
         ''''' Handles the Auto button
-        If OperatingMode <> 3 Then
-            OperatingMode = 3
+        If OperatingMode <> AutoMode Then
+            OperatingMode = AutoMode
             DisableAllButtons()
             ByteToSend(0) = 37
             ByteToSend(1) = 4
@@ -791,8 +791,8 @@ Partial Public Class SURFMainWindow
 
     Private Sub ManualButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnManual.Click
         ''''' Handles the Manual button
-        If OperatingMode <> 2 Then
-            OperatingMode = 2
+        If OperatingMode <> ManualMode Then
+            OperatingMode = ManualMode
             DisableAllButtons()
             ByteToSend(0) = 36
             ByteToSend(1) = 4
@@ -808,7 +808,7 @@ Partial Public Class SURFMainWindow
         ''''' Handles the Turn SURF Off button
         DisableAllButtons()
         ' Off is sent on every click, with no mode check.
-        ByteToSend(0) = 35
+        ByteToSend(0) = ChangeModeFC
         ByteToSend(1) = 4
         ByteToSend(2) = 67
         ByteToSend(3) = 25
@@ -821,7 +821,7 @@ Partial Public Class SURFMainWindow
         ''''' Handles the Test Module button
         DisableAllButtons()
         ' Test Module is sent on every click, with no mode check.
-        ByteToSend(0) = 33
+        ByteToSend(0) = TestModuleFC
         ByteToSend(1) = 4
         ByteToSend(2) = 35
         ByteToSend(3) = 24
@@ -832,15 +832,15 @@ Partial Public Class SURFMainWindow
     Private Sub ViewFaults_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnViewFault.Click
         ''''' Handles the View Faults button
         DisableAllButtons()
-        ByteToSend(0) = 39
+        ByteToSend(0) = ViewErrorFC
         ' SurfVersion 0 uses a different request: byte 2 carries NbreOfFaults, which is then reset
         ' to 0, and requestingFaults is set for the reply.
-        If SurfVersion = 0 Then ''' Original SURF
+        If SurfVersion = SurfVersionCode.SurfAMF Then ''' Original SURF
             ByteToSend(1) = 5
             ByteToSend(2) = NbreOfFaults
             NbreOfFaults = 0
             requestingFaults = True
-        ElseIf SurfVersion = 1 Then
+        ElseIf SurfVersion = SurfVersionCode.SurfVI Then
             ByteToSend(1) = 4
             ByteToSend(2) = 131
             ByteToSend(3) = 27

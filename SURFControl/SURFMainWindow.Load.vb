@@ -27,7 +27,7 @@ Partial Public Class SURFMainWindow
         GSMInitStringIndex = 0
 
         'Communication
-        OtherSurfByteToSend(0) = &H1E
+        OtherSurfByteToSend(0) = NormalDataFC
         OtherSurfByteToSend(1) = &H4
         OtherSurfByteToSend(2) = &HD3
         OtherSurfByteToSend(3) = &H9
@@ -66,10 +66,10 @@ Partial Public Class SURFMainWindow
 
         'Auto detection of modem control signals
         WaitingForSerialDetection = False
-        ModemCommStatus = 0 'serial communication (working or not?)
+        ModemCommStatus = ModemIdle 'serial communication (working or not?)
 
         'Serial communication protocol
-        ConnectionType = 6
+        ConnectionType = NoConnection
 
         'Start with the Communication Tab raised
 

@@ -23,7 +23,7 @@ Partial Public Class SURFMainWindow
             ' In version 1, one byte holds both AN1 and AN2. The bits kept by &HF
             ' choose the AN1 item. A high nibble of 2 gives AN2 item 1, and anything else gives
             ' item 0. For example, 35 masked with 240 is 32, and 32 / 16 = 2.
-            If LV_Index = PresetAN1_AN2(SurfVersion) And SurfVersion = 1 Then
+            If LV_Index = PresetAN1_AN2(SurfVersion) And SurfVersion = SurfVersionCode.SurfVI Then
                 If CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN1_AN2(SurfVersion))) And &HF) <> DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value Then
                     DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN1_AN2(SurfVersion))) And &HF)
                 End If
@@ -33,7 +33,7 @@ Partial Public Class SURFMainWindow
                 Else
                     DataGridView1.Rows(DGV_Preset_AN2).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN2).Cells(2), DataGridViewComboBoxCell).Items.Item(0)
                 End If
-            ElseIf LV_Index = PresetAN3_AN4(SurfVersion) And SurfVersion = 1 Then
+            ElseIf LV_Index = PresetAN3_AN4(SurfVersion) And SurfVersion = SurfVersionCode.SurfVI Then
                 If CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN3_AN4(SurfVersion))) And &HF) <> DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value Then
                     DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN3_AN4(SurfVersion))) And &HF)
                 End If
@@ -42,7 +42,7 @@ Partial Public Class SURFMainWindow
                 Else
                     DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN4).Cells(2), DataGridViewComboBoxCell).Items.Item(0)
                 End If
-            ElseIf LV_Index = PresetOPS(SurfVersion) Or LV_Index = PresetETS(SurfVersion) Or LV_Index = PresetCHT(SurfVersion) Or (LV_Index >= PresetLCL(SurfVersion) And LV_Index <= PresetI5(SurfVersion)) Or LV_Index = PresetECU(SurfVersion) Or LV_Index = PresetSPD(SurfVersion) Or LV_Index = PresetSurfMode(SurfVersion) Or LV_Index = PresetModemType(SurfVersion) Or LV_Index = PresetDHCP(SurfVersion) Or LV_Index = PresetG_PHC(SurfVersion) Or (LV_Index = PresetU_PHC(SurfVersion) And SurfVersion = 0) Then
+            ElseIf LV_Index = PresetOPS(SurfVersion) Or LV_Index = PresetETS(SurfVersion) Or LV_Index = PresetCHT(SurfVersion) Or (LV_Index >= PresetLCL(SurfVersion) And LV_Index <= PresetI5(SurfVersion)) Or LV_Index = PresetECU(SurfVersion) Or LV_Index = PresetSPD(SurfVersion) Or LV_Index = PresetSurfMode(SurfVersion) Or LV_Index = PresetModemType(SurfVersion) Or LV_Index = PresetDHCP(SurfVersion) Or LV_Index = PresetG_PHC(SurfVersion) Or (LV_Index = PresetU_PHC(SurfVersion) And SurfVersion = SurfVersionCode.SurfAMF) Then
                 If CType(DataGridView1.Rows(LV_Index).Cells(2), DataGridViewComboBoxCell).Items.Item(ModifiedParameters(LV_Index)) <> DataGridView1.Rows(LV_Index).Cells(2).Value Then
                     DataGridView1.Rows(LV_Index).Cells(2).Value = CType(DataGridView1.Rows(LV_Index).Cells(2), DataGridViewComboBoxCell).Items.Item(ModifiedParameters(LV_Index))
                 End If
@@ -167,7 +167,7 @@ Partial Public Class SURFMainWindow
                     End If
                     AlternateRowColor()
                 End If
-            ElseIf LV_Index = PresetDate(SurfVersion) And SurfVersion = 0 Then
+            ElseIf LV_Index = PresetDate(SurfVersion) And SurfVersion = SurfVersionCode.SurfAMF Then
                 Dim tempdtp As New DateTimePicker
                 Try
                     ' The string is built day/month/year and parsed as such in any culture. Any
@@ -247,7 +247,7 @@ Partial Public Class SURFMainWindow
                 End If
                 ' The 13 indexes after weekly exercise are skipped and never shown by this loop.
                 LV_Index = LV_Index + 13
-            ElseIf LV_Index <> PresetCT(SurfVersion) And LV_Index <> PresetUserPass(SurfVersion) And LV_Index <> PresetClientPass(SurfVersion) And LV_Index <> PresetPhoneNb(SurfVersion) And LV_Index <> PresetSiteID(SurfVersion) And LV_Index <> PresetServerName(SurfVersion) And LV_Index <> PresetIPAddr(SurfVersion) And LV_Index <> PresetSubnetMask(SurfVersion) And LV_Index <> PresetGateway(SurfVersion) And LV_Index <> PresetServerIp(SurfVersion) And LV_Index <> PresetHourMeter(SurfVersion) And LV_Index <> PresetKWHr(SurfVersion) And ((LV_Index < PresetDate(SurfVersion) Or LV_Index > PresetAmPm(SurfVersion)) And SurfVersion = 0 Or SurfVersion = 1) Then
+            ElseIf LV_Index <> PresetCT(SurfVersion) And LV_Index <> PresetUserPass(SurfVersion) And LV_Index <> PresetClientPass(SurfVersion) And LV_Index <> PresetPhoneNb(SurfVersion) And LV_Index <> PresetSiteID(SurfVersion) And LV_Index <> PresetServerName(SurfVersion) And LV_Index <> PresetIPAddr(SurfVersion) And LV_Index <> PresetSubnetMask(SurfVersion) And LV_Index <> PresetGateway(SurfVersion) And LV_Index <> PresetServerIp(SurfVersion) And LV_Index <> PresetHourMeter(SurfVersion) And LV_Index <> PresetKWHr(SurfVersion) And ((LV_Index < PresetDate(SurfVersion) Or LV_Index > PresetAmPm(SurfVersion)) And SurfVersion = SurfVersionCode.SurfAMF Or SurfVersion = SurfVersionCode.SurfVI) Then
                 If DataGridView1.Rows(LV_Index).Cells(2).Value <> ModifiedParameters(LV_Index) Then
                     DataGridView1.Rows(LV_Index).Cells(2).Value = ModifiedParameters(LV_Index)
                     If LV_Index = PresetCuttOffD(SurfVersion) Or LV_Index = PresetUOF(SurfVersion) Or LV_Index = PresetUUF(SurfVersion) Or LV_Index = PresetUOV(SurfVersion) Or LV_Index = PresetUUV(SurfVersion) Or LV_Index = PresetGOF(SurfVersion) Or LV_Index = PresetGUF(SurfVersion) Or LV_Index = PresetGOV(SurfVersion) Or LV_Index = PresetGUV(SurfVersion) Or LV_Index = PresetOLD(SurfVersion) Or LV_Index = PresetDON(SurfVersion) Or LV_Index = PresetDOF(SurfVersion) Or LV_Index = PresetLOP(SurfVersion) Or LV_Index = PresetLOA(SurfVersion) Or LV_Index = PresetHTP(SurfVersion) Or LV_Index = PresetHTA(SurfVersion) Or LV_Index = PresetDCD(SurfVersion) Or LV_Index = PresetDSD(SurfVersion) Or LV_Index = PresetHiBat(SurfVersion) Or LV_Index = PresetLoBat(SurfVersion) Or LV_Index = PresetRHR(SurfVersion) Or LV_Index = PresetIDL(SurfVersion) Then

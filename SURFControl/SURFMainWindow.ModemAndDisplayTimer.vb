@@ -9,7 +9,7 @@ Partial Public Class SURFMainWindow
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
 
         DateTimePicker1.Value = Date.Now
-        If (ConnectionType) = 6 Then
+        If (ConnectionType) = NoConnection Then
             StatusLabel.Text = "No Connection."
             ' The port scan is retried every tick while no port is listed and Ethernet is not
             ' selected.
@@ -22,7 +22,7 @@ Partial Public Class SURFMainWindow
         If GeneratorLedBlink Then
             ' DeviceType 0 blinks the AMFG light. Any other value blinks the ASTG light. Each tick
             ' toggles between red and dark red.
-            If DeviceType = 0 Then
+            If DeviceType = SURF_AMF Then
                 If AMFGLed.FillColor = Color.Red Then
                     AMFGLed.FillColor = Color.DarkRed
                 Else
@@ -109,7 +109,7 @@ Partial Public Class SURFMainWindow
             If U_V_Scrolling Then
                 ' Unlike the generator, pinning to the first reading applies only when SurfVersion
                 ' is 0. Other versions always cycle all six readings.
-                If Preset_Values(PresetU_PHC(SurfVersion)) = 1 And SurfVersion = 0 Then
+                If Preset_Values(PresetU_PHC(SurfVersion)) = 1 And SurfVersion = SurfVersionCode.SurfAMF Then
                     UVoltageSelection = 0
                 Else
                     UVoltageSelection = (UVoltageSelection + 1) Mod 6
@@ -154,7 +154,7 @@ Partial Public Class SURFMainWindow
             End If
         End If
 
-        If ModemCommStatus = 1 Then
+        If ModemCommStatus = StartModemInitialization Then
             ' ByteIndex is incremented before use, so it is 1-based, matching Mid. A tick where
             ' the worker is busy still consumes an index.
             ByteIndex += 1
@@ -180,7 +180,7 @@ Partial Public Class SURFMainWindow
                         Serial_Port.DiscardInBuffer()
                         ' ConnectionType 2 uses the fixed line-modem string. Any other type sends
                         ' the GSM string chosen by GSMInitStringIndex.
-                        If ConnectionType = 2 Then
+                        If ConnectionType = LineModem Then
                             Serial_Port.Write(Mid(LineModemInitialisingString, ByteIndex, 1), 0, 1)
                         Else
                             Serial_Port.Write(Mid(arrayOfGSMInitString(GSMInitStringIndex), ByteIndex, 1), 0, 1)
@@ -199,7 +199,7 @@ Partial Public Class SURFMainWindow
                 If Not ModemEchoEnabled Then
                     ExpectedMessageLength = 2
                     Serial_Port.ReceivedBytesThreshold = 2
-                    ModemCommStatus = 2
+                    ModemCommStatus = ModemInitSent
                     ByteIndex = 0
                     StatusLabel.Text = "Waiting for modem reply..."
                     ' Disabling and re-enabling restarts the countdown, so the new 5 s interval
@@ -211,7 +211,7 @@ Partial Public Class SURFMainWindow
                 If BackgroundWorker1.IsBusy = False Then
                     Try
                         Serial_Port.DiscardInBuffer()
-                        Serial_Port.Write("" & Chr(13) & "")
+                        Serial_Port.Write(Chr(CarriageReturn))
                     Catch ex As Exception
                         DisableAllButtons()
                         StatusLabel.Text = "Error Writing to Modem. Please Wait... "
@@ -224,7 +224,7 @@ Partial Public Class SURFMainWindow
                     ModemEchoEnabled = False
                     ExpectedMessageLength = 2
                     Serial_Port.ReceivedBytesThreshold = 2
-                    ModemCommStatus = 2
+                    ModemCommStatus = ModemInitSent
                     ByteIndex = 0
                     StatusLabel.Text = "Waiting for modem reply..."
                     Timer2.Enabled = False
@@ -233,11 +233,11 @@ Partial Public Class SURFMainWindow
                 End If
             End If
 
-        ElseIf ModemCommStatus = 2 Then
+        ElseIf ModemCommStatus = ModemInitSent Then
             ' A tick while still in state 2 means the 5 s reply wait ran out. Init restarts from
             ' the first character at one character per 50 ms tick.
             ByteIndex = 0
-            ModemCommStatus = 1
+            ModemCommStatus = StartModemInitialization
             ExpectedMessageLength = 1
             Serial_Port.ReceivedBytesThreshold = 1
             StatusLabel.Text = "Initialization Failed. Sending Initialization Again..."
@@ -245,19 +245,19 @@ Partial Public Class SURFMainWindow
             Timer2.Interval = 50
             Timer2.Enabled = True
 
-        ElseIf ModemCommStatus = 4 Then
+        ElseIf ModemCommStatus = ModemDialingNbre Then
             ' The count is raised before the test, so ticks 1 to 4 dial and the fifth tick gives
             ' up. That allows at most four dial attempts.
             NbreOfDialAttempts += 1
             StatusLabel.Text = "Dialing Attempt " & CStr(NbreOfDialAttempts) & " ."
             If NbreOfDialAttempts < 5 Then
-                ModemCommStatus = 5
+                ModemCommStatus = ModemNbreDialed
                 ExpectedMessageLength = 2
                 Serial_Port.ReceivedBytesThreshold = 2
                 Timer2.Enabled = False
                 Timer2.Interval = 2000
                 Timer2.Enabled = True
-                Dim Command As String = DialString & txtPhoneNbre.Text & "" & Chr(13) & ""
+                Dim Command As String = DialString & txtPhoneNbre.Text & Chr(CarriageReturn)
                 If BackgroundWorker1.IsBusy = False Then
                     Try
                         Serial_Port.DiscardInBuffer()
@@ -268,7 +268,7 @@ Partial Public Class SURFMainWindow
                     End Try
                 End If
             Else
-                ModemCommStatus = 0
+                ModemCommStatus = ModemIdle
                 ModemDisconnecting = False
                 btnConnect.Enabled = True
                 txtPhoneNbre.Enabled = True
@@ -279,7 +279,7 @@ Partial Public Class SURFMainWindow
                 End If
             End If
 
-        ElseIf ModemCommStatus = 10 Then
+        ElseIf ModemCommStatus = ModemGoesOnHook Then
             ' State 10 does not change state itself. ATH0 is re-sent on every 2 s tick until
             ' something else moves the state on.
             ExpectedMessageLength = 2
@@ -290,17 +290,17 @@ Partial Public Class SURFMainWindow
             If BackgroundWorker1.IsBusy = False Then
                 Try
                     Serial_Port.DiscardInBuffer()
-                    Serial_Port.Write("ATH0" & Chr(13) & "")
+                    Serial_Port.Write(GoesOnHook & Chr(CarriageReturn))
                 Catch ex As Exception
                     DisableAllButtons()
                     StatusLabel.Text = "Error Writing to Modem. Please Wait... "
                 End Try
             End If
-        ElseIf ModemCommStatus = 8 Then
+        ElseIf ModemCommStatus = ModemEscapeToCommandMode Then
             ' Hang-up runs as states 8, 9, 10. It sends "+++" with no carriage return, waits 5 s,
             ' then 2 s more, then sends ATH0. The pauses give the modem the silent guard time the
             ' escape sequence needs.
-            ModemCommStatus = 9
+            ModemCommStatus = ModemEscapeToCommandModeSent
             ExpectedMessageLength = 2
             Serial_Port.ReceivedBytesThreshold = 2
             Timer1.Enabled = False
@@ -317,8 +317,8 @@ Partial Public Class SURFMainWindow
                     StatusLabel.Text = "Error Writing to Modem. Please Wait... "
                 End Try
             End If
-        ElseIf ModemCommStatus = 9 Then
-            ModemCommStatus = 10
+        ElseIf ModemCommStatus = ModemEscapeToCommandModeSent Then
+            ModemCommStatus = ModemGoesOnHook
             Timer2.Enabled = False
             Timer2.Interval = 2000
             Timer2.Enabled = True

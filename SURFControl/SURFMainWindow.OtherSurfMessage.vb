@@ -28,15 +28,15 @@ Partial Public Class SURFMainWindow
         Dim len As Boolean
 
         ' With any SurfVersion other than 0 or 1, len stays False and the reply is rejected.
-        If SurfVersion = 0 Then
-            If Not ((Message(0) >= 30 And Message(0) < 39 And (Message(1) + (CInt(Message(2)) << 8)) = ExpectedMessageLength) _
-            Or ((Message(0) = 39 Or Message(0) = 40) And Message(1) = ExpectedMessageLength)) Then
+        If SurfVersion = SurfVersionCode.SurfAMF Then
+            If Not ((Message(0) >= NormalDataFC And Message(0) < ViewErrorFC And (Message(1) + (CInt(Message(2)) << 8)) = ExpectedMessageLength) _
+            Or ((Message(0) = ViewErrorFC Or Message(0) = NoFaultsFC) And Message(1) = ExpectedMessageLength)) Then
                 len = False
             Else
                 len = True
             End If
-        ElseIf SurfVersion = 1 Then
-            If Not (Message(0) = 30) Or Not (Message(1) = ExpectedMessageLength) Then
+        ElseIf SurfVersion = SurfVersionCode.SurfVI Then
+            If Not (Message(0) = NormalDataFC) Or Not (Message(1) = ExpectedMessageLength) Then
                 len = False
             Else
                 len = True

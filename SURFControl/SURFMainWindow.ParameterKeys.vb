@@ -120,7 +120,7 @@ Partial Public Class SURFMainWindow
             ' Buttons are disabled before the request is queued.
             DisableAllButtons()
 
-            ByteToSend(0) = 34
+            ByteToSend(0) = ResetOilHrFC
 
                 ByteToSend(1) = 4
                 ByteToSend(2) = 211

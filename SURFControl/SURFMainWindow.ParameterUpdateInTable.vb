@@ -28,7 +28,7 @@ Partial Public Class SURFMainWindow
 
                 DataGridView1.Rows(i).Cells(2).Value = 0
             End If
-            If i = PresetAN1_AN2(SurfVersion) And SurfVersion = 1 Then
+            If i = PresetAN1_AN2(SurfVersion) And SurfVersion = SurfVersionCode.SurfVI Then
                 ' The low bits of the shared AN1/AN2 byte, masked with &HF, index AN1's
                 ' combo items. Only SurfVersion 1 stores the two inputs packed this way.
                 If CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN1_AN2(SurfVersion)) And &HF) <> DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value Then
@@ -45,7 +45,7 @@ Partial Public Class SURFMainWindow
                 Else
                     DataGridView1.Rows(DGV_Preset_AN2).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN2).Cells(2), DataGridViewComboBoxCell).Items(0)
                 End If
-            ElseIf i = PresetAN3_AN4(SurfVersion) And SurfVersion = 1 Then
+            ElseIf i = PresetAN3_AN4(SurfVersion) And SurfVersion = SurfVersionCode.SurfVI Then
 
                 If CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(PresetAN3_AN4(SurfVersion)) And &HF) <> DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value Then
 
@@ -62,7 +62,7 @@ Partial Public Class SURFMainWindow
                     DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN4).Cells(2), DataGridViewComboBoxCell).Items(0)
                 End If
 
-            ElseIf i = PresetG_PHC(SurfVersion) And SurfVersion = 1 Then
+            ElseIf i = PresetG_PHC(SurfVersion) And SurfVersion = SurfVersionCode.SurfVI Then
                 DataGridView1.Rows(DGV_PresetG_PHC).Cells(2).Value = CType(DataGridView1.Rows(DGV_PresetG_PHC).Cells(2), DataGridViewComboBoxCell).Items(Preset_Values(i))
             ElseIf (i = PresetOPS(SurfVersion)) Or _
                 (i = PresetETS(SurfVersion)) Or _
@@ -74,7 +74,7 @@ Partial Public Class SURFMainWindow
                 (i = PresetModemType(SurfVersion)) Or _
                 (i = PresetDHCP(SurfVersion)) Or _
                 (i = PresetG_PHC(SurfVersion)) Or _
-                ((i = PresetU_PHC(SurfVersion)) And SurfVersion = 0) Then
+                ((i = PresetU_PHC(SurfVersion)) And SurfVersion = SurfVersionCode.SurfAMF) Then
 
                 ' The stored value is used directly as the combo item index, so it must lie within
                 ' the cell's Items range.
@@ -236,7 +236,7 @@ Partial Public Class SURFMainWindow
                     End If
                     AlternateRowColor()
                 End If
-            ElseIf i = PresetDate(SurfVersion) And SurfVersion = 0 Then
+            ElseIf i = PresetDate(SurfVersion) And SurfVersion = SurfVersionCode.SurfAMF Then
                 'Start Date and time
                 Dim Datepicker As New DateTimePicker
                 ModifiedParameters(PresetDate(SurfVersion)) = Preset_Values(PresetDate(SurfVersion))
@@ -348,7 +348,7 @@ Partial Public Class SURFMainWindow
                 (i <> PresetServerIp(SurfVersion)) And _
                 (i <> PresetHourMeter(SurfVersion)) And _
                 (i <> PresetKWHr(SurfVersion)) And _
-            (((i < PresetDate(SurfVersion)) Or (i > PresetAmPm(SurfVersion))) And SurfVersion = 0 Or SurfVersion = 1) Then
+            (((i < PresetDate(SurfVersion)) Or (i > PresetAmPm(SurfVersion))) And SurfVersion = SurfVersionCode.SurfAMF Or SurfVersion = SurfVersionCode.SurfVI) Then
 
                 If DataGridView1.Rows(i).Cells(2).Value <> Preset_Values(i) Then
                     DataGridView1.Rows(i).Cells(2).Value = Preset_Values(i)

@@ -24,7 +24,7 @@ Partial Public Class SURFMainWindow
 
             If e.EventType <> IO.Ports.SerialData.Eof Then
 
-                If (ConnectionType = 4 Or ((ConnectionType = 2) Or (ConnectionType = 3)) And ModemCommStatus = 6) Then
+                If (ConnectionType = USB Or ((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) And ModemCommStatus = ModemOnlineDataMode) Then
 
 
                     Dim TempBufferIndex As Integer
@@ -34,7 +34,7 @@ Partial Public Class SURFMainWindow
                     Serial_Port.Read(Buffer, 0, Serial_Port.ReceivedBytesThreshold)
 
                     If frameComplete Then
-                        If Not (((Buffer(0) >= 30) And (Buffer(0) <= 41))) Then
+                        If Not (((Buffer(0) >= NormalDataFC) And (Buffer(0) <= ViewErrorFC2))) Then
                             UpdatingFailedAtFrameStart = UpdatingFailed
                             Serial_Port.ReceivedBytesThreshold = 3
                             Exit Sub
@@ -51,13 +51,13 @@ Partial Public Class SURFMainWindow
 
                         mLength = TempBuffer(1) + TempBuffer(2) * 256
 
-                        If (TempBuffer(0) >= 30 And TempBuffer(0) < 39) Then
+                        If (TempBuffer(0) >= NormalDataFC And TempBuffer(0) < ViewErrorFC) Then
                             If (mLength = NormalDataBytes(0)) Then
                                 ReDim Preserve TempBuffer(mLength - 1)
                             ElseIf (TempBuffer(1) = NormalDataBytes(1)) Then
                                 ReDim Preserve TempBuffer(TempBuffer(1) - 1)
                             End If
-                        ElseIf (TempBuffer(0) >= 39 And TempBuffer(0) <= 41 And SurfVersion = 1) Then
+                        ElseIf (TempBuffer(0) >= ViewErrorFC And TempBuffer(0) <= ViewErrorFC2 And SurfVersion = SurfVersionCode.SurfVI) Then
                             ReDim Preserve TempBuffer(NormalDataBytes(1) - 1)
                         Else
                             If TempBuffer(1) <= 3 Then
@@ -140,15 +140,15 @@ Partial Public Class SURFMainWindow
                 DataGridView1.Rows(DGV_PresetServerName).Visible = False
                 DataGridView1.Rows(DGV_PresetServerIp).Visible = False
 
-                ComboCell1.Value = "" & ""
+                ComboCell1.Value = ""
                 ComboCell1.Items.Clear()
                 ComboCell1.Items.AddRange(New Object() {"VDO", "VDO-1", "Echlin", "Murphy"})
 
-                ComboCell2.Value = "" & ""
+                ComboCell2.Value = ""
                 ComboCell2.Items.Clear()
                 ComboCell2.Items.AddRange(New Object() {"VDO-1", "VDO-2", "Murphy"})
 
-                ComboCell18.Value = "" & ""
+                ComboCell18.Value = ""
                 ComboCell18.Items.Clear()
                 ComboCell18.Items.AddRange(New Object() {"No", "Line Modem", "GSM Modem"})
 
@@ -185,15 +185,15 @@ Partial Public Class SURFMainWindow
                 DataGridView1.Rows(DGV_PresetServerName).Visible = True
                 DataGridView1.Rows(DGV_PresetServerIp).Visible = True
 
-                ComboCell1.Value = "" & ""
+                ComboCell1.Value = ""
                 ComboCell1.Items.Clear()
                 ComboCell1.Items.AddRange(New Object() {"VDO-10b", "VDO-5b", "Murphy"})
 
-                ComboCell2.Value = "" & ""
+                ComboCell2.Value = ""
                 ComboCell2.Items.Clear()
                 ComboCell2.Items.AddRange(New Object() {"VDO-1", "VDO-2", "Murphy", "PT100"})
 
-                ComboCell18.Value = "" & ""
+                ComboCell18.Value = ""
                 ComboCell18.Items.Clear()
                 ComboCell18.Items.AddRange(New Object() {"No", "GSM Modem"})
 
@@ -211,14 +211,14 @@ Partial Public Class SURFMainWindow
 
         End If
 
-        If ConnectionType = ConnNumber.Ethernet_COMM Or ConnectionType = 4 Or ConnectionType = 1 Or ((ConnectionType = 2) Or (ConnectionType = 3)) And ModemCommStatus = 6 Then
-            If (Message.Length > 0 AndAlso Message(0) = 40 And SurfVersion = SurfVersionCode.SurfAMF) Then
+        If ConnectionType = ConnNumber.Ethernet_COMM Or ConnectionType = USB Or ConnectionType = RS232 Or ((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) And ModemCommStatus = ModemOnlineDataMode Then
+            If (Message.Length > 0 AndAlso Message(0) = NoFaultsFC And SurfVersion = SurfVersionCode.SurfAMF) Then
                 ExpectedMessageLength = 5
                 ExpectedResponseLength = 5
             End If
 
-            If Message.Length < ExpectedMessageLength OrElse (((Message(0) <> ByteToSend_(0) And Message(0) <> 40) And SurfVersion = SurfVersionCode.SurfAMF) Or _
-                ((Not ((Message(0) = 30) And (Message(1) = ExpectedMessageLength)) And (Message(0) <> 39) And (Message(0) <> 40) And Not ((Message(0) = 41) And (Message(1) <= 10))) And SurfVersion = SurfVersionCode.SurfVI)) Then
+            If Message.Length < ExpectedMessageLength OrElse (((Message(0) <> ByteToSend_(0) And Message(0) <> NoFaultsFC) And SurfVersion = SurfVersionCode.SurfAMF) Or _
+                ((Not ((Message(0) = NormalDataFC) And (Message(1) = ExpectedMessageLength)) And (Message(0) <> ViewErrorFC) And (Message(0) <> ViewErrorFC1) And Not ((Message(0) = ViewErrorFC2) And (Message(1) <= 10))) And SurfVersion = SurfVersionCode.SurfVI)) Then
                 WaitingForReply(ActiveUDPPort) = False
                 UpdatingFailed = True
                 If ConnectionType <> ConnNumber.Ethernet_COMM Then
@@ -248,7 +248,7 @@ Partial Public Class SURFMainWindow
                         StatusLabel.Text = "Ethernet Connection Established with " & SURFNames(ConnectedSurfIndices(ActiveUDPPort))
                     End If
 
-                    If Message(0) = 32 Then 'Surf values sent
+                    If Message(0) = SetParamFC Then 'Surf values sent
                         'Check if the values being sent were the values in the Preset_values()
 
                         For ParamIndex As Integer = 0 To PresetHourMeter(SurfVersion) - 1
@@ -268,25 +268,25 @@ Partial Public Class SURFMainWindow
                             End If
                         Next
 
-                    ElseIf Message(0) = 34 Then  'reset oil hr
+                    ElseIf Message(0) = ResetOilHrFC Then  'reset oil hr
                         If Message(OilHrIndex(SurfVersion)) <> 0 Or Message(OilHrIndex(SurfVersion) + 1) <> 0 Then
                             UpdatingFailed = True
                             Exit Sub
                         End If
 
-                    ElseIf Message(0) = 35 Then 'Reset fault
+                    ElseIf Message(0) = ChangeModeFC Then 'Reset fault
                         If Message(GenStatusIndex(SurfVersion)) = 1 And Message(ErrorcodeIndex(SurfVersion)) <> 17 Then
                             UpdatingFailed = True
                             Exit Sub
                         End If
 
                     ElseIf Message(0) = 38 Or Message(0) = 36 Or Message(0) = 37 Then
-                        If Message(ModeIndex(SurfVersion)) <> Message(0) - 35 + 1 Then
+                        If Message(ModeIndex(SurfVersion)) <> Message(0) - ChangeModeFC + 1 Then
                             UpdatingFailed = True
                             Exit Sub
                         End If
 
-                    ElseIf Message(0) = 39 And Message(2) <> NbreOfFaults And SurfVersion = SurfVersionCode.SurfAMF Then
+                    ElseIf Message(0) = ViewErrorFC And Message(2) <> NbreOfFaults And SurfVersion = SurfVersionCode.SurfAMF Then
                         UpdatingFailed = True
                         Exit Sub
                     Else
@@ -302,7 +302,7 @@ Partial Public Class SURFMainWindow
 
                 If (UpdatingFailed = False) Then
 
-                    If (((Message(0) <> 39) And (Message(0) <> 40) And (SurfVersion = SurfVersionCode.SurfAMF)) Or SurfVersion = SurfVersionCode.SurfVI) AndAlso (Message(ModeIndex(SurfVersion)) = 1 Or ByteToSend_(0) = 33) AndAlso ((ConnectionType = 4) Or (ConnectionType = 1) Or ((ConnectionType = 2) Or (ConnectionType = 3)) And ModemCommStatus = 6) Then
+                    If (((Message(0) <> ViewErrorFC) And (Message(0) <> NoFaultsFC) And (SurfVersion = SurfVersionCode.SurfAMF)) Or SurfVersion = SurfVersionCode.SurfVI) AndAlso (Message(ModeIndex(SurfVersion)) = 1 Or ByteToSend_(0) = TestModuleFC) AndAlso ((ConnectionType = USB) Or (ConnectionType = RS232) Or ((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) And ModemCommStatus = ModemOnlineDataMode) Then
                         RetryCnt = 0
                         StatusLabel.Text = "SURF Disconnected" 'More info can later be parsed for the status of the SURF
                         DisableAllButtons()
@@ -311,7 +311,7 @@ Partial Public Class SURFMainWindow
                         WaitingForSerialDetection = False
 
                         If ConnectionType = ConnNumber.LineModem Or ConnectionType = ConnNumber.GSMModem Then
-                            ModemCommStatus = 1
+                            ModemCommStatus = StartModemInitialization
                             Serial_Port.ReceivedBytesThreshold = 1
                             ExpectedMessageLength = 1
                             Timer2.Enabled = False
@@ -330,7 +330,7 @@ Partial Public Class SURFMainWindow
 
                     End If
 
-                    If (Message(0) <> 39) And (Message(0) <> 40) And (SurfVersion = SurfVersionCode.SurfAMF) Or ((Message(0) = 30) And (SurfVersion = SurfVersionCode.SurfVI)) Then
+                    If (Message(0) <> ViewErrorFC) And (Message(0) <> NoFaultsFC) And (SurfVersion = SurfVersionCode.SurfAMF) Or ((Message(0) = NormalDataFC) And (SurfVersion = SurfVersionCode.SurfVI)) Then
                         'Stores the message to be evaluated in the processor array
                         For ArrayIndex As Integer = 0 To ExpectedMessageLength - 1
                             Rec_Byte(ArrayIndex) = Message(ArrayIndex)
@@ -348,7 +348,7 @@ Partial Public Class SURFMainWindow
                             warming_cnt = 0
                         End If
 
-                        If (ByteToSend_(0) = 32 Or ByteToSend_(0) = 34 Or (MainTabs.SelectedTab.Text <> "Parameters")) Then
+                        If (ByteToSend_(0) = SetParamFC Or ByteToSend_(0) = ResetOilHrFC Or (MainTabs.SelectedTab.Text <> "Parameters")) Then
 
                             ' Surf 1 and The Surf Amf have a different pre value and hour meter location 
 
@@ -374,18 +374,18 @@ Partial Public Class SURFMainWindow
 
                         End If
 
-                        If ByteToSend_(0) = 31 Then
+                        If ByteToSend_(0) = EraseErrorsFC Then
 
                             MsgBox("Faults Erased!      ", MsgBoxStyle.Information, "Fault Log")
 
                         End If
                         WaitingForReply(ActiveUDPPort) = False
 
-                    ElseIf Message(0) = 39 Then 'Faults sent 
+                    ElseIf Message(0) = ViewErrorFC Then 'Faults sent 
                         If (SurfVersion = SurfVersionCode.SurfAMF) Then
-                            If NbreOfFaults * 60 + ExpectedMessageLength - 5 <= FaultData.Length Then
+                            If NbreOfFaults * FaultsPacketBytesNbre + ExpectedMessageLength - 5 <= FaultData.Length Then
                                 For ArrayIndex As Integer = 0 To ExpectedMessageLength - 6
-                                    FaultData(ArrayIndex + NbreOfFaults * 60) = Message(ArrayIndex + 3)
+                                    FaultData(ArrayIndex + NbreOfFaults * FaultsPacketBytesNbre) = Message(ArrayIndex + 3)
                                 Next
                                 NbreOfFaults = NbreOfFaults + 1
                                 WaitingForReply(ActiveUDPPort) = False
@@ -399,37 +399,37 @@ Partial Public Class SURFMainWindow
                                 FaultData(i - 2) = Message(i)
                             Next
                         End If
-                    ElseIf Message(0) = 40 And SurfVersion = SurfVersionCode.SurfVI Then ' Faults sent of Surf with Ver Code 1
+                    ElseIf Message(0) = ViewErrorFC1 And SurfVersion = SurfVersionCode.SurfVI Then ' Faults sent of Surf with Ver Code 1
                         For i As Integer = 2 To ExpectedMessageLength - 3
                             FaultData(ExpectedMessageLength + i - 6) = Message(i) ' This faults data is not used , we just want to get data
                         Next
-                    ElseIf Message(0) = 41 And SurfVersion = SurfVersionCode.SurfVI Then 'Resets and faults sent of Surf with Ver Code 1
+                    ElseIf Message(0) = ViewErrorFC2 And SurfVersion = SurfVersionCode.SurfVI Then 'Resets and faults sent of Surf with Ver Code 1
                         NbreOfFaults = Message(1)
                         For i As Integer = 2 To ExpectedMessageLength - 3
                             FaultData(ExpectedMessageLength * 2 + i - 10) = Message(i)
                         Next
                         OpenFaultLogWindow = True
                         WaitingForReply(ActiveUDPPort) = False
-                    ElseIf Message(0) = 40 And SurfVersion = SurfVersionCode.SurfAMF Then 'If Fault list readings are complete
+                    ElseIf Message(0) = NoFaultsFC And SurfVersion = SurfVersionCode.SurfAMF Then 'If Fault list readings are complete
                         requestingFaults = False
                         OpenFaultLogWindow = True
                         WaitingForReply(ActiveUDPPort) = False
                     End If
                 End If
             End If
-        ElseIf (ConnectionType = 2 Or ConnectionType = 3) And ModemCommStatus >= 2 Then
+        ElseIf (ConnectionType = LineModem Or ConnectionType = GSMModem) And ModemCommStatus >= ModemInitSent Then
             'this might be a modem message...
 
-            If ((Message(0) = &H30) And (Message(1) = 13)) Then 'accept Char(48) & Chr(13) as response
+            If ((Message(0) = OK) And (Message(1) = CarriageReturn)) Then 'accept Char(48) & Chr(13) as response
 
-                If ModemCommStatus = 2 Then
-                    ModemCommStatus = 4
+                If ModemCommStatus = ModemInitSent Then
+                    ModemCommStatus = ModemDialingNbre
                     NbreOfDialAttempts = 0
                     StatusLabel.Text = "Modem Initialized..."
-                ElseIf ModemCommStatus = 10 Then
+                ElseIf ModemCommStatus = ModemGoesOnHook Then
                     If ModemDisconnecting Then  'Disconnect modem in the UI
 
-                        ModemCommStatus = 0
+                        ModemCommStatus = ModemIdle
                         ModemDisconnecting = False
 
                         btnConnect.Enabled = True
@@ -440,22 +440,22 @@ Partial Public Class SURFMainWindow
                         Timer2.Interval = 500
                         Timer2.Enabled = True
 
-                        ConnectionType = 6
+                        ConnectionType = NoConnection
                         BackgroundWorker1.RunWorkerAsync()
                     Else  'Disconnect modem (the controllers connection to the surf)
                         Timer1.Enabled = False
-                        ModemCommStatus = 4
+                        ModemCommStatus = ModemDialingNbre
                         Timer2.Enabled = False
                         Timer2.Interval = 30000
                         Timer2.Enabled = True
                     End If
-                ElseIf ModemCommStatus = 9 Then
-                    ModemCommStatus = 10
+                ElseIf ModemCommStatus = ModemEscapeToCommandModeSent Then
+                    ModemCommStatus = ModemGoesOnHook
 
                 End If
 
-            ElseIf ((Message(0) = &H31) And ModemCommStatus = 5) Then
-                ModemCommStatus = 6
+            ElseIf ((Message(0) = Connect) And ModemCommStatus = ModemNbreDialed) Then
+                ModemCommStatus = ModemOnlineDataMode
                 WaitingForSerialDetection = False
                 CommunicationEstablished(ActiveUDPPort) = False
                 Serial_Port.ReceivedBytesThreshold = 3
@@ -473,44 +473,44 @@ Partial Public Class SURFMainWindow
                 Timer1.Enabled = True
 
             Else
-                If (Message(0) = &H33) And Message(1) = 13 Then
+                If (Message(0) = Nocarrier) And Message(1) = CarriageReturn Then
                     StatusLabel.Text = "No Carrier."
 
-                ElseIf (Message(0) = &H37) And Message(1) = 13 Then
+                ElseIf (Message(0) = BusyTone) And Message(1) = CarriageReturn Then
                     StatusLabel.Text = "Busy Tone."
 
-                ElseIf (Message(0) = &H36) And Message(1) = 13 Then
+                ElseIf (Message(0) = NoDialTone) And Message(1) = CarriageReturn Then
                     StatusLabel.Text = "No Dial Tone."
 
-                ElseIf (Message(0) = &H34 And Message(1) = 13) Then
+                ElseIf (Message(0) = ErrorReply And Message(1) = CarriageReturn) Then
                     StatusLabel.Text = "Error."
 
                 End If
 
                 Serial_Port.DiscardInBuffer() 'Empty the buffer and try again
 
-                If ModemCommStatus = 5 Then
-                    ModemCommStatus = 10
+                If ModemCommStatus = ModemNbreDialed Then
+                    ModemCommStatus = ModemGoesOnHook
 
-                ElseIf ModemCommStatus = 2 Then
-                    ModemCommStatus = 1
+                ElseIf ModemCommStatus = ModemInitSent Then
+                    ModemCommStatus = StartModemInitialization
                     GSMInitStringIndex = CByte((GSMInitStringIndex + 1) Mod 3)
                     Timer2.Enabled = False
                     Timer2.Interval = 50
                     Timer2.Enabled = True
 
-                ElseIf ModemCommStatus = 9 Then
+                ElseIf ModemCommStatus = ModemEscapeToCommandModeSent Then
 
                     Timer2.Enabled = False
                     Timer2.Interval = 5000
                     Timer2.Enabled = True
 
-                    ModemCommStatus = 8
+                    ModemCommStatus = ModemEscapeToCommandMode
 
                 End If
             End If
 
-        ElseIf (ConnectionType = 2 Or ConnectionType = 3) And ModemCommStatus < 2 Then
+        ElseIf (ConnectionType = LineModem Or ConnectionType = GSMModem) And ModemCommStatus < ModemInitSent Then
             ModemEchoEnabled = True
         End If
 

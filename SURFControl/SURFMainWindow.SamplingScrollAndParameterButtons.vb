@@ -13,7 +13,7 @@ Partial Public Class SURFMainWindow
 
         ' For device types 1 and 3, readings 20 to 26 are never logged, whatever the
         ' sampling options chose.
-        If DeviceType = 1 Or DeviceType = 3 Then
+        If DeviceType = SURF_AST Or DeviceType = SURF_AST_ES Then
             For v1 = 20 To 26
                 ReadingsToSample(v1) = False
             Next
@@ -106,7 +106,7 @@ Partial Public Class SURFMainWindow
 
             ' Unlike the generator side, the single-phase lock applies only when SurfVersion is 0.
             ' Other versions always cycle through all six.
-            If Preset_Values(PresetU_PHC(SurfVersion)) = 1 And SurfVersion = 0 Then
+            If Preset_Values(PresetU_PHC(SurfVersion)) = 1 And SurfVersion = SurfVersionCode.SurfAMF Then
                 UVoltageSelection = 0
             Else
                 UVoltageSelection = (UVoltageSelection + 1) Mod 6
@@ -143,7 +143,7 @@ Partial Public Class SURFMainWindow
 
         DisableAllButtons()
 
-        ByteToSend(0) = &H20
+        ByteToSend(0) = SetParamFC
         ByteToSend(1) = SetParametersBytes(SurfVersion)
 
         ' The CRC is seeded with FF/FF before any byte is folded in. Both handlers reseed, so a
@@ -195,7 +195,7 @@ Partial Public Class SURFMainWindow
 
         CRCHi = &HFF
         CRCLo = &HFF
-        ByteToSend(0) = &H20
+        ByteToSend(0) = SetParamFC
         ByteToSend(1) = SetParametersBytes(SurfVersion)
         ByteToSend(2) = 5
         ByteToSend(3) = 0
@@ -301,7 +301,7 @@ Partial Public Class SURFMainWindow
         ByteToSend(103) = 0
         ' Only these two versions set bytes above 103. Any other SurfVersion keeps whatever
         ' ByteToSend already holds there.
-        If SurfVersion = 0 Then
+        If SurfVersion = SurfVersionCode.SurfAMF Then
             ByteToSend(104) = 0
             ByteToSend(105) = 0
             ByteToSend(106) = 0
@@ -370,7 +370,7 @@ Partial Public Class SURFMainWindow
             ByteToSend(169) = 0
             ByteToSend(170) = 0
             ByteToSend(171) = 0
-        ElseIf SurfVersion = 1 Then
+        ElseIf SurfVersion = SurfVersionCode.SurfVI Then
             ByteToSend(104) = 33
             ByteToSend(105) = 0
             ByteToSend(106) = 0

@@ -11,7 +11,7 @@ Partial Public Class SURFMainWindow
         ' With ConnectionType 5 and the active port not selected for sampling, the Else branch
         ' logs every other selected, communicating controller from its Rec_Bytex row. In every
         ' other case only the active port is logged, from Rec_Byte.
-        If (ConnectionType <> 5) Or (SurfsToSample(CInt(ActiveUDPPort)) = True) Then
+        If (ConnectionType <> Ethernet) Or (SurfsToSample(CInt(ActiveUDPPort)) = True) Then
             If CommunicationEstablished(CInt(ActiveUDPPort)) = True Then
                 ' The timestamp is the picker's value, turned into text with the current culture's
                 ' date format.
@@ -147,7 +147,7 @@ Partial Public Class SURFMainWindow
                 End If
 
                 ' Utility voltages and utility frequency are logged only for device types 0 and 2.
-                If (DeviceType = 0) Or (DeviceType = 2) Then
+                If (DeviceType = SURF_AMF) Or (DeviceType = SURF_AMF_ES) Then
                     For i As Integer = 20 To 25
                         If ReadingsToSample(i) Then
                             ' i runs from 20 to 25, so 2 * i - 40 gives offsets 0, 2, ..., 10.

@@ -194,7 +194,7 @@ Partial Public Class SURFMainWindow
                 If RequestToSend = False Then
                     UpdateScreen()
                     ' Default 4-byte poll frame, sent whenever nothing is queued.
-                    ByteToSend_(0) = &H1E
+                    ByteToSend_(0) = NormalDataFC
                     ByteToSend_(1) = &H4
                     ByteToSend_(2) = &HD3
                     ByteToSend_(3) = &H9
@@ -202,7 +202,7 @@ Partial Public Class SURFMainWindow
                     ' The fault count is patched into byte 2 of this request, so the CRC must be
                     ' recomputed afterwards. It is seeded with &HFFFF, covers bytes 0 to 2, and
                     ' goes into bytes 3 and 4.
-                    If (ByteToSend(0) = &H27) And SurfVersion = 0 Then
+                    If (ByteToSend(0) = ViewErrorFC) And SurfVersion = SurfVersionCode.SurfAMF Then
                         ByteToSend(2) = NbreOfFaults
                         CRCHi = &HFF
                         CRCLo = &HFF
@@ -219,17 +219,17 @@ Partial Public Class SURFMainWindow
                     Next
                     RequestToSend = False
                 End If
-                If ((ByteToSend_(0) = &H27) And SurfVersion = 0) Then
+                If ((ByteToSend_(0) = ViewErrorFC) And SurfVersion = SurfVersionCode.SurfAMF) Then
                     ' This request on SurfVersion 0 has a fixed reply size. Every other frame
                     ' expects the per-version NormalDataBytes.
-                    ExpectedResponseLength = 66
+                    ExpectedResponseLength = ViewFaultsBytes
                 Else
                     ExpectedResponseLength = NormalDataBytes(SurfVersion)
                 End If
                 ' Disabling and re-enabling the timer restarts the countdown, so the new interval
                 ' applies from this tick.
                 Timer1.Enabled = False 'reset the timer
-                If ByteToSend_(0) = &H27 Then Timer1.Interval = 150 Else Timer1.Interval = 1000
+                If ByteToSend_(0) = ViewErrorFC Then Timer1.Interval = 150 Else Timer1.Interval = 1000
                 Timer1.Enabled = True
             Else 'reply was expected:
                 ' A failed update clears the pending wait once, without counting a timeout.
@@ -237,12 +237,12 @@ Partial Public Class SURFMainWindow
                     UpdatingFailed = False
                     WaitingForReply(ActiveUDPPort) = False
                 Else
-                    If ByteToSend_(0) <> &H21 Then 'no reply was expected from the ECU 
+                    If ByteToSend_(0) <> TestModuleFC Then 'no reply was expected from the ECU 
                         RequestTimeOut(ActiveUDPPort) = RequestTimeOut(ActiveUDPPort) + 1
                         ' Modem links (types 2 and 3) allow 20 unanswered ticks,
                         ' the others 10. The counter is compared for an exact value, so it must be
                         ' reset to 0 whenever a wait starts.
-                        If (((ConnectionType = 2) Or (ConnectionType = 3)) And (RequestTimeOut(ActiveUDPPort) = 20)) Or (Not ((ConnectionType = 2) Or (ConnectionType = 3)) And (RequestTimeOut(ActiveUDPPort) = 10)) Then '2 second then time out (GSM Modem)
+                        If (((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) And (RequestTimeOut(ActiveUDPPort) = 20)) Or (Not ((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) And (RequestTimeOut(ActiveUDPPort) = 10)) Then '2 second then time out (GSM Modem)
                             RequestTimeOut(ActiveUDPPort) = 0
                             WaitingForReply(ActiveUDPPort) = False
                             frameComplete = True
@@ -253,15 +253,15 @@ Partial Public Class SURFMainWindow
                                 RetryCnt = 0
                                 WaitingForSerialDetection = False
                                 CommunicationEstablished(ActiveUDPPort) = False
-                                If ((ConnectionType = 2) Or (ConnectionType = 3)) Then
-                                    ' Modem links are handed to Timer2 at 50 ms (&H32) with a
+                                If ((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) Then
+                                    ' Modem links are handed to Timer2 at 50 ms with a
                                     ' 2-byte receive threshold, and Timer1 is stopped here.
-                                    ModemCommStatus = 8
+                                    ModemCommStatus = ModemEscapeToCommandMode
                                     Serial_Port.ReceivedBytesThreshold = 2
                                     ExpectedMessageLength = 2
                                     Timer1.Enabled = False
                                     Timer2.Enabled = False
-                                    Timer2.Interval = &H32
+                                    Timer2.Interval = 50
                                     Timer2.Enabled = True
                                 End If
                                 StatusLabel.Text = "Re-establishing Connection"
@@ -275,7 +275,7 @@ Partial Public Class SURFMainWindow
                 End If
             End If
             ' Serial-style links: types 4 and 1, or a modem only once ModemCommStatus is 6.
-            If (ConnectionType = 4) Or (ConnectionType = 1) Or (((ConnectionType = 2) Or (ConnectionType = 3)) And (ModemCommStatus = 6)) Then
+            If (ConnectionType = USB) Or (ConnectionType = RS232) Or (((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) And (ModemCommStatus = ModemOnlineDataMode)) Then
                 ' Nothing is opened or written while BackgroundWorker1 is busy. A write failure
                 ' below is what starts it.
                 If Serial_Port.IsOpen = False And BackgroundWorker1.IsBusy = False Then
@@ -310,7 +310,7 @@ Partial Public Class SURFMainWindow
                         End Try
                     End If
                 End If
-            ElseIf ConnectionType = 5 Then 'If its AMF100mobile with UDP connection, send to active Surf:
+            ElseIf ConnectionType = Ethernet Then 'If its AMF100mobile with UDP connection, send to active Surf:
                 If WaitingForReply(ActiveUDPPort) = False Then
                     WaitingForReply(ActiveUDPPort) = True
                     RequestTimeOut(ActiveUDPPort) = 0
@@ -341,7 +341,7 @@ Partial Public Class SURFMainWindow
             End If
         Else 'communication is not established
             Timer1.Interval = 1000
-            If ((ConnectionType = 4) Or (ConnectionType = 1) Or (((ConnectionType = 2) Or (ConnectionType = 3)) And (ModemCommStatus = 6))) Then
+            If ((ConnectionType = USB) Or (ConnectionType = RS232) Or (((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) And (ModemCommStatus = ModemOnlineDataMode))) Then
                 ' Detection sends the 4-byte OtherSurfByteToSend frame, then waits. The counter
                 ' resets after passing 3, so once cycling at 1000 ms the request repeats every 5
                 ' ticks.
@@ -381,9 +381,9 @@ Partial Public Class SURFMainWindow
                         WaitingForSerialDetection = False
                     End If
                 End If
-            ElseIf ConnectionType = 5 Then 'If its AMF100mobile with UDP connection, send Broadcast ping message every 1 second
+            ElseIf ConnectionType = Ethernet Then 'If its AMF100mobile with UDP connection, send Broadcast ping message every 1 second
                 If WaitingForSerialDetection = False Then
-                    ByteToSend_(0) = &H1E
+                    ByteToSend_(0) = NormalDataFC
                     ByteToSend_(1) = &H4
                     ByteToSend_(2) = &HD3
                     ByteToSend_(3) = &H9
@@ -421,7 +421,7 @@ Partial Public Class SURFMainWindow
             End If
         End If
         'Monitoring the other Surfs:
-        If ConnectionType = 5 Then 'AMF100mobile
+        If ConnectionType = Ethernet Then 'AMF100mobile
             ' The loop variable is an Integer, so with NbreOfConnectedSurf = 0 the bound is -1
             ' and the loop does not run.
             For i = 0 To NbreOfConnectedSurf - 1

@@ -27,7 +27,7 @@ Partial Public Class SURFMainWindow
             If DeviceType <> Rec_Byte(SurfTypeIndex(SurfVersion)) Then
                 DeviceType = Rec_Byte(SurfTypeIndex(SurfVersion))
                 'Notice that the SurfVersion is not changed.  Changing this here would trigger a windows message that could bounce back on itself.
-                If DeviceType = 1 Or DeviceType = 3 Then
+                If DeviceType = SURF_AST Or DeviceType = SURF_AST_ES Then
                     pnlAST.Visible = True
                     pnlAMF.Visible = False
                     lblUStatus.Visible = False
@@ -82,7 +82,7 @@ Partial Public Class SURFMainWindow
                     DataGridView1.Rows(DGV_PresetUUVD).Visible = True
                     ' The PHC row is shown again only for version 0. In version 1 it keeps
                     ' whatever visibility it already had.
-                    If SurfVersion = 0 Then
+                    If SurfVersion = SurfVersionCode.SurfAMF Then
                         DataGridView1.Rows(DGV_PresetU_PHC).Visible = True
                     End If
                 End If
@@ -399,7 +399,7 @@ Partial Public Class SURFMainWindow
 
             '-------------------Display event Status for the different outputs---------------------
             temporary = Rec_Byte(OutputsIndex(SurfVersion))
-            If SurfVersion = 0 Then
+            If SurfVersion = SurfVersionCode.SurfAMF Then
                 If temporary / 32 >= 1 Then
                     O6Led.FillColor = Color.Red
                 Else
@@ -451,7 +451,7 @@ Partial Public Class SURFMainWindow
                     DateTimePicker2.Value = System.DateTime.Now
                 End Try
                 lblGStatus.Text = Generator_Status(SurfVersion, Rec_Byte(GenStatusIndex(SurfVersion)))
-            ElseIf SurfVersion = 1 Then
+            ElseIf SurfVersion = SurfVersionCode.SurfVI Then
                 If temporary / 128 >= 1 Then
                     O6Led.FillColor = Color.Red
                 Else
@@ -588,13 +588,13 @@ Partial Public Class SURFMainWindow
             ' Mode 4 is always applied. Modes 3 and 2 are only taken while their button is
             ' enabled; otherwise OperatingMode keeps its previous value.
             If Rec_Byte(ModeIndex(SurfVersion)) = 4 Then
-                OperatingMode = 4
+                OperatingMode = MainsOnlyMode
                 If btnMainsOnly.Enabled Then btnMainsOnly.Checked = True
             ElseIf Rec_Byte(ModeIndex(SurfVersion)) = 3 And btnAuto.Enabled Then
-                OperatingMode = 3
+                OperatingMode = AutoMode
                 If btnAuto.Enabled Then btnAuto.Checked = True
             ElseIf Rec_Byte(ModeIndex(SurfVersion)) = 2 And btnManual.Enabled Then
-                OperatingMode = 2
+                OperatingMode = ManualMode
                 If btnManual.Enabled Then btnManual.Checked = True
             End If
 
@@ -604,7 +604,7 @@ Partial Public Class SURFMainWindow
                 ' listed in this Select leave the lamps and GeneratorLedBlink as they were on the
                 ' previous pass.
                 Case 0, 1, 2, 6, 8, 9, 10, 11, 12, 13, 14, 15, 16, 17, 18, 19, 20, 35, 39, 40, 41, 42, 43, 44      'Successful Stop State or Anomaly or no Status available
-                    If DeviceType = 0 Or DeviceType = 2 Then
+                    If DeviceType = SURF_AMF Or DeviceType = SURF_AMF_ES Then
                         AMFGLed.FillColor = Color.DarkRed
                         AMFCont_G.FillColor = Color.DarkGreen
                     Else
@@ -614,14 +614,14 @@ Partial Public Class SURFMainWindow
                     GeneratorLedBlink = False
                 ' The generator lamp colour is left unchanged here; only the blink flag is set.
                 Case 3, 27, 28                              'Start Inhibition   '27 :Low Coolant Level Temperature had reached a threshold for a time that requires us to inhibit start. Not fault logged.
-                    If DeviceType = 0 Or DeviceType = 2 Then
+                    If DeviceType = SURF_AMF Or DeviceType = SURF_AMF_ES Then
                         AMFCont_G.FillColor = Color.DarkGreen
                     Else
                         ASTCont_G.FillColor = Color.DarkGreen
                     End If
                     GeneratorLedBlink = True
                 Case 4                                      'Failed to stop
-                    If DeviceType = 0 Or DeviceType = 2 Then
+                    If DeviceType = SURF_AMF Or DeviceType = SURF_AMF_ES Then
                         AMFGLed.FillColor = Color.Red
                         AMFCont_G.FillColor = Color.DarkGreen
                     Else
@@ -630,14 +630,14 @@ Partial Public Class SURFMainWindow
                     End If
                     GeneratorLedBlink = False
                 Case 36, 37, 38
-                    If DeviceType = 0 Or DeviceType = 2 Then
+                    If DeviceType = SURF_AMF Or DeviceType = SURF_AMF_ES Then
                         AMFCont_G.FillColor = Color.DarkGreen
                     Else
                         ASTCont_G.FillColor = Color.DarkGreen
                     End If
                     GeneratorLedBlink = True
                 Case 31                                                             'During Fuel Cut_off Delay
-                    If DeviceType = 0 Or DeviceType = 2 Then
+                    If DeviceType = SURF_AMF Or DeviceType = SURF_AMF_ES Then
                         AMFGLed.FillColor = Color.Red
                         AMFCont_G.FillColor = Color.DarkGreen
                     Else
@@ -646,7 +646,7 @@ Partial Public Class SURFMainWindow
                     End If
                     GeneratorLedBlink = False
                 Case 5, 32, 33
-                    If DeviceType = 0 Or DeviceType = 2 Then
+                    If DeviceType = SURF_AMF Or DeviceType = SURF_AMF_ES Then
                         AMFGLed.FillColor = Color.Red
                         AMFCont_G.FillColor = Color.LawnGreen
                     Else
@@ -655,7 +655,7 @@ Partial Public Class SURFMainWindow
                     End If
                     GeneratorLedBlink = False
                 Case 34                                 'Cool Down Sequence Aborted because the Remote Start state returned to ON (94)
-                    If DeviceType = 0 Or DeviceType = 2 Then
+                    If DeviceType = SURF_AMF Or DeviceType = SURF_AMF_ES Then
                         AMFGLed.FillColor = Color.Red
                         AMFCont_G.FillColor = Color.DarkGreen
                     Else
@@ -665,7 +665,7 @@ Partial Public Class SURFMainWindow
                     GeneratorLedBlink = False
             End Select
             '---------   Detect status of UTILITY or ENGINE or if start is inhibited, then Light the LED accordingly -------------
-            If DeviceType = 0 Or DeviceType = 2 Then
+            If DeviceType = SURF_AMF Or DeviceType = SURF_AMF_ES Then
                 '------------------Display Utility RN Voltage------------------
                 temporary = Rec_Byte(U_V_RN(SurfVersion) + 2 * UVoltageSelection + 1) * 256 + Rec_Byte(U_V_RN(SurfVersion) + 2 * UVoltageSelection)
                 ' The mains section only exists for types 0 and 2, matching the layout chosen at
@@ -761,57 +761,57 @@ Partial Public Class SURFMainWindow
                     FaultLog.DataGridView1.Rows.Clear()
                     FaultLog.DataGridView1.ReadOnly = True      'Prevent changing the information that appears in the Fault log
                     ReDim faultinfo(18)
-                    If SurfVersion = 0 Then
+                    If SurfVersion = SurfVersionCode.SurfAMF Then
                         ' Version 0 records are 60 bytes each. 32-bit values are stored high word
                         ' first, each word little-endian, e.g. bytes 15, 14, 17, 16.
                         For i = 0 To NbreOfFaults - 1
                             faultinfo(0) = CStr(i + 1)
-                            faultinfo(1) = FaultData(60 * i + 48).ToString & "/" & FaultData(60 * i + 50).ToString & "/" & (FaultData(60 * i + 52) + 2000).ToString & " " & (FaultData(60 * i + 58) * 12 + (FaultData(60 * i + 54) Mod 12)).ToString & ":" & FaultData(60 * i + 56).ToString("##,00")
-                            faultinfo(2) = ErrorCodeDescription(FaultData(60 * i + 1) * 256 + FaultData(60 * i))
-                            faultinfo(3) = CStr(Math.Round((FaultData(60 * i + 15) * 256 ^ 3 + FaultData(60 * i + 14) * 256 ^ 2 + FaultData(60 * i + 17) * 256 + FaultData(60 * i + 16)) / 10, 1))
-                            faultinfo(4) = CStr(Math.Round((FaultData(60 * i + 19) * 256 ^ 3 + FaultData(60 * i + 18) * 256 ^ 2 + FaultData(60 * i + 21) * 256 + FaultData(60 * i + 20)) / 10, 1))
-                            faultinfo(5) = CStr(Math.Round((FaultData(60 * i + 23) * 256 ^ 3 + FaultData(60 * i + 22) * 256 ^ 2 + FaultData(60 * i + 25) * 256 + FaultData(60 * i + 24)) / 10, 1))
-                            faultinfo(6) = CStr(FaultData(60 * i + 3) * 256 + FaultData(60 * i + 2))
-                            faultinfo(7) = CStr(FaultData(60 * i + 5) * 256 + FaultData(60 * i + 4))
-                            faultinfo(8) = CStr(FaultData(60 * i + 7) * 256 + FaultData(60 * i + 6))
-                            faultinfo(9) = CStr(FaultData(60 * i + 9) * 256 + FaultData(60 * i + 8))
-                            faultinfo(10) = CStr(FaultData(60 * i + 11) * 256 + FaultData(60 * i + 10))
-                            faultinfo(11) = CStr(FaultData(60 * i + 13) * 256 + FaultData(60 * i + 12))
-                            faultinfo(12) = CStr(Math.Round((FaultData(60 * i + 27) * 256 + FaultData(60 * i + 26)) / 10, 1))
-                            faultinfo(13) = CStr(FaultData(60 * i + 29) * 256 + FaultData(60 * i + 28))
-                            shortint = CShort(FaultData(60 * i + 47) * 256 + FaultData(60 * i + 46))
+                            faultinfo(1) = FaultData(FaultsPacketBytesNbre * i + 48).ToString & "/" & FaultData(FaultsPacketBytesNbre * i + 50).ToString & "/" & (FaultData(FaultsPacketBytesNbre * i + 52) + 2000).ToString & " " & (FaultData(FaultsPacketBytesNbre * i + 58) * 12 + (FaultData(FaultsPacketBytesNbre * i + 54) Mod 12)).ToString & ":" & FaultData(FaultsPacketBytesNbre * i + 56).ToString("##,00")
+                            faultinfo(2) = ErrorCodeDescription(FaultData(FaultsPacketBytesNbre * i + 1) * 256 + FaultData(FaultsPacketBytesNbre * i))
+                            faultinfo(3) = CStr(Math.Round((FaultData(FaultsPacketBytesNbre * i + 15) * 256 ^ 3 + FaultData(FaultsPacketBytesNbre * i + 14) * 256 ^ 2 + FaultData(FaultsPacketBytesNbre * i + 17) * 256 + FaultData(FaultsPacketBytesNbre * i + 16)) / 10, 1))
+                            faultinfo(4) = CStr(Math.Round((FaultData(FaultsPacketBytesNbre * i + 19) * 256 ^ 3 + FaultData(FaultsPacketBytesNbre * i + 18) * 256 ^ 2 + FaultData(FaultsPacketBytesNbre * i + 21) * 256 + FaultData(FaultsPacketBytesNbre * i + 20)) / 10, 1))
+                            faultinfo(5) = CStr(Math.Round((FaultData(FaultsPacketBytesNbre * i + 23) * 256 ^ 3 + FaultData(FaultsPacketBytesNbre * i + 22) * 256 ^ 2 + FaultData(FaultsPacketBytesNbre * i + 25) * 256 + FaultData(FaultsPacketBytesNbre * i + 24)) / 10, 1))
+                            faultinfo(6) = CStr(FaultData(FaultsPacketBytesNbre * i + 3) * 256 + FaultData(FaultsPacketBytesNbre * i + 2))
+                            faultinfo(7) = CStr(FaultData(FaultsPacketBytesNbre * i + 5) * 256 + FaultData(FaultsPacketBytesNbre * i + 4))
+                            faultinfo(8) = CStr(FaultData(FaultsPacketBytesNbre * i + 7) * 256 + FaultData(FaultsPacketBytesNbre * i + 6))
+                            faultinfo(9) = CStr(FaultData(FaultsPacketBytesNbre * i + 9) * 256 + FaultData(FaultsPacketBytesNbre * i + 8))
+                            faultinfo(10) = CStr(FaultData(FaultsPacketBytesNbre * i + 11) * 256 + FaultData(FaultsPacketBytesNbre * i + 10))
+                            faultinfo(11) = CStr(FaultData(FaultsPacketBytesNbre * i + 13) * 256 + FaultData(FaultsPacketBytesNbre * i + 12))
+                            faultinfo(12) = CStr(Math.Round((FaultData(FaultsPacketBytesNbre * i + 27) * 256 + FaultData(FaultsPacketBytesNbre * i + 26)) / 10, 1))
+                            faultinfo(13) = CStr(FaultData(FaultsPacketBytesNbre * i + 29) * 256 + FaultData(FaultsPacketBytesNbre * i + 28))
+                            shortint = CShort(FaultData(FaultsPacketBytesNbre * i + 47) * 256 + FaultData(FaultsPacketBytesNbre * i + 46))
                             ' A nonzero flag word selects the engine-link record format:
                             ' temperature offset by 40 and a 32-bit hour meter.
                             If shortint = 0 Then
-                                faultinfo(14) = CStr(FaultData(60 * i + 31) * 256 + FaultData(60 * i + 30))
+                                faultinfo(14) = CStr(FaultData(FaultsPacketBytesNbre * i + 31) * 256 + FaultData(FaultsPacketBytesNbre * i + 30))
                             Else
-                                faultinfo(14) = CStr(FaultData(60 * i + 31) * 256 + FaultData(60 * i + 30) - 40)
+                                faultinfo(14) = CStr(FaultData(FaultsPacketBytesNbre * i + 31) * 256 + FaultData(FaultsPacketBytesNbre * i + 30) - 40)
                             End If
-                            faultinfo(15) = CStr(Math.Round((FaultData(60 * i + 45) * 256 + FaultData(60 * i + 44)) / 10, 1))
+                            faultinfo(15) = CStr(Math.Round((FaultData(FaultsPacketBytesNbre * i + 45) * 256 + FaultData(FaultsPacketBytesNbre * i + 44)) / 10, 1))
                             ' The kW field is signed 16-bit, converted as in the live display.
-                            If (FaultData(60 * i + 33) * 256 + FaultData(60 * i + 32)) >= 32768 Then
-                                faultinfo(16) = CStr(-(65536 - (FaultData(60 * i + 33) * 256 + FaultData(60 * i + 32))))
+                            If (FaultData(FaultsPacketBytesNbre * i + 33) * 256 + FaultData(FaultsPacketBytesNbre * i + 32)) >= 32768 Then
+                                faultinfo(16) = CStr(-(65536 - (FaultData(FaultsPacketBytesNbre * i + 33) * 256 + FaultData(FaultsPacketBytesNbre * i + 32))))
                             Else
-                                faultinfo(16) = CStr(FaultData(60 * i + 33) * 256 + FaultData(60 * i + 32))
+                                faultinfo(16) = CStr(FaultData(FaultsPacketBytesNbre * i + 33) * 256 + FaultData(FaultsPacketBytesNbre * i + 32))
                             End If
-                            faultinfo(17) = CStr(FaultData(60 * i + 41) * 256 ^ 3 + FaultData(60 * i + 40) * 256 ^ 2 + FaultData(60 * i + 43) * 256 + FaultData(60 * i + 42))
+                            faultinfo(17) = CStr(FaultData(FaultsPacketBytesNbre * i + 41) * 256 ^ 3 + FaultData(FaultsPacketBytesNbre * i + 40) * 256 ^ 2 + FaultData(FaultsPacketBytesNbre * i + 43) * 256 + FaultData(FaultsPacketBytesNbre * i + 42))
                             If shortint = 0 Then
                                 ' Hour meter without the engine link: the value after the colon is
                                 ' the seconds counter \ 640, as on the live display.
-                                faultinfo(18) = CStr(FaultData(60 * i + 35) * 256 + FaultData(60 * i + 34)) & ":" & CStr((FaultData(60 * i + 39) * 256 + FaultData(60 * i + 38)) \ 640)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Ten thousands of hrs
+                                faultinfo(18) = CStr(FaultData(FaultsPacketBytesNbre * i + 35) * 256 + FaultData(FaultsPacketBytesNbre * i + 34)) & ":" & CStr((FaultData(FaultsPacketBytesNbre * i + 39) * 256 + FaultData(FaultsPacketBytesNbre * i + 38)) \ 640)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Ten thousands of hrs
                             Else
-                                temporary = (FaultData(60 * i + 37) * 256 + FaultData(60 * i + 36)) * 65536.0 + (FaultData(60 * i + 35) * 256 + FaultData(60 * i + 34))
+                                temporary = (FaultData(FaultsPacketBytesNbre * i + 37) * 256 + FaultData(FaultsPacketBytesNbre * i + 36)) * 65536.0 + (FaultData(FaultsPacketBytesNbre * i + 35) * 256 + FaultData(FaultsPacketBytesNbre * i + 34))
                                 ' All 32 bits set means no hour reading, and dashes are shown.
                                 If (temporary = 4294967295) Then
                                     faultinfo(18) = "------"
                                 Else
-                                    faultinfo(18) = CStr(temporary) & ":" & CStr((FaultData(60 * i + 39) * 256 + FaultData(60 * i + 38)) \ 10)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Tens of hrs
+                                    faultinfo(18) = CStr(temporary) & ":" & CStr((FaultData(FaultsPacketBytesNbre * i + 39) * 256 + FaultData(FaultsPacketBytesNbre * i + 38)) \ 10)   'Convert the seconds counted into a value similar to what is shown on the MP screen: Hrs:Tens of hrs
                                 End If
                             End If
                             FaultLog.DataGridView1.Rows.Insert(CInt(i), faultinfo)
                         Next
                         FaultLog.DataGridView1.Columns(1).Visible = True
-                    ElseIf SurfVersion = 1 Then   'SurfVersion = 1
+                    ElseIf SurfVersion = SurfVersionCode.SurfVI Then   'SurfVersion = 1
                         ' Version 1 records store each word high byte first and have no date, so
                         ' the date column is hidden below.
                         For i = 0 To NbreOfFaults - 1
@@ -870,7 +870,7 @@ Partial Public Class SURFMainWindow
             End If
             ' Buttons are re-enabled only when no reply is pending, no send is queued and the last
             ' update did not fail. In version 1 a pending fault request does not block this.
-            If Not WaitingForReply(0) And Not RequestToSend And Not UpdatingFailed And (Not requestingFaults Or SurfVersion = 1) Then
+            If Not WaitingForReply(0) And Not RequestToSend And Not UpdatingFailed And (Not requestingFaults Or SurfVersion = SurfVersionCode.SurfVI) Then
                 EnableAllButtons()
             End If
         Catch ex As Exception

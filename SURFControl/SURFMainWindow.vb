@@ -442,7 +442,7 @@ Partial Public Class SURFMainWindow
     Private Const ModemInitialized As Integer = 3
     Private Const ModemDialingNbre As Integer = 4
     Private Const ModemNbreDialed As Integer = 5
-    Private Const ModemOfflineCommandState As Integer = 6
+    Private Const ModemOnlineDataMode As Integer = 6
     Private Const ModemGoesOffHook As Integer = 7
     Private Const ModemEscapeToCommandMode As Integer = 8
     Private Const ModemEscapeToCommandModeSent As Integer = 9

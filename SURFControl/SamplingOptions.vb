@@ -22,7 +22,7 @@ Public Class SamplingOptions
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim i As Byte
         Dim ctrl As Object
-        If SURFMainWindow.ConnectionType = 5 Then
+        If SURFMainWindow.ConnectionType = SURFMainWindow.Ethernet Then
             For i = 0 To SURFMainWindow.NbreOfConnectedSurf - 1
                 If SURFMainWindow.SurfsToSample(i) = True Then
                     ' Only units ticked in SurfsToSample get a name, e.g. "C:\Data\Run" for unit
@@ -37,7 +37,7 @@ Public Class SamplingOptions
 
         SURFMainWindow.Timer1.Enabled = True
 
-        If SURFMainWindow.DeviceType = 0 Or SURFMainWindow.DeviceType = 2 Then
+        If SURFMainWindow.DeviceType = SURFMainWindow.SURF_AMF Or SURFMainWindow.DeviceType = SURFMainWindow.SURF_AMF_ES Then
             ' The checkbox loop below runs afterwards and overwrites these entries from the
             ' checkboxes with TabIndex 20 to 26.
             For i = 20 To 26
@@ -74,8 +74,8 @@ Public Class SamplingOptions
             If typeof ctrl Is CheckBox Then
                 ' And binds tighter than Or, so types 0 and 2 show every checkbox, while types 1
                 ' and 3 show only those with TabIndex below 20.
-                If (SURFMainWindow.DeviceType = 0) or (SURFMainWindow.DeviceType = 2) or _
-                    ((SURFMainWindow.DeviceType = 1) or (SURFMainWindow.DeviceType = 3)) and (ctrl.tabindex < 20) Then
+                If (SURFMainWindow.DeviceType = SURFMainWindow.SURF_AMF) or (SURFMainWindow.DeviceType = SURFMainWindow.SURF_AMF_ES) or _
+                    ((SURFMainWindow.DeviceType = SURFMainWindow.SURF_AST) or (SURFMainWindow.DeviceType = SURFMainWindow.SURF_AST_ES)) and (ctrl.tabindex < 20) Then
                     If SURFMainWindow.ReadingsToSample(ctrl.tabindex) = True Then
                         ctrl.checked = True
                     Else
@@ -88,12 +88,12 @@ Public Class SamplingOptions
             End If
         Next
 
-        If (SURFMainWindow.DeviceType = 1) Or (SURFMainWindow.DeviceType = 3) Then
+        If (SURFMainWindow.DeviceType = SURFMainWindow.SURF_AST) Or (SURFMainWindow.DeviceType = SURFMainWindow.SURF_AST_ES) Then
             Label2.Visible = False
             LineShape4.Visible = False
         End If
 
-        If SURFMainWindow.ConnectionType = 5 Then
+        If SURFMainWindow.ConnectionType = SURFMainWindow.Ethernet Then
 
             CheckArray = New CheckboxArray(tabConnectedSurfs)
             For i = 0 To SURFMainWindow.NbreOfConnectedSurf - 1
