@@ -90,67 +90,67 @@ Partial Public Class SURFMainWindow
                         End If
                     Next
                     If preheatOutput > 0 Then
-                        DataGridView1.Rows(1).Visible = True
+                        DataGridView1.Rows(DGV_PresetPRH).Visible = True
                     Else
-                        DataGridView1.Rows(1).Visible = False
+                        DataGridView1.Rows(DGV_PresetPRH).Visible = False
                     End If
                     If cutOffOutput > 0 Then
-                        DataGridView1.Rows(10).Visible = True
+                        DataGridView1.Rows(DGV_PresetCuttOffD).Visible = True
                     Else
-                        DataGridView1.Rows(10).Visible = False
+                        DataGridView1.Rows(DGV_PresetCuttOffD).Visible = False
                     End If
                     If dummyLoadOutput > 0 Then
-                        DataGridView1.Rows(32).Visible = True
-                        DataGridView1.Rows(33).Visible = True
-                        DataGridView1.Rows(34).Visible = True
+                        DataGridView1.Rows(DGV_PresetDON).Visible = True
+                        DataGridView1.Rows(DGV_PresetDOD).Visible = True
+                        DataGridView1.Rows(DGV_PresetDOF).Visible = True
                     Else
-                        DataGridView1.Rows(32).Visible = False
-                        DataGridView1.Rows(33).Visible = False
-                        DataGridView1.Rows(34).Visible = False
+                        DataGridView1.Rows(DGV_PresetDON).Visible = False
+                        DataGridView1.Rows(DGV_PresetDOD).Visible = False
+                        DataGridView1.Rows(DGV_PresetDOF).Visible = False
                     End If
                     AlternateRowColor()
                 ElseIf LV_Index = PresetECU(SurfVersion) Then
                     ' Any nonzero ECU value locks OPS, row 39 and the hour meter. Only value 2
                     ' shows APP, IDL and row 66, and those are editable only for PasswordType 1 or
                     ' 2.
-                    If ModifiedParameters(PresetECU(SurfVersion)) <> 0 Then
-                        If ModifiedParameters(PresetECU(SurfVersion)) = 2 Then
+                    If ModifiedParameters(PresetECU(SurfVersion)) <> NoECU Then
+                        If ModifiedParameters(PresetECU(SurfVersion)) = VolvoECU Then
                             DataGridView1.Rows(DGV_PresetAPP).Visible = True
                             DataGridView1.Rows(DGV_PresetIDL).Visible = True
-                            DataGridView1.Rows(66).Visible = True
+                            DataGridView1.Rows(DGV_PresetSPD).Visible = True
                             If PasswordType = 1 Or PasswordType = 2 Then
                                 DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = False
                                 DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = False
                                 DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = False
-                                DataGridView1.Rows(66).Cells(2).ReadOnly = False
+                                DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = False
                             Else
                                 DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = True
                                 DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = True
                                 DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True
-                                DataGridView1.Rows(66).Cells(2).ReadOnly = True
+                                DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True
                             End If
-                        ElseIf ModifiedParameters(PresetECU(SurfVersion)) <> 2 Then
+                        ElseIf ModifiedParameters(PresetECU(SurfVersion)) <> VolvoECU Then
                             DataGridView1.Rows(DGV_PresetAPP).Visible = False
                             DataGridView1.Rows(DGV_PresetIDL).Visible = False
-                            DataGridView1.Rows(66).Visible = False
+                            DataGridView1.Rows(DGV_PresetSPD).Visible = False
                             DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = True
                             DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True
-                            DataGridView1.Rows(66).Cells(2).ReadOnly = True
+                            DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True
                         End If
                         DataGridView1.Rows(DGV_PresetOPS).Cells(2).ReadOnly = True
-                        DataGridView1.Rows(39).Cells(2).ReadOnly = True
+                        DataGridView1.Rows(DGV_PresetETS).Cells(2).ReadOnly = True
                         DataGridView1.Rows(DGV_PresetHourMeter).Cells(2).ReadOnly = True
                     Else
                         ' With ECU at 0, the ECU-only rows are hidden and locked, and OPS, row 39
                         ' and the hour meter become editable.
                         DataGridView1.Rows(DGV_PresetAPP).Visible = False
                         DataGridView1.Rows(DGV_PresetIDL).Visible = False
-                        DataGridView1.Rows(66).Visible = False
+                        DataGridView1.Rows(DGV_PresetSPD).Visible = False
                         DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = True
                         DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True
-                        DataGridView1.Rows(66).Cells(2).ReadOnly = True
+                        DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True
                         DataGridView1.Rows(DGV_PresetOPS).Cells(2).ReadOnly = False
-                        DataGridView1.Rows(39).Cells(2).ReadOnly = False
+                        DataGridView1.Rows(DGV_PresetETS).Cells(2).ReadOnly = False
                         DataGridView1.Rows(DGV_PresetHourMeter).Cells(2).ReadOnly = False
                     End If
                     ' This runs last and overrides the password-based ReadOnly settings above. A
@@ -159,11 +159,11 @@ Partial Public Class SURFMainWindow
                     If engine_running = True Then
                         DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = True
                         DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True
-                        DataGridView1.Rows(66).Cells(2).ReadOnly = True
+                        DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True
                     ElseIf engine_running = False And Not PasswordType = 3 Then
                         DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = False
                         DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = False
-                        DataGridView1.Rows(66).Cells(2).ReadOnly = False
+                        DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = False
                     End If
                     AlternateRowColor()
                 End If
@@ -341,7 +341,7 @@ Partial Public Class SURFMainWindow
             ElseIf LV_Index = PresetHourMeter(SurfVersion) Then
                 ' The hour meter is shown and editable only when Rec_Byte(ECUIndex) is 0.
                 ' Otherwise it shows dashes and is locked.
-                If Rec_Byte(ECUIndex(SurfVersion)) = 0 Then
+                If Rec_Byte(ECUIndex(SurfVersion)) = NoECU Then
                     longtemp = ModifiedParameters(LV_Index) * 256 + ModifiedParameters(LV_Index + 1)
                     ' When the cell holds dashes, the value is written without comparing, because
                     ' comparing "------" with a number would throw.

@@ -25,13 +25,13 @@ Partial Public Class SURFMainWindow
 
             ' Row 0 is limited to 1..255 only when the stored ECU value is 3. Otherwise it falls
             ' to the general 255 cap below.
-            If DataGridView1.CurrentCell.RowIndex = 0 And Preset_Values(PresetECU(SurfVersion)) = 3 Then
+            If DataGridView1.CurrentCell.RowIndex = DGV_PresetRSP And Preset_Values(PresetECU(SurfVersion)) = PerkinsECU Then
                 If DataGridView1.EditingControl.Text = 0 Then
                     DataGridView1.EditingControl.Text = 1
                 ElseIf DataGridView1.EditingControl.Text > 255 Then
                     DataGridView1.EditingControl.Text = 255
                 End If
-            ElseIf DataGridView1.CurrentCell.RowIndex = 2 Or DataGridView1.CurrentCell.RowIndex = 3 Or DataGridView1.CurrentCell.RowIndex = 4 Or DataGridView1.CurrentCell.RowIndex = 5 Then
+            ElseIf DataGridView1.CurrentCell.RowIndex = DGV_PresetStarter Or DataGridView1.CurrentCell.RowIndex = DGV_PresetbET Or DataGridView1.CurrentCell.RowIndex = DGV_PresetAttempts Or DataGridView1.CurrentCell.RowIndex = DGV_PresetByPD Then
                 ' Rows 2 to 5 never accept 0; their range is 1..255.
                 If DataGridView1.EditingControl.Text = 0 Then
                     DataGridView1.EditingControl.Text = 1
@@ -39,15 +39,15 @@ Partial Public Class SURFMainWindow
                     DataGridView1.EditingControl.Text = 255
                 End If
 
-                If DataGridView1.CurrentCell.RowIndex = 2 Then
+                If DataGridView1.CurrentCell.RowIndex = DGV_PresetStarter Then
                     ' Row 2 must be above row 35 unless row 35 shows "Y", its display form of
                     ' zero. A lower entry is raised to row 35 + 1: with row 35 at 3, entering 2
                     ' gives 4. An equal entry is kept.
-                    If Not CStr(DataGridView1.Rows(35).Cells(2).Value) = "Y" And Not CStr(DataGridView1.Rows(35).Cells(2).Value) = "y" And DataGridView1.EditingControl.Text < DataGridView1.Rows(35).Cells(2).Value Then
-                        DataGridView1.EditingControl.Text = DataGridView1.Rows(35).Cells(2).Value + 1
+                    If Not CStr(DataGridView1.Rows(DGV_PresetBOP).Cells(2).Value) = "Y" And Not CStr(DataGridView1.Rows(DGV_PresetBOP).Cells(2).Value) = "y" And DataGridView1.EditingControl.Text < DataGridView1.Rows(DGV_PresetBOP).Cells(2).Value Then
+                        DataGridView1.EditingControl.Text = DataGridView1.Rows(DGV_PresetBOP).Cells(2).Value + 1
                     End If
                 End If
-            ElseIf DataGridView1.CurrentCell.RowIndex = 35 Then
+            ElseIf DataGridView1.CurrentCell.RowIndex = DGV_PresetBOP Then
                 ' Row 35 shows 0 as "Y", and its value is limited to 0..5.
                 If DataGridView1.EditingControl.Text = "Y" Or DataGridView1.EditingControl.Text = "y" Then
                     DataGridView1.EditingControl.Text = 0
@@ -83,7 +83,7 @@ Partial Public Class SURFMainWindow
                 If DataGridView1.EditingControl.Text > 100 Then
                     DataGridView1.EditingControl.Text = 100
                 End If
-            ElseIf DataGridView1.CurrentCell.RowIndex = DGV_PresetCT Or DataGridView1.CurrentCell.RowIndex = DGV_PresetOPS Or DataGridView1.CurrentCell.RowIndex = 39 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetCHT Or DataGridView1.CurrentCell.RowIndex >= 49 And DataGridView1.CurrentCell.RowIndex <= DGV_PresetI5 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetECU Or DataGridView1.CurrentCell.RowIndex = 66 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUserPass Or DataGridView1.CurrentCell.RowIndex = DGV_PresetClientPass Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSurfMode Or DataGridView1.CurrentCell.RowIndex = DGV_PresetModemType Or DataGridView1.CurrentCell.RowIndex = DGV_PresetPhoneNb Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSiteID Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDHCP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetIPAddr Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSubnetMask Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGateway Or DataGridView1.CurrentCell.RowIndex = DGV_PresetServerIp Or DataGridView1.CurrentCell.RowIndex = DGV_PresetServerName Or DataGridView1.CurrentCell.RowIndex = DGV_PresetU_PHC Or DataGridView1.CurrentCell.RowIndex = DGV_PresetG_PHC Or DataGridView1.CurrentCell.RowIndex >= DGV_PresetDate And DataGridView1.CurrentCell.RowIndex <= DGV_PresetWeeklyExercise Or DataGridView1.CurrentCell.RowIndex >= DGV_Preset_AN1 And DataGridView1.CurrentCell.RowIndex <= DGV_Preset_AN4 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetHourMeter Or DataGridView1.CurrentCell.RowIndex = DGV_PresetKWHr Or DataGridView1.CurrentCell.RowIndex = DGV_RstOilh Then
+            ElseIf DataGridView1.CurrentCell.RowIndex = DGV_PresetCT Or DataGridView1.CurrentCell.RowIndex = DGV_PresetOPS Or DataGridView1.CurrentCell.RowIndex = DGV_PresetETS Or DataGridView1.CurrentCell.RowIndex = DGV_PresetCHT Or DataGridView1.CurrentCell.RowIndex >= DGV_PresetLCL And DataGridView1.CurrentCell.RowIndex <= DGV_PresetI5 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetECU Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSPD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUserPass Or DataGridView1.CurrentCell.RowIndex = DGV_PresetClientPass Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSurfMode Or DataGridView1.CurrentCell.RowIndex = DGV_PresetModemType Or DataGridView1.CurrentCell.RowIndex = DGV_PresetPhoneNb Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSiteID Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDHCP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetIPAddr Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSubnetMask Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGateway Or DataGridView1.CurrentCell.RowIndex = DGV_PresetServerIp Or DataGridView1.CurrentCell.RowIndex = DGV_PresetServerName Or DataGridView1.CurrentCell.RowIndex = DGV_PresetU_PHC Or DataGridView1.CurrentCell.RowIndex = DGV_PresetG_PHC Or DataGridView1.CurrentCell.RowIndex >= DGV_PresetDate And DataGridView1.CurrentCell.RowIndex <= DGV_PresetWeeklyExercise Or DataGridView1.CurrentCell.RowIndex >= DGV_Preset_AN1 And DataGridView1.CurrentCell.RowIndex <= DGV_Preset_AN4 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetHourMeter Or DataGridView1.CurrentCell.RowIndex = DGV_PresetKWHr Or DataGridView1.CurrentCell.RowIndex = DGV_RstOilh Then
             Else
                 ' Rows not listed above hold a single byte and are capped at 255. The listed rows
                 ' are combo boxes, multi-byte fields or fields with their own encoding below.
@@ -298,8 +298,8 @@ Partial Public Class SURFMainWindow
             Else
                 ' Combo rows store the selected index as the byte at the row index. Choosing the
                 ' stored index again clears the flag.
-                If DataGridView1.CurrentCell.RowIndex = DGV_PresetOPS Or DataGridView1.CurrentCell.RowIndex = 39 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetCHT Or DataGridView1.CurrentCell.RowIndex >= 49 And DataGridView1.CurrentCell.RowIndex <= DGV_PresetI5 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetECU Or DataGridView1.CurrentCell.RowIndex = 66 _
-                    Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSurfMode Or DataGridView1.CurrentCell.RowIndex = DGV_PresetModemType Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDHCP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetU_PHC Or DataGridView1.CurrentCell.RowIndex >= 49 And DataGridView1.CurrentCell.RowIndex <= DGV_PresetI5 Then
+                If DataGridView1.CurrentCell.RowIndex = DGV_PresetOPS Or DataGridView1.CurrentCell.RowIndex = DGV_PresetETS Or DataGridView1.CurrentCell.RowIndex = DGV_PresetCHT Or DataGridView1.CurrentCell.RowIndex >= DGV_PresetLCL And DataGridView1.CurrentCell.RowIndex <= DGV_PresetI5 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetECU Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSPD _
+                    Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSurfMode Or DataGridView1.CurrentCell.RowIndex = DGV_PresetModemType Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDHCP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetU_PHC Or DataGridView1.CurrentCell.RowIndex >= DGV_PresetLCL And DataGridView1.CurrentCell.RowIndex <= DGV_PresetI5 Then
                     If Preset_Values(DataGridView1.CurrentCell.RowIndex) <> CType(DataGridView1.EditingControl, ComboBox).SelectedIndex Then
                         ModifiedParameters(DataGridView1.CurrentCell.RowIndex) = CType(DataGridView1.EditingControl, ComboBox).SelectedIndex
 
@@ -597,7 +597,7 @@ Partial Public Class SURFMainWindow
 
             ' In these rows 0 is shown as "N". The check at the top of this handler turns "N" back
             ' into 0 on the next leave.
-            If DataGridView1.CurrentCell.RowIndex = DGV_PresetUOF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUUF Or DataGridView1.CurrentCell.RowIndex = 10 Or DataGridView1.CurrentCell.RowIndex = 16 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUUV Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGOF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGUF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGOV Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGUV Or DataGridView1.CurrentCell.RowIndex = 30 Or DataGridView1.CurrentCell.RowIndex = 32 Or DataGridView1.CurrentCell.RowIndex = 34 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetLOP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetLOA Or DataGridView1.CurrentCell.RowIndex = 40 Or DataGridView1.CurrentCell.RowIndex = 41 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDCD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDSD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetHiBat Or DataGridView1.CurrentCell.RowIndex = DGV_PresetLoBat Or DataGridView1.CurrentCell.RowIndex = DGV_PresetRHR Or DataGridView1.CurrentCell.RowIndex = DGV_PresetIDL Then
+            If DataGridView1.CurrentCell.RowIndex = DGV_PresetUOF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUUF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetCuttOffD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUOV Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUUV Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGOF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGUF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGOV Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGUV Or DataGridView1.CurrentCell.RowIndex = DGV_PresetOLD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDON Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDOF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetLOP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetLOA Or DataGridView1.CurrentCell.RowIndex = DGV_PresetHTP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetHTA Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDCD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDSD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetHiBat Or DataGridView1.CurrentCell.RowIndex = DGV_PresetLoBat Or DataGridView1.CurrentCell.RowIndex = DGV_PresetRHR Or DataGridView1.CurrentCell.RowIndex = DGV_PresetIDL Then
                 If DataGridView1.CurrentCell.RowIndex = DGV_PresetDCD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDSD Then
                     ' The input limit set here applies to the next edit of this cell: two
                     ' characters for DCD and DSD, three for the others.
@@ -611,7 +611,7 @@ Partial Public Class SURFMainWindow
             End If
 
             ' Row 35 shows 0 as "Y" instead of "N".
-            If DataGridView1.CurrentCell.RowIndex = 35 Then
+            If DataGridView1.CurrentCell.RowIndex = DGV_PresetBOP Then
                 If DataGridView1.EditingControl.Text = 0 Then
                     DataGridView1.EditingControl.Text = "Y"
                 End If

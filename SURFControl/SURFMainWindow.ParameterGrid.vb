@@ -148,60 +148,59 @@ Partial Public Class SURFMainWindow
         NewDefPreset(2) = 5
         ' Rows.Insert throws when the index is past the current row count, and shifts later rows
         ' when it is below it. Each index here, named or literal, must therefore equal the number
-        ' of rows already added. The mix of constants and literals holds only while the constants
-        ' keep those exact values, e.g. CrF at 11 and UOF at 12 so that the literal 13 follows
-        ' them.
-        DataGridView1.Rows().Insert(0, NewDefPreset)
+        ' of rows already added. Rows without a constant of their own use a literal index, which
+        ' holds only while the constants keep their values.
+        DataGridView1.Rows().Insert(DGV_PresetRSP, NewDefPreset)
         NewDefPreset(0) = "PRH"
         NewDefPreset(1) = "Preheat delay (s) "
         NewDefPreset(2) = 0
-        DataGridView1.Rows().Insert(1, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetPRH, NewDefPreset)
 
         NewDefPreset(0) = "STA"
         NewDefPreset(1) = "Starter Time (s)"
         NewDefPreset(2) = 5
-        DataGridView1.Rows.Insert(2, NewDefPreset)
+        DataGridView1.Rows.Insert(DGV_PresetStarter, NewDefPreset)
 
         NewDefPreset(0) = "bET"
         NewDefPreset(1) = "Time between trials (s)"
         NewDefPreset(2) = 12
-        DataGridView1.Rows.Insert(3, NewDefPreset)
+        DataGridView1.Rows.Insert(DGV_PresetbET, NewDefPreset)
 
         NewDefPreset(0) = "ATT"
         NewDefPreset(1) = "Number of attempts"
         NewDefPreset(2) = 3
-        DataGridView1.Rows.Insert(4, NewDefPreset)
+        DataGridView1.Rows.Insert(DGV_PresetAttempts, NewDefPreset)
 
         NewDefPreset(0) = "bYP"
         NewDefPreset(1) = "Fault Bypass Delay (s)"
         NewDefPreset(2) = 15
-        DataGridView1.Rows.Insert(5, NewDefPreset)
+        DataGridView1.Rows.Insert(DGV_PresetByPD, NewDefPreset)
 
         NewDefPreset(0) = "WuP"
         NewDefPreset(1) = "Warm-Up delay (s)"
         NewDefPreset(2) = 10
-        DataGridView1.Rows.Insert(6, NewDefPreset)
+        DataGridView1.Rows.Insert(DGV_PresetWarmingUp, NewDefPreset)
 
         NewDefPreset(0) = "MRT"
         NewDefPreset(1) = "Mains Restoration Delay (s)"
         NewDefPreset(2) = 10
-        DataGridView1.Rows.Insert(7, NewDefPreset)
+        DataGridView1.Rows.Insert(DGV_PresetMRTD, NewDefPreset)
 
         NewDefPreset(0) = "XFR"
         NewDefPreset(1) = "Transfer dead time (s)"
         NewDefPreset(2) = 0
-        DataGridView1.Rows.Insert(8, NewDefPreset)
+        DataGridView1.Rows.Insert(DGV_PresetXFRD, NewDefPreset)
 
 
         NewDefPreset(0) = "CoL"
         NewDefPreset(1) = "Cooling delay (s)"
         NewDefPreset(2) = 30
-        DataGridView1.Rows.Insert(9, NewDefPreset)
+        DataGridView1.Rows.Insert(DGV_PresetCoolngD, NewDefPreset)
 
         NewDefPreset(0) = "Cut"
         NewDefPreset(1) = "Cut-off delay (s)"
         NewDefPreset(2) = 10
-        DataGridView1.Rows.Insert(10, NewDefPreset)
+        DataGridView1.Rows.Insert(DGV_PresetCuttOffD, NewDefPreset)
         NewDefPreset(0) = "CrF"
         NewDefPreset(1) = "Crank Disconnect Frequency Hz"
         NewDefPreset(2) = 15
@@ -215,7 +214,7 @@ Partial Public Class SURFMainWindow
         NewDefPreset(0) = "UoFd"
         NewDefPreset(1) = "Utility OverFrequency delay (s)"
         NewDefPreset(2) = 2
-        DataGridView1.Rows().Insert(13, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetUOFD, NewDefPreset)
 
         NewDefPreset(0) = "UuF"
         NewDefPreset(1) = "Utility UnderFrequency"
@@ -230,7 +229,7 @@ Partial Public Class SURFMainWindow
         NewDefPreset(0) = "UoV"
         NewDefPreset(1) = "Utility OverVoltage"
         NewDefPreset(2) = 240
-        DataGridView1.Rows().Insert(16, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetUOV, NewDefPreset)
 
         NewDefPreset(0) = "UoVd"
         NewDefPreset(1) = "Utility OverVoltage delay (s)"
@@ -300,32 +299,32 @@ Partial Public Class SURFMainWindow
         NewDefPreset(0) = "oLd"
         NewDefPreset(1) = "OverLoad %"
         NewDefPreset(2) = 90
-        DataGridView1.Rows().Insert(30, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetOLD, NewDefPreset)
 
         NewDefPreset(0) = "oLdd"
         NewDefPreset(1) = "OverLoad Delay (s)"
         NewDefPreset(2) = 10
-        DataGridView1.Rows().Insert(31, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetOLDD, NewDefPreset)
 
         NewDefPreset(0) = "doN"
         NewDefPreset(1) = "Dummy Load Engage Setpoint %"
         NewDefPreset(2) = 10
-        DataGridView1.Rows().Insert(32, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetDON, NewDefPreset)
 
         NewDefPreset(0) = "dod"
         NewDefPreset(1) = "Dummy Load Engage Delay (s)"
         NewDefPreset(2) = 30
-        DataGridView1.Rows().Insert(33, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetDOD, NewDefPreset)
 
         NewDefPreset(0) = "doF"
         NewDefPreset(1) = "Dummy Load Disengage Setpoint %"
         NewDefPreset(2) = 17
-        DataGridView1.Rows().Insert(34, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetDOF, NewDefPreset)
 
         NewDefPreset(0) = "boP"
         NewDefPreset(1) = "Bypass Oil Pressure"
         NewDefPreset(2) = 1
-        DataGridView1.Rows().Insert(35, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetBOP, NewDefPreset)
 
         ' Pick-list rows are built cell by cell because column 2 is a combo cell, not text; the
         ' final loop excludes these rows from the text-box cast.
@@ -344,7 +343,7 @@ Partial Public Class SURFMainWindow
 
 
         ' DGV_PresetOPS must be 36, directly after boP at 35, with LoP and LoA following at 37 and
-        ' 38, so that the ETS row lands at the literal 39.
+        ' 38, so that the ETS row lands at DGV_PresetETS, 39.
         DataGridView1.Rows.Insert(DGV_PresetOPS, Row)
 
 
@@ -367,18 +366,18 @@ Partial Public Class SURFMainWindow
         End With
         ComboCell2.Value = ComboCell2.Items(0)
         Row1.Cells.Add(ComboCell2)
-        DataGridView1.Rows.Insert(39, Row1)
+        DataGridView1.Rows.Insert(DGV_PresetETS, Row1)
 
 
         NewDefPreset(0) = "HTP"
         NewDefPreset(1) = "High Temperature Prealarm"
         NewDefPreset(2) = 0
-        DataGridView1.Rows().Insert(40, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetHTP, NewDefPreset)
 
         NewDefPreset(0) = "HTA"
         NewDefPreset(1) = "High Temperature Alarm"
         NewDefPreset(2) = 0
-        DataGridView1.Rows().Insert(41, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetHTA, NewDefPreset)
 
         bt5.Value = "CHT"
 
@@ -422,7 +421,7 @@ Partial Public Class SURFMainWindow
         NewDefPreset(0) = "Lbd"
         NewDefPreset(1) = "Low Battery Delay (s)"
         NewDefPreset(2) = 2
-        DataGridView1.Rows().Insert(48, NewDefPreset)
+        DataGridView1.Rows().Insert(DGV_PresetLoBatD, NewDefPreset)
 
         bt7.Value = "LcL"
 
@@ -434,7 +433,7 @@ Partial Public Class SURFMainWindow
         End With
         ComboCell4.Value = ComboCell4.Items(0)
         Row3.Cells.Add(ComboCell4)
-        DataGridView1.Rows.Insert(49, Row3)
+        DataGridView1.Rows.Insert(DGV_PresetLCL, Row3)
 
         bt9.Value = "O1"
 
@@ -461,7 +460,7 @@ Partial Public Class SURFMainWindow
         End With
         ComboCell6.Value = ComboCell6.Items(3)
         Row5.Cells.Add(ComboCell6)
-        DataGridView1.Rows.Insert(51, Row5)
+        DataGridView1.Rows.Insert(DGV_PresetO2, Row5)
 
         bt13.Value = "O3"
 
@@ -474,7 +473,7 @@ Partial Public Class SURFMainWindow
         ComboCell7.Value = ComboCell7.Items(4)
 
         Row6.Cells.Add(ComboCell7)
-        DataGridView1.Rows.Insert(52, Row6)
+        DataGridView1.Rows.Insert(DGV_PresetO3, Row6)
 
         bt15.Value = "O4"
 
@@ -498,7 +497,7 @@ Partial Public Class SURFMainWindow
         End With
         ComboCell9.Value = ComboCell9.Items(6)
         Row8.Cells.Add(ComboCell9)
-        DataGridView1.Rows().Insert(54, Row8)
+        DataGridView1.Rows().Insert(DGV_PresetO5, Row8)
 
         bt19.Value = "O6"
 
@@ -510,7 +509,7 @@ Partial Public Class SURFMainWindow
         End With
         ComboCell10.Value = ComboCell10.Items(8)
         Row20.Cells.Add(ComboCell10)
-        DataGridView1.Rows.Insert(55, Row20)
+        DataGridView1.Rows.Insert(DGV_PresetO6, Row20)
 
         bt21.Value = "RC"
 
@@ -572,7 +571,7 @@ Partial Public Class SURFMainWindow
         End With
         ComboCell15.Value = ComboCell15.Items(4)
         Row25.Cells.Add(ComboCell15)
-        DataGridView1.Rows.Insert(60, Row25)
+        DataGridView1.Rows.Insert(DGV_PresetI4, Row25)
 
         bt31.Value = "I5"
 
@@ -623,9 +622,9 @@ Partial Public Class SURFMainWindow
         ComboCell21.Value = ComboCell21.Items(0)
         Row11.Cells.Add(ComboCell21)
 
-        ' The literal 66 lands after APP at 64 and IDL at 65; the same literal is excluded from
+        ' DGV_PresetSPD (66) lands after APP at 64 and IDL at 65; the same row is excluded from
         ' the text-box cast in the final loop.
-        DataGridView1.Rows.Insert(66, Row11)
+        DataGridView1.Rows.Insert(DGV_PresetSPD, Row11)
 
 
         NewDefPreset(0) = "UPW"
@@ -808,7 +807,7 @@ Partial Public Class SURFMainWindow
 
         ' Two hidden rows follow the date, three rows in all. The time below uses the same
         ' three-row layout, and the ready time uses two.
-        For I1 = 1 To 2
+        For I1 = DGV_PresetPRH To 2
             DataGridView1.Rows().Insert(DGV_PresetDate + I1, NewDefPreset)
             DataGridView1.Rows(DGV_PresetDate + I1).Visible = False
         Next
@@ -819,7 +818,7 @@ Partial Public Class SURFMainWindow
         NewDefPreset(2) = time1.Value
         DataGridView1.Rows().Insert(DGV_PresetHour, NewDefPreset)
         DataGridView1(2, DGV_PresetHour) = time1
-        For I1 = 1 To 2
+        For I1 = DGV_PresetPRH To 2
             DataGridView1.Rows().Insert(DGV_PresetHour + I1, NewDefPreset)
             DataGridView1.Rows(DGV_PresetHour + I1).Visible = False
         Next
@@ -848,7 +847,7 @@ Partial Public Class SURFMainWindow
         DataGridView1(2, DGV_PresetReadyMinutes) = readytime
         ' A loop of one pass: ready time gets a single hidden row, two rows in all, against three
         ' for standby time.
-        For I1 = 1 To 1
+        For I1 = DGV_PresetPRH To 1
             DataGridView1.Rows().Insert(DGV_PresetReadyMinutes + I1, NewDefPreset)
             DataGridView1.Rows(DGV_PresetReadyMinutes + I1).Visible = False
         Next
@@ -859,7 +858,7 @@ Partial Public Class SURFMainWindow
         NewDefPreset(2) = standbytime.Value
         DataGridView1.Rows().Insert(DGV_PresetStandByHour, NewDefPreset)
         DataGridView1(2, DGV_PresetStandByHour) = standbytime
-        For I1 = 1 To 2
+        For I1 = DGV_PresetPRH To 2
             DataGridView1.Rows().Insert(DGV_PresetStandByHour + I1, NewDefPreset)
             DataGridView1.Rows(DGV_PresetStandByHour + I1).Visible = False
         Next
@@ -982,7 +981,7 @@ Partial Public Class SURFMainWindow
         ' This overload inserts 13 blank rows at once, not a row holding the value 13. They stay
         ' hidden and fill the positions before the server fields.
         DataGridView1.Rows.Insert(DGV_PresetExtraBytes, 13)
-        For I1 = 0 To 12
+        For I1 = DGV_PresetRSP To 12
             DataGridView1.Rows(DGV_PresetExtraBytes + I1).Visible = False
         Next
 
@@ -995,7 +994,7 @@ Partial Public Class SURFMainWindow
         ' Server name takes its row plus 29 hidden rows, 30 in all, matching the 30-character cap.
         ' With the 13 blank rows before it, DGV_PresetServerName has to be 137 so that the server
         ' IP starts at 167 and its hidden rows at 168.
-        For I1 = 1 To 29
+        For I1 = DGV_PresetPRH To 29
             DataGridView1.Rows().Insert(DGV_PresetServerName + I1, NewDefPreset)
 
             DataGridView1.Rows(DGV_PresetServerName + I1).Visible = False
@@ -1109,7 +1108,7 @@ Partial Public Class SURFMainWindow
         ' 181 is the last row index, DGV_RstOilh. Adding or removing any row needs this bound
         ' changed too, or the loop stops early or indexes past the end. Hidden rows are included,
         ' so their column 2 is editable as well.
-        For I1 = 0 To 181
+        For I1 = DGV_PresetRSP To 181
             DataGridView1.Rows(I1).Cells(0).ReadOnly = True
             DataGridView1.Rows(I1).Cells(1).ReadOnly = True
             DataGridView1.Rows(I1).Cells(2).ReadOnly = False
@@ -1118,9 +1117,9 @@ Partial Public Class SURFMainWindow
             ' to DGV_PresetI5 covers LcL, the outputs, RC and the inputs. DGV_PresetDate to
             ' DGV_PresetWeeklyExercise covers the date, time and schedule rows together with their
             ' hidden rows.
-            If I1 <> DGV_PresetOPS And I1 <> 39 _
-               And I1 <> DGV_PresetCHT And (I1 < 49 Or I1 > DGV_PresetI5) _
-               And I1 <> DGV_PresetECU And I1 <> 66 And I1 <> DGV_PresetSurfMode _
+            If I1 <> DGV_PresetOPS And I1 <> DGV_PresetETS _
+               And I1 <> DGV_PresetCHT And (I1 < DGV_PresetLCL Or I1 > DGV_PresetI5) _
+               And I1 <> DGV_PresetECU And I1 <> DGV_PresetSPD And I1 <> DGV_PresetSurfMode _
                And I1 <> DGV_PresetModemType And I1 <> DGV_PresetDHCP _
                And I1 <> DGV_PresetU_PHC And I1 <> DGV_PresetG_PHC _
                And (I1 < DGV_PresetDate Or I1 > DGV_PresetWeeklyExercise) _
@@ -1130,10 +1129,10 @@ Partial Public Class SURFMainWindow
                 ' A two-character cap applies to the delay rows, to 13 (UoFd) and 31 (oLdd), and
                 ' to DCD, DSD, APP and IDL, so a number entered there has at most two digits, 99
                 ' at most.
-                If I1 = 13 Or I1 = DGV_PresetUUFD Or I1 = DGV_PresetUOVD _
+                If I1 = DGV_PresetUOFD Or I1 = DGV_PresetUUFD Or I1 = DGV_PresetUOVD _
                 Or I1 = DGV_PresetUUVD Or I1 = DGV_PresetGOFD _
                 Or I1 = DGV_PresetGUFD Or I1 = DGV_PresetGOVD Or I1 = DGV_PresetGUVD _
-                Or I1 = 31 _
+                Or I1 = DGV_PresetOLDD _
                 Or I1 = DGV_PresetDCD _
                 Or I1 = DGV_PresetDSD Or I1 = DGV_PresetAPP Or I1 = DGV_PresetIDL Then
                     CType(DataGridView1.Rows(I1).Cells(2), DataGridViewTextBoxCell).MaxInputLength = 2
@@ -1141,7 +1140,7 @@ Partial Public Class SURFMainWindow
                     ' The CT ratio is capped at four characters, e.g. the default 100 or at most
                     ' 9999.
                     CType(DataGridView1.Rows(I1).Cells(2), DataGridViewTextBoxCell).MaxInputLength = 4
-                ElseIf I1 = 35 Then
+                ElseIf I1 = DGV_PresetBOP Then
                     ' Row 35 is boP, Bypass Oil Pressure: one character, matching its default of
                     ' 1.
                     CType(DataGridView1.Rows(I1).Cells(2), DataGridViewTextBoxCell).MaxInputLength = 1

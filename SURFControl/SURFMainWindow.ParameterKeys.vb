@@ -18,10 +18,10 @@ Partial Public Class SURFMainWindow
 
         ' On these rows every key is rejected, so their values cannot be typed. The ranges are
         ' inclusive: 49–61, 115–123 and 171–174.
-        If DataGridView1.CurrentCell.RowIndex = DGV_PresetOPS Or DataGridView1.CurrentCell.RowIndex = 39 Or _
+        If DataGridView1.CurrentCell.RowIndex = DGV_PresetOPS Or DataGridView1.CurrentCell.RowIndex = DGV_PresetETS Or _
            DataGridView1.CurrentCell.RowIndex = DGV_PresetCHT Or DataGridView1.CurrentCell.RowIndex = DGV_RstOilh Or _
-       (DataGridView1.CurrentCell.RowIndex >= 49 And DataGridView1.CurrentCell.RowIndex <= DGV_PresetI5) Or DataGridView1.CurrentCell.RowIndex = DGV_PresetECU Or _
-           DataGridView1.CurrentCell.RowIndex = 66 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSurfMode Or _
+       (DataGridView1.CurrentCell.RowIndex >= DGV_PresetLCL And DataGridView1.CurrentCell.RowIndex <= DGV_PresetI5) Or DataGridView1.CurrentCell.RowIndex = DGV_PresetECU Or _
+           DataGridView1.CurrentCell.RowIndex = DGV_PresetSPD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetSurfMode Or _
            DataGridView1.CurrentCell.RowIndex = DGV_PresetU_PHC Or DataGridView1.CurrentCell.RowIndex = DGV_PresetG_PHC Or _
            DataGridView1.CurrentCell.RowIndex = DGV_PresetModemType Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDHCP Or _
            (DataGridView1.CurrentCell.RowIndex >= DGV_PresetReadyDays And DataGridView1.CurrentCell.RowIndex <= DGV_PresetWeeklyExercise) Or _
@@ -31,14 +31,14 @@ Partial Public Class SURFMainWindow
         Else
             ' Digits skip this block, so every rule below only adds characters on top of digits.
             If Not Char.IsDigit(e.KeyChar) Then
-                If DataGridView1.CurrentCell.RowIndex = 10 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUOF Or _
-                   DataGridView1.CurrentCell.RowIndex = DGV_PresetUUF Or DataGridView1.CurrentCell.RowIndex = 16 Or _
+                If DataGridView1.CurrentCell.RowIndex = DGV_PresetCuttOffD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUOF Or _
+                   DataGridView1.CurrentCell.RowIndex = DGV_PresetUUF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUOV Or _
                    DataGridView1.CurrentCell.RowIndex = DGV_PresetUUV Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGOF Or _
                    DataGridView1.CurrentCell.RowIndex = DGV_PresetGUF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGOV Or _
-                   DataGridView1.CurrentCell.RowIndex = DGV_PresetGUV Or DataGridView1.CurrentCell.RowIndex = 30 Or _
-                   DataGridView1.CurrentCell.RowIndex = 32 Or DataGridView1.CurrentCell.RowIndex = 34 Or _
+                   DataGridView1.CurrentCell.RowIndex = DGV_PresetGUV Or DataGridView1.CurrentCell.RowIndex = DGV_PresetOLD Or _
+                   DataGridView1.CurrentCell.RowIndex = DGV_PresetDON Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDOF Or _
                    DataGridView1.CurrentCell.RowIndex = DGV_PresetLOP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetLOA Or _
-                   DataGridView1.CurrentCell.RowIndex = 40 Or DataGridView1.CurrentCell.RowIndex = 41 Or _
+                   DataGridView1.CurrentCell.RowIndex = DGV_PresetHTP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetHTA Or _
                    DataGridView1.CurrentCell.RowIndex = DGV_PresetDCD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDSD Or _
                    DataGridView1.CurrentCell.RowIndex = DGV_PresetHiBat Or DataGridView1.CurrentCell.RowIndex = DGV_PresetLoBat Or _
                    DataGridView1.CurrentCell.RowIndex = DGV_PresetRHR Or DataGridView1.CurrentCell.RowIndex = DGV_PresetIDL Then
@@ -49,7 +49,7 @@ Partial Public Class SURFMainWindow
                     Else
                         DirectCast(DataGridView1.CurrentCell, DataGridViewTextBoxCell).MaxInputLength = 1
                     End If
-                ElseIf DataGridView1.CurrentCell.RowIndex = 35 Then
+                ElseIf DataGridView1.CurrentCell.RowIndex = DGV_PresetBOP Then
                     ' Row 35 accepts Y or y in addition to digits.
                     If (e.KeyChar <> "Y") And (e.KeyChar <> "y") Then
                         e.Handled = True
@@ -79,14 +79,14 @@ Partial Public Class SURFMainWindow
 
             Else
 
-                If DataGridView1.CurrentCell.RowIndex = 10 Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUOF Or _
-                 DataGridView1.CurrentCell.RowIndex = DGV_PresetUUF Or DataGridView1.CurrentCell.RowIndex = 16 Or _
+                If DataGridView1.CurrentCell.RowIndex = DGV_PresetCuttOffD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUOF Or _
+                 DataGridView1.CurrentCell.RowIndex = DGV_PresetUUF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetUOV Or _
                  DataGridView1.CurrentCell.RowIndex = DGV_PresetUUV Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGOF Or _
                  DataGridView1.CurrentCell.RowIndex = DGV_PresetGUF Or DataGridView1.CurrentCell.RowIndex = DGV_PresetGOV Or _
-                 DataGridView1.CurrentCell.RowIndex = DGV_PresetGUV Or DataGridView1.CurrentCell.RowIndex = 30 Or _
-                 DataGridView1.CurrentCell.RowIndex = 32 Or DataGridView1.CurrentCell.RowIndex = 34 Or _
+                 DataGridView1.CurrentCell.RowIndex = DGV_PresetGUV Or DataGridView1.CurrentCell.RowIndex = DGV_PresetOLD Or _
+                 DataGridView1.CurrentCell.RowIndex = DGV_PresetDON Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDOF Or _
                  DataGridView1.CurrentCell.RowIndex = DGV_PresetLOP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetLOA Or _
-                 DataGridView1.CurrentCell.RowIndex = 40 Or DataGridView1.CurrentCell.RowIndex = 41 Or _
+                 DataGridView1.CurrentCell.RowIndex = DGV_PresetHTP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetHTA Or _
                  DataGridView1.CurrentCell.RowIndex = DGV_PresetDCD Or DataGridView1.CurrentCell.RowIndex = DGV_PresetDSD Or _
                  DataGridView1.CurrentCell.RowIndex = DGV_PresetHiBat Or DataGridView1.CurrentCell.RowIndex = DGV_PresetLoBat Or _
                  DataGridView1.CurrentCell.RowIndex = DGV_PresetRHR Or DataGridView1.CurrentCell.RowIndex = DGV_PresetIDL Then
@@ -146,7 +146,7 @@ Partial Public Class SURFMainWindow
         If DataGridView1.CurrentCell.RowIndex = DGV_PresetReadyHour Or DataGridView1.CurrentCell.RowIndex = DGV_PresetReadyDays Or _
             DataGridView1.CurrentCell.RowIndex = DGV_PresetDHCP Or DataGridView1.CurrentCell.RowIndex = DGV_PresetModemType Or _
             DataGridView1.CurrentCell.RowIndex = DGV_PresetECU Or _
-       (DataGridView1.CurrentCell.RowIndex >= DGV_PresetO1 And DataGridView1.CurrentCell.RowIndex <= 55) Then
+       (DataGridView1.CurrentCell.RowIndex >= DGV_PresetO1 And DataGridView1.CurrentCell.RowIndex <= DGV_PresetO6) Then
 
             ' CType throws if the editing control is not a ComboBox. The Nothing check covers only
             ' a missing control.

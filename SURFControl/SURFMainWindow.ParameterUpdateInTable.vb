@@ -141,87 +141,87 @@ Partial Public Class SURFMainWindow
                     Next
                     'Preheat
                     If preheatOutput > 0 Then
-                        DataGridView1.Rows(1).Visible = True
+                        DataGridView1.Rows(DGV_PresetPRH).Visible = True
                     Else
-                        DataGridView1.Rows(1).Visible = False
+                        DataGridView1.Rows(DGV_PresetPRH).Visible = False
                     End If
                     'Cutoff
                     If cutOffOutput > 0 Then
-                        DataGridView1.Rows(10).Visible = True
+                        DataGridView1.Rows(DGV_PresetCuttOffD).Visible = True
 
 
                     Else
-                        DataGridView1.Rows(10).Visible = False
+                        DataGridView1.Rows(DGV_PresetCuttOffD).Visible = False
                     End If
                     'Dummy Load
                     If dummyLoadOutput > 0 Then
-                        DataGridView1.Rows(32).Visible = True
-                        DataGridView1.Rows(33).Visible = True
-                        DataGridView1.Rows(34).Visible = True
+                        DataGridView1.Rows(DGV_PresetDON).Visible = True
+                        DataGridView1.Rows(DGV_PresetDOD).Visible = True
+                        DataGridView1.Rows(DGV_PresetDOF).Visible = True
                     Else
-                        DataGridView1.Rows(32).Visible = False
-                        DataGridView1.Rows(33).Visible = False
-                        DataGridView1.Rows(34).Visible = False
+                        DataGridView1.Rows(DGV_PresetDON).Visible = False
+                        DataGridView1.Rows(DGV_PresetDOD).Visible = False
+                        DataGridView1.Rows(DGV_PresetDOF).Visible = False
                     End If
                     AlternateRowColor()
 
                 ElseIf i = PresetECU(SurfVersion) Then
 
-                    If Preset_Values(PresetECU(SurfVersion)) <> 0 Then
+                    If Preset_Values(PresetECU(SurfVersion)) <> NoECU Then
 
 
                         ' An ECU value of 2 shows the APP, IDL and row 66 settings. They are
                         ' editable only for PasswordType 1 or 2.
-                        If Preset_Values(PresetECU(SurfVersion)) = 2 Then
+                        If Preset_Values(PresetECU(SurfVersion)) = VolvoECU Then
 
                             DataGridView1.Rows(DGV_PresetAPP).Visible = True
                             DataGridView1.Rows(DGV_PresetIDL).Visible = True
-                            DataGridView1.Rows(66).Visible = True
+                            DataGridView1.Rows(DGV_PresetSPD).Visible = True
                             If PasswordType = 1 Or PasswordType = 2 Then
 
                                 DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = False
                                 DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = False
                                 DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = False
-                                DataGridView1.Rows(66).Cells(2).ReadOnly = False
+                                DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = False
                             Else
                                 DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = True
                                 DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = True
                                 DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True
-                                DataGridView1.Rows(66).Cells(2).ReadOnly = True
+                                DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True
                             End If
-                        ElseIf Preset_Values(PresetECU(SurfVersion)) <> 2 Then
+                        ElseIf Preset_Values(PresetECU(SurfVersion)) <> VolvoECU Then
 
                             DataGridView1.Rows(DGV_PresetAPP).Visible = False
                             DataGridView1.Rows(DGV_PresetIDL).Visible = False
-                            DataGridView1.Rows(66).Visible = False
+                            DataGridView1.Rows(DGV_PresetSPD).Visible = False
                             DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = True
                             DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True
-                            DataGridView1.Rows(66).Cells(2).ReadOnly = True
+                            DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True
 
                         End If
                         ' Any nonzero ECU value locks OPS, row 39 and the hour meter. An ECU value
                         ' of 0 unlocks them.
                         DataGridView1.Rows(DGV_PresetOPS).Cells(2).ReadOnly = True
-                        DataGridView1.Rows(39).Cells(2).ReadOnly = True
+                        DataGridView1.Rows(DGV_PresetETS).Cells(2).ReadOnly = True
                         DataGridView1.Rows(DGV_PresetHourMeter).Cells(2).ReadOnly = True
 
                     Else
                         DataGridView1.Rows(DGV_PresetAPP).Visible = False
                         DataGridView1.Rows(DGV_PresetIDL).Visible = False
-                        DataGridView1.Rows(66).Visible = False
+                        DataGridView1.Rows(DGV_PresetSPD).Visible = False
                         DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = True
                         DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True
-                        DataGridView1.Rows(66).Cells(2).ReadOnly = True
+                        DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True
 
                         DataGridView1.Rows(DGV_PresetOPS).Cells(2).ReadOnly = False
-                        DataGridView1.Rows(39).Cells(2).ReadOnly = False
+                        DataGridView1.Rows(DGV_PresetETS).Cells(2).ReadOnly = False
                         DataGridView1.Rows(DGV_PresetHourMeter).Cells(2).ReadOnly = False
                     End If
 
                     If engine_running Then
                         DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = True
                         DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True
-                        DataGridView1.Rows(66).Cells(2).ReadOnly = True
+                        DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True
 
                     Else
                         ' This block runs last, so it overrides the ReadOnly flags set above for
@@ -231,7 +231,7 @@ Partial Public Class SURFMainWindow
 
                             DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = False
                             DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = False
-                            DataGridView1.Rows(66).Cells(2).ReadOnly = False
+                            DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = False
                         End If
                     End If
                     AlternateRowColor()
@@ -472,7 +472,7 @@ Partial Public Class SURFMainWindow
                 i = i + 3
             ElseIf i = PresetHourMeter(SurfVersion) Then
                 'PresetHourMeter
-                If Rec_Byte(ECUIndex(SurfVersion)) = 0 Then
+                If Rec_Byte(ECUIndex(SurfVersion)) = NoECU Then
 
                     ' Two bytes, low byte first. For example, 16 and 39 give 10000. This value is
                     ' only shown when Rec_Byte at ECUIndex is 0.

@@ -302,7 +302,7 @@ Partial Public Class SURFMainWindow
 
                 If (UpdatingFailed = False) Then
 
-                    If (((Message(0) <> ViewErrorFC) And (Message(0) <> NoFaultsFC) And (SurfVersion = SurfVersionCode.SurfAMF)) Or SurfVersion = SurfVersionCode.SurfVI) AndAlso (Message(ModeIndex(SurfVersion)) = 1 Or ByteToSend_(0) = TestModuleFC) AndAlso ((ConnectionType = USB) Or (ConnectionType = RS232) Or ((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) And ModemCommStatus = ModemOnlineDataMode) Then
+                    If (((Message(0) <> ViewErrorFC) And (Message(0) <> NoFaultsFC) And (SurfVersion = SurfVersionCode.SurfAMF)) Or SurfVersion = SurfVersionCode.SurfVI) AndAlso (Message(ModeIndex(SurfVersion)) = OffMode Or ByteToSend_(0) = TestModuleFC) AndAlso ((ConnectionType = USB) Or (ConnectionType = RS232) Or ((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) And ModemCommStatus = ModemOnlineDataMode) Then
                         RetryCnt = 0
                         StatusLabel.Text = "SURF Disconnected" 'More info can later be parsed for the status of the SURF
                         DisableAllButtons()

@@ -69,13 +69,13 @@ Partial Public Class SURFMainWindow
             End If
         ElseIf DataGridView1.CurrentCell.RowIndex >= DGV_PresetO1 And DataGridView1.CurrentCell.RowIndex <= DGV_PresetO1 + 5 Then 'If the selected row was one of the six plug0 to plug5 (plug1 is index 1 because plug0 = preheater, because of outputs drawing purpose)
             If combo2.SelectedIndex = 1 Then 'if the output function is preheater, then show the preheating output row (index row = 1)
-                DataGridView1.Rows(1).Visible = True
+                DataGridView1.Rows(DGV_PresetPRH).Visible = True
             ElseIf combo2.SelectedIndex = 7 Then
-                DataGridView1.Rows(10).Visible = True
+                DataGridView1.Rows(DGV_PresetCuttOffD).Visible = True
             ElseIf combo2.SelectedIndex = 10 Then
-                DataGridView1.Rows(32).Visible = True
-                DataGridView1.Rows(33).Visible = True
-                DataGridView1.Rows(34).Visible = True
+                DataGridView1.Rows(DGV_PresetDON).Visible = True
+                DataGridView1.Rows(DGV_PresetDOD).Visible = True
+                DataGridView1.Rows(DGV_PresetDOF).Visible = True
             Else 'if the output function is not preheater, then hide the preheating output row (index row = 1)
                 ' The new choice here is none of 1, 7 or 10, so the rows tied to those functions
                 ' stay visible only if another output still uses them.
@@ -105,23 +105,23 @@ Partial Public Class SURFMainWindow
                     End If
                 Next
                 If preheatOutput > 0 Then
-                    DataGridView1.Rows(1).Visible = True
+                    DataGridView1.Rows(DGV_PresetPRH).Visible = True
                 Else
-                    DataGridView1.Rows(1).Visible = False
+                    DataGridView1.Rows(DGV_PresetPRH).Visible = False
                 End If
                 If cutOffOutput > 0 Then
-                    DataGridView1.Rows(10).Visible = True
+                    DataGridView1.Rows(DGV_PresetCuttOffD).Visible = True
                 Else
-                    DataGridView1.Rows(10).Visible = False
+                    DataGridView1.Rows(DGV_PresetCuttOffD).Visible = False
                 End If
                 If dummyLoadOutput > 0 Then
-                    DataGridView1.Rows(32).Visible = True
-                    DataGridView1.Rows(33).Visible = True
-                    DataGridView1.Rows(34).Visible = True
+                    DataGridView1.Rows(DGV_PresetDON).Visible = True
+                    DataGridView1.Rows(DGV_PresetDOD).Visible = True
+                    DataGridView1.Rows(DGV_PresetDOF).Visible = True
                 Else
-                    DataGridView1.Rows(32).Visible = False
-                    DataGridView1.Rows(33).Visible = False
-                    DataGridView1.Rows(34).Visible = False
+                    DataGridView1.Rows(DGV_PresetDON).Visible = False
+                    DataGridView1.Rows(DGV_PresetDOD).Visible = False
+                    DataGridView1.Rows(DGV_PresetDOF).Visible = False
                 End If
             End If
         ElseIf DataGridView1.CurrentCell.RowIndex = DGV_PresetECU Then 'If the selected row was ECU Upgrade mode
@@ -129,39 +129,39 @@ Partial Public Class SURFMainWindow
                 If combo2.SelectedIndex = 2 Then 'EXP mode
                     DataGridView1.Rows(DGV_PresetAPP).Visible = True
                     DataGridView1.Rows(DGV_PresetIDL).Visible = True
-                    DataGridView1.Rows(66).Visible = True 'Rebooting
+                    DataGridView1.Rows(DGV_PresetSPD).Visible = True 'Rebooting
                     If (PasswordType = 1) Or (PasswordType = 2) Then
                         DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = False 'ECU OPS
                         DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = False 'ECU APP
                         DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = False 'ECU IDL
-                        DataGridView1.Rows(66).Cells(2).ReadOnly = False 'Rebooting
+                        DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = False 'Rebooting
                     Else
                         DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = True 'ECU OPS
                         DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = True 'ECU APP
                         DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True 'ECU IDL
-                        DataGridView1.Rows(66).Cells(2).ReadOnly = True 'Rebooting
+                        DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True 'Rebooting
                     End If
 
                 ElseIf combo2.SelectedIndex <> 2 Then 'OPS Mode
                     DataGridView1.Rows(DGV_PresetAPP).Visible = False
                     DataGridView1.Rows(DGV_PresetIDL).Visible = False
-                    DataGridView1.Rows(66).Visible = False 'Rebooting
+                    DataGridView1.Rows(DGV_PresetSPD).Visible = False 'Rebooting
                     DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = True 'ECU APP
                     DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True 'ECU IDL
-                    DataGridView1.Rows(66).Cells(2).ReadOnly = True 'Rebooting
+                    DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True 'Rebooting
                 End If
                 DataGridView1.Rows(DGV_PresetOPS).Cells(2).ReadOnly = True 'OPS OPS
-                DataGridView1.Rows(39).Cells(2).ReadOnly = True 'BL CK TRAP
+                DataGridView1.Rows(DGV_PresetETS).Cells(2).ReadOnly = True 'BL CK TRAP
                 DataGridView1.Rows(DGV_PresetHourMeter).Cells(2).ReadOnly = True 'HourMeter Correction
             Else 'HOT ->OPS -> OK
                 DataGridView1.Rows(DGV_PresetAPP).Visible = False
                 DataGridView1.Rows(DGV_PresetIDL).Visible = False
-                DataGridView1.Rows(66).Visible = False 'Rebooting
+                DataGridView1.Rows(DGV_PresetSPD).Visible = False 'Rebooting
                 DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = True 'ECU APP
                 DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True 'ECU IDL
-                DataGridView1.Rows(66).Cells(2).ReadOnly = True 'Rebooting
+                DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True 'Rebooting
                 DataGridView1.Rows(DGV_PresetOPS).Cells(2).ReadOnly = False 'OPS OPS
-                DataGridView1.Rows(39).Cells(2).ReadOnly = False 'BL CK TRAP
+                DataGridView1.Rows(DGV_PresetETS).Cells(2).ReadOnly = False 'BL CK TRAP
                 DataGridView1.Rows(DGV_PresetHourMeter).Cells(2).ReadOnly = False 'HourMeter Correction
             End If
             ' This must stay after the branches above. For any PasswordType other than 3 it
@@ -170,7 +170,7 @@ Partial Public Class SURFMainWindow
             If PasswordType <> 3 Then
                 DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = False 'HOT OK or EXP mode
                 DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = False
-                DataGridView1.Rows(66).Cells(2).ReadOnly = False 'Rebooting
+                DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = False 'Rebooting
             End If
         End If
         ' Runs once on every path, after all visibility changes are applied.

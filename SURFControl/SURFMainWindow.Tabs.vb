@@ -70,7 +70,7 @@ Partial Public Class SURFMainWindow
                 DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = False
                 DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = False
                 DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = False
-                DataGridView1.Rows(66).Cells(2).ReadOnly = False
+                DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = False
 
                 ' Rows 50 to 61 inclusive.
                 For i As Integer = DGV_PresetO1 To DGV_PresetI5
@@ -86,7 +86,7 @@ Partial Public Class SURFMainWindow
                 DataGridView1.Rows(DGV_PresetECU).Cells(2).ReadOnly = True
                 DataGridView1.Rows(DGV_PresetAPP).Cells(2).ReadOnly = True
                 DataGridView1.Rows(DGV_PresetIDL).Cells(2).ReadOnly = True
-                DataGridView1.Rows(66).Cells(2).ReadOnly = True
+                DataGridView1.Rows(DGV_PresetSPD).Cells(2).ReadOnly = True
 
                 DataGridView1.Rows(DGV_PresetHourMeter).Visible = False
                 DataGridView1.Rows(DGV_PresetKWHr).Visible = False

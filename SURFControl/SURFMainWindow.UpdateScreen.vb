@@ -42,14 +42,14 @@ Partial Public Class SURFMainWindow
                     Location.X = 90
                     Location.Y = 3
                     grpGenerator.Location = Location
-                    DataGridView1.Rows(7).Cells(0).Value = "OFF"
-                    DataGridView1.Rows(7).Cells(1).Value = "Generator Off Delay"
-                    DataGridView1.Rows(8).Visible = False
+                    DataGridView1.Rows(DGV_PresetMRTD).Cells(0).Value = "OFF"
+                    DataGridView1.Rows(DGV_PresetMRTD).Cells(1).Value = "Generator Off Delay"
+                    DataGridView1.Rows(DGV_PresetXFRD).Visible = False
                     DataGridView1.Rows(DGV_PresetUOF).Visible = False
-                    DataGridView1.Rows(13).Visible = False
+                    DataGridView1.Rows(DGV_PresetUOFD).Visible = False
                     DataGridView1.Rows(DGV_PresetUUF).Visible = False
                     DataGridView1.Rows(DGV_PresetUUFD).Visible = False
-                    DataGridView1.Rows(16).Visible = False
+                    DataGridView1.Rows(DGV_PresetUOV).Visible = False
                     DataGridView1.Rows(DGV_PresetUOVD).Visible = False
                     DataGridView1.Rows(DGV_PresetUUV).Visible = False
                     DataGridView1.Rows(DGV_PresetUUVD).Visible = False
@@ -69,14 +69,14 @@ Partial Public Class SURFMainWindow
                     Location.X = 672
                     Location.Y = 3
                     grpGenerator.Location = Location
-                    DataGridView1.Rows(7).Cells(0).Value = "MRT"
-                    DataGridView1.Rows(7).Cells(1).Value = "Mains Restoration Delay"
-                    DataGridView1.Rows(8).Visible = True
+                    DataGridView1.Rows(DGV_PresetMRTD).Cells(0).Value = "MRT"
+                    DataGridView1.Rows(DGV_PresetMRTD).Cells(1).Value = "Mains Restoration Delay"
+                    DataGridView1.Rows(DGV_PresetXFRD).Visible = True
                     DataGridView1.Rows(DGV_PresetUOF).Visible = True
-                    DataGridView1.Rows(13).Visible = True
+                    DataGridView1.Rows(DGV_PresetUOFD).Visible = True
                     DataGridView1.Rows(DGV_PresetUUF).Visible = True
                     DataGridView1.Rows(DGV_PresetUUFD).Visible = True
-                    DataGridView1.Rows(16).Visible = True
+                    DataGridView1.Rows(DGV_PresetUOV).Visible = True
                     DataGridView1.Rows(DGV_PresetUOVD).Visible = True
                     DataGridView1.Rows(DGV_PresetUUV).Visible = True
                     DataGridView1.Rows(DGV_PresetUUVD).Visible = True
@@ -244,7 +244,7 @@ Partial Public Class SURFMainWindow
             ' An ECU byte of 0 means no engine data link. RPM is then derived from the raw
             ' generator frequency in tenths of Hz times 3 (500 -> 1500), and the fuel fields are
             ' hidden.
-            If Rec_Byte(ECUIndex(SurfVersion)) = 0 Then
+            If Rec_Byte(ECUIndex(SurfVersion)) = NoECU Then
                 Label27.Visible = False
                 Label36.Visible = False
                 lblRPM.Text = CType((Rec_Byte(G_Freq_Index(SurfVersion) + 1) * 256 + Rec_Byte(G_Freq_Index(SurfVersion))) * 3, String)
@@ -587,13 +587,13 @@ Partial Public Class SURFMainWindow
             Next
             ' Mode 4 is always applied. Modes 3 and 2 are only taken while their button is
             ' enabled; otherwise OperatingMode keeps its previous value.
-            If Rec_Byte(ModeIndex(SurfVersion)) = 4 Then
+            If Rec_Byte(ModeIndex(SurfVersion)) = MainsOnlyMode Then
                 OperatingMode = MainsOnlyMode
                 If btnMainsOnly.Enabled Then btnMainsOnly.Checked = True
-            ElseIf Rec_Byte(ModeIndex(SurfVersion)) = 3 And btnAuto.Enabled Then
+            ElseIf Rec_Byte(ModeIndex(SurfVersion)) = AutoMode And btnAuto.Enabled Then
                 OperatingMode = AutoMode
                 If btnAuto.Enabled Then btnAuto.Checked = True
-            ElseIf Rec_Byte(ModeIndex(SurfVersion)) = 2 And btnManual.Enabled Then
+            ElseIf Rec_Byte(ModeIndex(SurfVersion)) = ManualMode And btnManual.Enabled Then
                 OperatingMode = ManualMode
                 If btnManual.Enabled Then btnManual.Checked = True
             End If
