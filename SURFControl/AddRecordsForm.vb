@@ -36,7 +36,7 @@ Public Class AddRecordsForm
         SURFMainWindow.SURFIPs(SURFMainWindow.NbreOfRecords) = txtNewIP.Text
 
         '// Write this information in a file
-        My.Computer.FileSystem.WriteAllText("EthernetRecords.xls", txtSurfAlias.Text & vbTab & txtNewIP.Text & vbLf, True)
+        My.Computer.FileSystem.WriteAllText(SURFMainWindow.EthernetRecordsFile, txtSurfAlias.Text & vbTab & txtNewIP.Text & vbLf, True)
         SURFMainWindow.lstRemoteIP.Items.Add(txtSurfAlias.Text & " " & txtNewIP.Text)
 
         SURFMainWindow.NbreOfRecords += 1

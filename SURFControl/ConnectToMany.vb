@@ -72,7 +72,7 @@ Public Class ConnectToMany
         Close()
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllSurfs.CheckedChanged
+    Private Sub AllSurfs_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllSurfs.CheckedChanged
         If SURFMainWindow.NbreOfRecords <> 0 Then
             If AllSurfs.Checked = True Then
                 For i As Byte = 0 To SURFMainWindow.NbreOfRecords - 1

@@ -7,7 +7,6 @@ Imports System.Net.Sockets
 Imports SpeedoMeter
 Imports SURFControl.LCLMODE
 Imports SURFControl.MODE
-Imports System.Windows.Forms.Shapes
 Imports Microsoft.VisualBasic.PowerPacks
 Imports Microsoft.VisualBasic
 Imports System.Deployment.Application

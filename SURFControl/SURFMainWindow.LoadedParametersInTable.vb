@@ -24,20 +24,20 @@ Partial Public Class SURFMainWindow
             ' choose the AN1 item. A high nibble of 2 gives AN2 item 1, and anything else gives
             ' item 0. For example, 35 masked with 240 is 32, and 32 / 16 = 2.
             If LV_Index = PresetAN1_AN2(SurfVersion) And SurfVersion = SurfVersionCode.SurfVI Then
-                If CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN1_AN2(SurfVersion))) And &HF) <> DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value Then
-                    DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN1_AN2(SurfVersion))) And &HF)
+                If CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(PresetAN1_AN2(SurfVersion)) And &HF) <> DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value Then
+                    DataGridView1.Rows(DGV_Preset_AN1).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN1).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(PresetAN1_AN2(SurfVersion)) And &HF)
                 End If
 
-                If (Preset_Values(CInt(PresetAN1_AN2(SurfVersion))) And 240) / 16 = 2 Then
+                If (Preset_Values(PresetAN1_AN2(SurfVersion)) And 240) / 16 = 2 Then
                     DataGridView1.Rows(DGV_Preset_AN2).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN2).Cells(2), DataGridViewComboBoxCell).Items.Item(1)
                 Else
                     DataGridView1.Rows(DGV_Preset_AN2).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN2).Cells(2), DataGridViewComboBoxCell).Items.Item(0)
                 End If
             ElseIf LV_Index = PresetAN3_AN4(SurfVersion) And SurfVersion = SurfVersionCode.SurfVI Then
-                If CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN3_AN4(SurfVersion))) And &HF) <> DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value Then
-                    DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(CInt(PresetAN3_AN4(SurfVersion))) And &HF)
+                If CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(PresetAN3_AN4(SurfVersion)) And &HF) <> DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value Then
+                    DataGridView1.Rows(DGV_Preset_AN3).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN3).Cells(2), DataGridViewComboBoxCell).Items.Item(Preset_Values(PresetAN3_AN4(SurfVersion)) And &HF)
                 End If
-                If (Preset_Values(CInt(PresetAN3_AN4(SurfVersion))) And 240) / 16 = 2 Then
+                If (Preset_Values(PresetAN3_AN4(SurfVersion)) And 240) / 16 = 2 Then
                     DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN4).Cells(2), DataGridViewComboBoxCell).Items.Item(1)
                 Else
                     DataGridView1.Rows(DGV_Preset_AN4).Cells(2).Value = CType(DataGridView1.Rows(DGV_Preset_AN4).Cells(2), DataGridViewComboBoxCell).Items.Item(0)

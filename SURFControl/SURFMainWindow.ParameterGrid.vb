@@ -1,8 +1,8 @@
 Partial Public Class SURFMainWindow
     Inherits System.Windows.Forms.Form
 
-#Region "*****************C******************** Methods *********************************************"
-#Region "*****************A******************** PopulateDataGrid *********************************************"
+#Region "************************************** Methods *********************************************"
+#Region "************************************** PopulateDataGrid *********************************************"
 
     ''' <summary>
     ''' Rebuilds the settings grid from scratch: 182 rows, indices 0 to 181, each with a code in

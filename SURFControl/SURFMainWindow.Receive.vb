@@ -198,7 +198,7 @@ Partial Public Class SURFMainWindow
                 ComboCell18.Items.AddRange(New Object() {"No", "GSM Modem"})
 
             End If
-            ExpectedResponseLength = CInt(NormalDataBytes(SurfVersion))
+            ExpectedResponseLength = NormalDataBytes(SurfVersion)
             ExpectedMessageLength = ExpectedResponseLength
             If MainTabs.SelectedTab.Text <> "Readings" Then
                 MainTabs.SelectedTab = ControlTab
@@ -460,7 +460,7 @@ Partial Public Class SURFMainWindow
                 CommunicationEstablished(ActiveUDPPort) = False
                 Serial_Port.ReceivedBytesThreshold = 3
 
-                ExpectedResponseLength = CInt(NormalDataBytes(SurfVersion))
+                ExpectedResponseLength = NormalDataBytes(SurfVersion)
                 ExpectedMessageLength = ExpectedResponseLength
 
 

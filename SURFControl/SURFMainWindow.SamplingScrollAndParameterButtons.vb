@@ -3,7 +3,7 @@ Partial Public Class SURFMainWindow
 
     Private Sub StartSampling_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStartSampling.Click, StartToolStrip.Click
         Dim text As String
-        Dim v1, v2, v3, v4, NbreOfReadingsToSample, NbreOfSurfsToSample As Byte
+        Dim Index As Byte
 
         ' The buttons are locked first so options cannot change while the files and timer are
         ' being set up.
@@ -14,8 +14,8 @@ Partial Public Class SURFMainWindow
         ' For device types 1 and 3, readings 20 to 26 are never logged, whatever the
         ' sampling options chose.
         If DeviceType = SURF_AST Or DeviceType = SURF_AST_ES Then
-            For v1 = 20 To 26
-                ReadingsToSample(v1) = False
+            For Index = 20 To 26
+                ReadingsToSample(Index) = False
             Next
         End If
 
@@ -23,16 +23,16 @@ Partial Public Class SURFMainWindow
 
         ' The header names only readings 0 to 26, in index order, so the logged columns
         ' should follow the same order.
-        For v1 = 0 To 26
-            If ReadingsToSample(v1) Then text = text + ReadingNames(v1) + ControlChars.Tab
+        For Index = 0 To 26
+            If ReadingsToSample(Index) Then text = text + ReadingNames(Index) + ControlChars.Tab
         Next
         text += ControlChars.Cr
 
-        For v1 = 0 To NbreOfConnectedSurf - 1
-            If SurfsToSample(v1) Then
+        For Index = 0 To NbreOfConnectedSurf - 1
+            If SurfsToSample(Index) Then
                 ' The append flag is False, so starting a run overwrites any earlier log for that
                 ' controller with a fresh header.
-                My.Computer.FileSystem.WriteAllText(FName(v1), text, False)
+                My.Computer.FileSystem.WriteAllText(FName(Index), text, False)
             End If
         Next
 
@@ -395,15 +395,13 @@ Partial Public Class SURFMainWindow
     End Sub
 
     Private Sub btnLoadParam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadParameters.Click, LoadToolStrip.Click
-        Dim FileNotSelectedOrCancelled, memcounter As Byte
+        Dim memcounter As Byte
         Dim ArrayDelimeter() As String = {" "}
-        Dim OpenFileName As Integer
         Dim ParameterFILE As Microsoft.VisualBasic.FileIO.TextFieldParser
         Dim CurrentRow() As String
         Dim CurrentWord As String
 
-        OpenFileName = OpenFileDialog1.ShowDialog()
-        If (OpenFileName = Windows.Forms.DialogResult.OK) Then
+        If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ParameterFILE = My.Computer.FileSystem.OpenTextFieldParser(OpenFileDialog1.FileName)
             ParameterFILE.Delimiters = ArrayDelimeter
             memcounter = 0
@@ -443,12 +441,10 @@ Partial Public Class SURFMainWindow
     End Sub
 
     Private Sub btnSaveParam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveParameters.Click, SaveToolStrip.Click
-        Dim SaveFileName As Integer
         Dim ParameterTEXT As String = ""
         Dim memcounter As Integer
 
-        SaveFileName = SaveFileDialog1.ShowDialog()
-        If (SaveFileName = Windows.Forms.DialogResult.OK) Then
+        If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             For memcounter = 0 To ParamMaxBytes(SurfVersion) - 1
                 If ParametersToUpdate(memcounter) Then
                     ParameterTEXT = ModifiedParameters(memcounter) & ControlChars.Cr

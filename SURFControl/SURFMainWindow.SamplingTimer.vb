@@ -11,8 +11,8 @@ Partial Public Class SURFMainWindow
         ' With ConnectionType 5 and the active port not selected for sampling, the Else branch
         ' logs every other selected, communicating controller from its Rec_Bytex row. In every
         ' other case only the active port is logged, from Rec_Byte.
-        If (ConnectionType <> Ethernet) Or (SurfsToSample(CInt(ActiveUDPPort)) = True) Then
-            If CommunicationEstablished(CInt(ActiveUDPPort)) = True Then
+        If (ConnectionType <> Ethernet) Or (SurfsToSample(ActiveUDPPort) = True) Then
+            If CommunicationEstablished(ActiveUDPPort) = True Then
                 ' The timestamp is the picker's value, turned into text with the current culture's
                 ' date format.
                 Dim tempString As String = DateTimePicker1.Value & Chr(9)
@@ -169,14 +169,14 @@ Partial Public Class SURFMainWindow
                 ' depend on ReadingsToSample.
                 tempString = tempString & Chr(13)
                 ' The row is appended, and the file is created if it does not exist.
-                My.Computer.FileSystem.WriteAllText(FName(CInt(ActiveUDPPort)), tempString, True)
+                My.Computer.FileSystem.WriteAllText(FName(ActiveUDPPort), tempString, True)
             End If
 
         Else
             For i As Byte = 0 To (NbreOfConnectedSurf - 1)
                 ' ActiveUDPPort is excluded because this branch runs only when it is not selected
                 ' for sampling.
-                If SurfsToSample(CInt(i)) = True AndAlso CommunicationEstablished(CInt(i)) = True And (i <> ActiveUDPPort) Then
+                If SurfsToSample(i) = True AndAlso CommunicationEstablished(i) = True And (i <> ActiveUDPPort) Then
                     Dim tempString As String = DateTimePicker1.Value & Chr(9)
                     For j As Integer = 0 To 5
                         If ReadingsToSample(j) Then

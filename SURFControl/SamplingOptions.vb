@@ -12,9 +12,7 @@ Public Class SamplingOptions
     Public CheckArray As CheckboxArray
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
-        Dim ReturnValue As Integer
-        ReturnValue = SaveFileDialog1.ShowDialog()
-        If ReturnValue = DialogResult.OK Then
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
             txtFileName.Text = SaveFileDialog1.FileName
         End If
     End Sub

@@ -98,7 +98,7 @@ Public Class Speedometer
         Me.SetStyle(ControlStyles.DoubleBuffer, True)
         Me.SetStyle(ControlStyles.ResizeRedraw, True)
     End Sub
-    Private Sub UserControl1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub Speedometer_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim g As Graphics = e.Graphics
         Dim Font As New Font("Arial", 8, FontStyle.Bold)
         Dim subtick1 As Byte, subtick2 As Byte, subtickangle As Byte, maxtick As Integer, stringvalue As Double = 0, stepvalue As Double = 0
