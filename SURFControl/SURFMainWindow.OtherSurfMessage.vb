@@ -25,27 +25,27 @@ Partial Public Class SURFMainWindow
             OtherSurfStatus.Text = "Connection Established with " & lstConnectedSurfs.Items(Message(ExpectedMessageLength))
         End If
 
-        Dim len As Boolean
+        Dim LengthValid As Boolean
 
-        ' With any SurfVersion other than 0 or 1, len stays False and the reply is rejected.
+        ' With any SurfVersion other than 0 or 1, LengthValid stays False and the reply is rejected.
         If SurfVersion = SurfVersionCode.SurfAMF Then
             If Not ((Message(0) >= NormalDataFC And Message(0) < ViewErrorFC And (Message(1) + (CInt(Message(2)) << 8)) = ExpectedMessageLength) _
             Or ((Message(0) = ViewErrorFC Or Message(0) = NoFaultsFC) And Message(1) = ExpectedMessageLength)) Then
-                len = False
+                LengthValid = False
             Else
-                len = True
+                LengthValid = True
             End If
         ElseIf SurfVersion = SurfVersionCode.SurfVI Then
             If Not (Message(0) = NormalDataFC) Or Not (Message(1) = ExpectedMessageLength) Then
-                len = False
+                LengthValid = False
             Else
-                len = True
+                LengthValid = True
             End If
         End If
 
 
         ' Rejected replies still clear the waiting flag so the unit is not left pending.
-        If len = False Then
+        If LengthValid = False Then
             WaitingForReply(Message(ExpectedMessageLength)) = False
             Exit Sub
         End If

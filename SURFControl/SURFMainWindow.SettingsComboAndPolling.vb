@@ -84,22 +84,22 @@ Partial Public Class SURFMainWindow
                 dummyLoadOutput = 0
                 Dim i As Integer
                 For i = 0 To 5
-                    Dim O1 As Object
+                    Dim OutputFunction As Object
                     ' The edited row is skipped because its stored value still holds the old
                     ' function and would keep that row showing.
                     If i <> DataGridView1.CurrentCell.RowIndex - DGV_PresetO1 Then 'if the selected row is not one of the six outputs (otherwise you will not be able to remove an output in preheating mode)
                         ' A pending edit in ModifiedParameters takes precedence over the stored
                         ' value, so unsaved changes on other outputs are counted.
                         If ParametersToUpdate(PresetO1(SurfVersion) + i) = True Then
-                            O1 = ModifiedParameters(PresetO1(SurfVersion) + i)
+                            OutputFunction = ModifiedParameters(PresetO1(SurfVersion) + i)
                         Else
-                            O1 = Preset_Values(PresetO1(SurfVersion) + i) 'reading the memorysaved to check if an output is a preheater, so if no output is declared: preheater the preheatOutput will be = 0
+                            OutputFunction = Preset_Values(PresetO1(SurfVersion) + i) 'reading the memorysaved to check if an output is a preheater, so if no output is declared: preheater the preheatOutput will be = 0
                         End If
-                        If O1 = 1 Then
+                        If OutputFunction = 1 Then
                             preheatOutput = preheatOutput + 1
-                        ElseIf O1 = 7 Then
+                        ElseIf OutputFunction = 7 Then
                             cutOffOutput = cutOffOutput + 1
-                        ElseIf O1 = 10 Then
+                        ElseIf OutputFunction = 10 Then
                             dummyLoadOutput = dummyLoadOutput + 1
                         End If
                     End If
