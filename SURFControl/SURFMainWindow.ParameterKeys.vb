@@ -153,8 +153,8 @@ Partial Public Class SURFMainWindow
             combo2 = CType(e.Control, ComboBox)
             If combo2 IsNot Nothing Then
 
-                RemoveHandler combo2.SelectedIndexChanged, AddressOf ComboBox2_SelectedIndexChanged
-                AddHandler combo2.SelectedIndexChanged, AddressOf ComboBox2_SelectedIndexChanged
+                RemoveHandler combo2.SelectedIndexChanged, AddressOf combo2_SelectedIndexChanged
+                AddHandler combo2.SelectedIndexChanged, AddressOf combo2_SelectedIndexChanged
             End If
         End If
 

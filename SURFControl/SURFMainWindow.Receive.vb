@@ -13,7 +13,7 @@ Partial Public Class SURFMainWindow
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub USBDetect_DataReceived(ByVal sender As System.Object, _
+    Private Sub Serial_Port_DataReceived(ByVal sender As System.Object, _
                                         ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles _
                                     Serial_Port.DataReceived
 
@@ -211,7 +211,7 @@ Partial Public Class SURFMainWindow
 
         End If
 
-        If ConnectionType = ConnNumber.Ethernet_COMM Or ConnectionType = USB Or ConnectionType = RS232 Or ((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) And ModemCommStatus = ModemOnlineDataMode Then
+        If ConnectionType = Ethernet Or ConnectionType = USB Or ConnectionType = RS232 Or ((ConnectionType = LineModem) Or (ConnectionType = GSMModem)) And ModemCommStatus = ModemOnlineDataMode Then
             If (Message.Length > 0 AndAlso Message(0) = NoFaultsFC And SurfVersion = SurfVersionCode.SurfAMF) Then
                 ExpectedMessageLength = 5
                 ExpectedResponseLength = 5
@@ -221,7 +221,7 @@ Partial Public Class SURFMainWindow
                 ((Not ((Message(0) = NormalDataFC) And (Message(1) = ExpectedMessageLength)) And (Message(0) <> ViewErrorFC) And (Message(0) <> ViewErrorFC1) And Not ((Message(0) = ViewErrorFC2) And (Message(1) <= 10))) And SurfVersion = SurfVersionCode.SurfVI)) Then
                 WaitingForReply(ActiveUDPPort) = False
                 UpdatingFailed = True
-                If ConnectionType <> ConnNumber.Ethernet_COMM Then
+                If ConnectionType <> Ethernet Then
                     Serial_Port.DiscardInBuffer()
                 End If
             Else
@@ -236,15 +236,15 @@ Partial Public Class SURFMainWindow
                 If CRCHi = Message(ExpectedMessageLength - 2) And CRCLo = Message(ExpectedMessageLength - 1) Then
                     NbreOfDialAttempts = 0
 
-                    If ConnectionType = ConnNumber.USB_Direct Then
+                    If ConnectionType = USB Then
                         StatusLabel.Text = "USB Connection Established on " & lstCOMPorts.SelectedItem
-                    ElseIf ConnectionType = ConnNumber.Serial_RS232 Then
+                    ElseIf ConnectionType = RS232 Then
                         StatusLabel.Text = "RS232 Connection Established on " & lstCOMPorts.SelectedItem
-                    ElseIf ConnectionType = ConnNumber.LineModem Then
+                    ElseIf ConnectionType = LineModem Then
                         StatusLabel.Text = "Line Modem Connection Established on " & lstCOMPorts.SelectedItem
-                    ElseIf ConnectionType = ConnNumber.GSMModem Then
+                    ElseIf ConnectionType = GSMModem Then
                         StatusLabel.Text = "GSM Modem Connection Established on " & lstCOMPorts.SelectedItem
-                    ElseIf ConnectionType = ConnNumber.Ethernet_COMM Then
+                    ElseIf ConnectionType = Ethernet Then
                         StatusLabel.Text = "Ethernet Connection Established with " & SURFNames(ConnectedSurfIndices(ActiveUDPPort))
                     End If
 
@@ -294,7 +294,7 @@ Partial Public Class SURFMainWindow
                     End If
 
                 Else
-                    If ConnectionType <> ConnNumber.Ethernet_COMM Then
+                    If ConnectionType <> Ethernet Then
                         Serial_Port.DiscardInBuffer()
                     End If
                     Exit Sub
@@ -310,7 +310,7 @@ Partial Public Class SURFMainWindow
                         CommunicationEstablished(ActiveUDPPort) = False
                         WaitingForSerialDetection = False
 
-                        If ConnectionType = ConnNumber.LineModem Or ConnectionType = ConnNumber.GSMModem Then
+                        If ConnectionType = LineModem Or ConnectionType = GSMModem Then
                             ModemCommStatus = StartModemInitialization
                             Serial_Port.ReceivedBytesThreshold = 1
                             ExpectedMessageLength = 1

@@ -9,7 +9,7 @@ Partial Public Class SURFMainWindow
     ''' Shows, hides or locks dependent settings rows to match the option just picked in the combo
     ''' box. Only the row under DataGridView1.CurrentCell is considered.
     ''' </summary>
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub combo2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         If DataGridView1.CurrentCell.RowIndex = DGV_PresetReadyHour Then
             If combo2.SelectedIndex = 0 Then
                 '    'If declare preheater available day:
