@@ -27,9 +27,9 @@ Partial Public Class SURFMainWindow
 
                 If ReadingsToSample(6) Then
                     ' KWHrIndex1 gives the high 16-bit word and KWHrIndex0 the low one, both low
-                    ' byte first. The CDbl keeps the high-word product out of Integer range
+                    ' byte first. The Double 65536.0 keeps the high-word product out of Integer range
                     ' limits. Example: high word 1 and low word 500 give 65536 + 500 = 66036.
-                    temporary = (CInt(Rec_Byte(KWHrIndex1(SurfVersion) + 1)) * 256 + CInt(Rec_Byte(KWHrIndex1(SurfVersion)))) * CDbl(65536) _
+                    temporary = (CInt(Rec_Byte(KWHrIndex1(SurfVersion) + 1)) * 256 + CInt(Rec_Byte(KWHrIndex1(SurfVersion)))) * 65536.0 _
                                 + (CInt(Rec_Byte(KWHrIndex0(SurfVersion))) + CInt(Rec_Byte(KWHrIndex0(SurfVersion) + 1)) * 256)
                     tempString = tempString & CStr(temporary) & Chr(9)
                 End If
@@ -45,8 +45,8 @@ Partial Public Class SURFMainWindow
                         ' Each of readings 8 to 10 is a 4-byte little-endian value: i = 8 uses
                         ' bytes +0..+3, 9 uses +4..+7 and 10 uses +8..+11. The total is divided by
                         ' 10 and rounded to one decimal, so raw 1234 is logged as 123.4.
-                        temporary = Math.Round((CInt(Rec_Byte(CurrentRIndex(SurfVersion) + 4 * i - 29)) * CDbl(16777216) _
-                                    + CInt(Rec_Byte(CurrentRIndex(SurfVersion) + 4 * i - 30)) * CDbl(65536) _
+                        temporary = Math.Round((CInt(Rec_Byte(CurrentRIndex(SurfVersion) + 4 * i - 29)) * 16777216.0 _
+                                    + CInt(Rec_Byte(CurrentRIndex(SurfVersion) + 4 * i - 30)) * 65536.0 _
                                     + CInt(Rec_Byte(CurrentRIndex(SurfVersion) + 4 * i - 31)) * 256 _
                                     + CInt(Rec_Byte(CurrentRIndex(SurfVersion) + 4 * i - 32))) / 10, 1)
                         tempString = tempString & CStr(temporary) & Chr(9)
@@ -54,11 +54,11 @@ Partial Public Class SURFMainWindow
                 Next i
 
                 If ReadingsToSample(11) Then 'Full Power
-                    temporary = CInt(Rec_Byte(PKwIndex(SurfVersion))) + CInt(Rec_Byte(PKwIndex(SurfVersion) + 1)) * CDbl(256)
+                    temporary = CInt(Rec_Byte(PKwIndex(SurfVersion))) + CInt(Rec_Byte(PKwIndex(SurfVersion) + 1)) * 256.0
                     ' The two bytes are read as a signed 16-bit value. For example, 65336 becomes
                     ' -200 and 65535 becomes -1.
                     If temporary >= 32768 Then
-                        temporary = -(CDbl(65536) - (temporary))
+                        temporary = -(65536.0 - (temporary))
                     End If
                     tempString = tempString & CStr(temporary) & Chr(9)
                 End If
@@ -73,7 +73,7 @@ Partial Public Class SURFMainWindow
                 End If
 
                 If ReadingsToSample(13) Then 'RPM
-                    temporary = CInt(Rec_Byte(RPMIndex(SurfVersion))) + CInt(Rec_Byte(RPMIndex(SurfVersion) + 1)) * CDbl(256)
+                    temporary = CInt(Rec_Byte(RPMIndex(SurfVersion))) + CInt(Rec_Byte(RPMIndex(SurfVersion) + 1)) * 256.0
                     ' The Integer And Boolean mix works bitwise: True becomes -1, so the result is
                     ' the ECU byte when the reading is not 65535, and 0 otherwise. A zero ECU byte
                     ' therefore also logs dashes.
@@ -88,8 +88,8 @@ Partial Public Class SURFMainWindow
                     ' The value is 32 bits: a high word times 65536 plus a low word. When every
                     ' bit is set (4294967295), or the ECU byte is zero, the column is logged as
                     ' six dashes.
-                    temporary = (CInt(Rec_Byte(LitersHiIndex(SurfVersion))) + CInt(Rec_Byte(LitersHiIndex(SurfVersion) + 1)) * CDbl(256)) * CDbl(65536) _
-                    + CInt(Rec_Byte(LitersLoIndex(SurfVersion))) + CInt(Rec_Byte(LitersLoIndex(SurfVersion) + 1)) * CDbl(256)
+                    temporary = (CInt(Rec_Byte(LitersHiIndex(SurfVersion))) + CInt(Rec_Byte(LitersHiIndex(SurfVersion) + 1)) * 256.0) * 65536.0 _
+                    + CInt(Rec_Byte(LitersLoIndex(SurfVersion))) + CInt(Rec_Byte(LitersLoIndex(SurfVersion) + 1)) * 256.0
                     If CInt(Rec_Byte(ECUIndex(SurfVersion))) And (temporary <> 4294967295) Then
                         tempString = tempString & CStr(temporary) & Chr(9)
                     Else
@@ -107,21 +107,21 @@ Partial Public Class SURFMainWindow
                     ' all-ones is logged as dashes. Otherwise they come from the 16-bit
                     ' HrmeterIndex counter, with no such check.
                     If CInt(Rec_Byte(ECUIndex(SurfVersion))) Then
-                        temporary = (CInt(Rec_Byte(CANHrMeterHiIndex(SurfVersion))) + CInt(Rec_Byte(CANHrMeterHiIndex(SurfVersion) + 1)) * CDbl(256)) * CDbl(65536) _
-                        + CInt(Rec_Byte(CANHrMeterLoIndex(SurfVersion))) + CInt(Rec_Byte(CANHrMeterLoIndex(SurfVersion) + 1)) * CDbl(256)
+                        temporary = (CInt(Rec_Byte(CANHrMeterHiIndex(SurfVersion))) + CInt(Rec_Byte(CANHrMeterHiIndex(SurfVersion) + 1)) * 256.0) * 65536.0 _
+                        + CInt(Rec_Byte(CANHrMeterLoIndex(SurfVersion))) + CInt(Rec_Byte(CANHrMeterLoIndex(SurfVersion) + 1)) * 256.0
                         If temporary <> 4294967295 Then
                             tempString = tempString & CStr(temporary) & Chr(9)
                         Else
                             tempString = tempString & "------" & Chr(9)
                         End If
                     Else
-                        temporary = CInt(Rec_Byte(HrmeterIndex(SurfVersion))) + CInt(Rec_Byte(HrmeterIndex(SurfVersion) + 1)) * CDbl(256)
+                        temporary = CInt(Rec_Byte(HrmeterIndex(SurfVersion))) + CInt(Rec_Byte(HrmeterIndex(SurfVersion) + 1)) * 256.0
                         tempString = tempString & CStr(temporary) & Chr(9)
                     End If
                 End If
 
                 If ReadingsToSample(17) Then   'LitersPerHour
-                    temporary = (CInt(Rec_Byte(LiterPerHrIndex(SurfVersion))) + CInt(Rec_Byte(LiterPerHrIndex(SurfVersion) + 1)) * CDbl(256)) / 10
+                    temporary = (CInt(Rec_Byte(LiterPerHrIndex(SurfVersion))) + CInt(Rec_Byte(LiterPerHrIndex(SurfVersion) + 1)) * 256.0) / 10
                     ' 6553.5 is the all-ones value 65535 after the divide by 10.
                     If CInt(Rec_Byte(ECUIndex(SurfVersion))) And (temporary <> 6553.5) Then
                         tempString = tempString & CStr(temporary) & Chr(9)
@@ -188,7 +188,7 @@ Partial Public Class SURFMainWindow
                     Next j
 
                     If ReadingsToSample(6) Then
-                        temporary = (CInt(Rec_Bytex(i, KWHrIndex1(SurfVersion) + 1)) * 256 + CInt(Rec_Bytex(i, KWHrIndex1(SurfVersion)))) * CDbl(65536) _
+                        temporary = (CInt(Rec_Bytex(i, KWHrIndex1(SurfVersion) + 1)) * 256 + CInt(Rec_Bytex(i, KWHrIndex1(SurfVersion)))) * 65536.0 _
                                     + (CInt(Rec_Bytex(i, KWHrIndex0(SurfVersion))) + CInt(Rec_Bytex(i, KWHrIndex0(SurfVersion) + 1)) * 256)
                         tempString = tempString & CStr(temporary) & Chr(9)
                     End If
@@ -200,8 +200,8 @@ Partial Public Class SURFMainWindow
 
                     For j As Integer = 8 To 10
                         If ReadingsToSample(j) Then
-                            temporary = Math.Round((CInt(Rec_Bytex(i, CurrentRIndex(SurfVersion) + 4 * j - 29)) * CDbl(16777216) _
-                                        + CInt(Rec_Bytex(i, CurrentRIndex(SurfVersion) + 4 * j - 30)) * CDbl(65536) _
+                            temporary = Math.Round((CInt(Rec_Bytex(i, CurrentRIndex(SurfVersion) + 4 * j - 29)) * 16777216.0 _
+                                        + CInt(Rec_Bytex(i, CurrentRIndex(SurfVersion) + 4 * j - 30)) * 65536.0 _
                                         + CInt(Rec_Bytex(i, CurrentRIndex(SurfVersion) + 4 * j - 31)) * 256 _
                                         + CInt(Rec_Bytex(i, CurrentRIndex(SurfVersion) + 4 * j - 32))) / 10, 1)
                             tempString = tempString & CStr(temporary) & Chr(9)
@@ -209,9 +209,9 @@ Partial Public Class SURFMainWindow
                     Next j
 
                     If ReadingsToSample(11) Then 'Full Power
-                        temporary = CInt(Rec_Bytex(i, PKwIndex(SurfVersion))) + CInt(Rec_Bytex(i, PKwIndex(SurfVersion) + 1)) * CDbl(256)
+                        temporary = CInt(Rec_Bytex(i, PKwIndex(SurfVersion))) + CInt(Rec_Bytex(i, PKwIndex(SurfVersion) + 1)) * 256.0
                         If temporary >= 32768 Then
-                            temporary = -(CDbl(65536) - (temporary))
+                            temporary = -(65536.0 - (temporary))
                         End If
                         tempString = tempString & CStr(temporary) & Chr(9)
                     End If
@@ -224,7 +224,7 @@ Partial Public Class SURFMainWindow
                     End If
 
                     If ReadingsToSample(13) Then 'RPM
-                        temporary = CInt(Rec_Bytex(i, RPMIndex(SurfVersion))) + CInt(Rec_Bytex(i, RPMIndex(SurfVersion) + 1)) * CDbl(256)
+                        temporary = CInt(Rec_Bytex(i, RPMIndex(SurfVersion))) + CInt(Rec_Bytex(i, RPMIndex(SurfVersion) + 1)) * 256.0
                         If CInt(Rec_Bytex(i, ECUIndex(SurfVersion))) And (temporary <> &HFFFF) Then
                             tempString = tempString & CStr(temporary) & Chr(9)
                         Else
@@ -233,8 +233,8 @@ Partial Public Class SURFMainWindow
                     End If
 
                     If ReadingsToSample(14) Then 'Liters
-                        temporary = (CInt(Rec_Bytex(i, LitersHiIndex(SurfVersion))) + CInt(Rec_Bytex(i, LitersHiIndex(SurfVersion) + 1)) * CDbl(256)) * CDbl(65536) _
-                        + CInt(Rec_Bytex(i, LitersLoIndex(SurfVersion))) + CInt(Rec_Bytex(i, LitersLoIndex(SurfVersion) + 1)) * CDbl(256)
+                        temporary = (CInt(Rec_Bytex(i, LitersHiIndex(SurfVersion))) + CInt(Rec_Bytex(i, LitersHiIndex(SurfVersion) + 1)) * 256.0) * 65536.0 _
+                        + CInt(Rec_Bytex(i, LitersLoIndex(SurfVersion))) + CInt(Rec_Bytex(i, LitersLoIndex(SurfVersion) + 1)) * 256.0
                         If CInt(Rec_Bytex(i, ECUIndex(SurfVersion))) And (temporary <> 4294967295) Then
                             tempString = tempString & CStr(temporary) & Chr(9)
                         Else
@@ -249,21 +249,21 @@ Partial Public Class SURFMainWindow
 
                     If ReadingsToSample(16) Then
                         If CInt(Rec_Bytex(i, ECUIndex(SurfVersion))) Then
-                            temporary = (CInt(Rec_Bytex(i, CANHrMeterHiIndex(SurfVersion))) + CInt(Rec_Bytex(i, CANHrMeterHiIndex(SurfVersion) + 1)) * CDbl(256)) * CDbl(65536) _
-                            + CInt(Rec_Bytex(i, CANHrMeterLoIndex(SurfVersion))) + CInt(Rec_Bytex(i, CANHrMeterLoIndex(SurfVersion) + 1)) * CDbl(256)
+                            temporary = (CInt(Rec_Bytex(i, CANHrMeterHiIndex(SurfVersion))) + CInt(Rec_Bytex(i, CANHrMeterHiIndex(SurfVersion) + 1)) * 256.0) * 65536.0 _
+                            + CInt(Rec_Bytex(i, CANHrMeterLoIndex(SurfVersion))) + CInt(Rec_Bytex(i, CANHrMeterLoIndex(SurfVersion) + 1)) * 256.0
                             If temporary <> 4294967295 Then
                                 tempString = tempString & CStr(temporary) & Chr(9)
                             Else
                                 tempString = tempString & "------" & Chr(9)
                             End If
                         Else
-                            temporary = CInt(Rec_Bytex(i, HrmeterIndex(SurfVersion))) + CInt(Rec_Bytex(i, HrmeterIndex(SurfVersion) + 1)) * CDbl(256)
+                            temporary = CInt(Rec_Bytex(i, HrmeterIndex(SurfVersion))) + CInt(Rec_Bytex(i, HrmeterIndex(SurfVersion) + 1)) * 256.0
                             tempString = tempString & CStr(temporary) & Chr(9)
                         End If
                     End If
 
                     If ReadingsToSample(17) Then   'LitersPerHour
-                        temporary = (CInt(Rec_Bytex(i, LiterPerHrIndex(SurfVersion))) + CInt(Rec_Bytex(i, LiterPerHrIndex(SurfVersion) + 1)) * CDbl(256)) / 10
+                        temporary = (CInt(Rec_Bytex(i, LiterPerHrIndex(SurfVersion))) + CInt(Rec_Bytex(i, LiterPerHrIndex(SurfVersion) + 1)) * 256.0) / 10
                         If CInt(Rec_Bytex(i, ECUIndex(SurfVersion))) And (temporary <> 6553.5) Then
                             tempString = tempString & CStr(temporary) & Chr(9)
                         Else

@@ -185,7 +185,7 @@ Public Class Speedometer
             linecolor = Color.Red
         Else : linecolor = Color.Green
         End If
-        Dim pen As New Pen(linecolor, CSng(8))
+        Dim pen As New Pen(linecolor, 8)
         pen.EndCap = LineCap.ArrowAnchor
         pen.StartCap = LineCap.RoundAnchor
         g.DrawLine(pen, 0, 0, 0, -1 * (Me.Height / 3.25F))
